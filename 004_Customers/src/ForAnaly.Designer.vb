@@ -1,0 +1,57 @@
+Partial Class ForAnaly
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txt_c_id_call As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents cmb_employee_call As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cmb_y As System.Windows.Forms.ComboBox
+    Friend WithEvents gb_visit As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_c_id_visit As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmb_V_MOTIVE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents cmb_employee_visit As System.Windows.Forms.ComboBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+    Friend WithEvents Label29 As System.Windows.Forms.Label
+    Friend WithEvents rb_no As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_have As System.Windows.Forms.RadioButton
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label54 As System.Windows.Forms.Label
+    Friend WithEvents Label55 As System.Windows.Forms.Label
+    Friend WithEvents Label56 As System.Windows.Forms.Label
+    Friend WithEvents Label57 As System.Windows.Forms.Label
+    Friend WithEvents Label58 As System.Windows.Forms.Label
+    Friend WithEvents dtp_DATE_TO As System.Windows.Forms.DateTimePicker
+    Friend WithEvents dtp_DATE_FROM As System.Windows.Forms.DateTimePicker
+    Friend WithEvents PictureBox18 As System.Windows.Forms.PictureBox
+    Friend WithEvents tp_2 As System.Windows.Forms.TabPage
+    Friend WithEvents tp_3 As System.Windows.Forms.TabPage
+    Friend WithEvents rb_day As System.Windows.Forms.RadioButton
+    Friend WithEvents cb_1 As System.Windows.Forms.CheckBox
+    Friend WithEvents rd_month As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_week As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_action As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_visit As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_call As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_besiness As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_line As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_c As System.Windows.Forms.RadioButton
+    Friend WithEvents crv_100 As CrystalDecisions.Windows.Forms.CrystalReportViewer
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents pb_analy As System.Windows.Forms.PictureBox
+    Friend WithEvents btn_save As System.Windows.Forms.Button
+    Friend WithEvents btn_cancel As System.Windows.Forms.Button
+    Friend WithEvents btn_ok As System.Windows.Forms.Button
+    Friend WithEvents crv_100_2 As CrystalDecisions.Windows.Forms.CrystalReportViewer
+    Friend WithEvents btn_cancel_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_ok_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_cancel_3 As System.Windows.Forms.Button
+    Friend WithEvents btn_ok_3 As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,50 @@
+Partial Class ForSet
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmb_excelname As System.Windows.Forms.ComboBox
+    Friend WithEvents dg_excel As System.Windows.Forms.DataGrid
+    Friend WithEvents tp_eidtdatabase As System.Windows.Forms.TabPage
+    Friend WithEvents pgb_conver As System.Windows.Forms.ProgressBar
+    Friend WithEvents cmb_tabl As System.Windows.Forms.ComboBox
+    Friend WithEvents Label34 As System.Windows.Forms.Label
+    Friend WithEvents btn_select_database As System.Windows.Forms.Button
+    Friend WithEvents txt_path_database As System.Windows.Forms.TextBox
+    Friend WithEvents btn_conver As System.Windows.Forms.Button
+    Friend WithEvents tp_printset As System.Windows.Forms.TabPage
+    Friend WithEvents Label42 As System.Windows.Forms.Label
+    Friend WithEvents btn_24 As System.Windows.Forms.Button
+    Friend WithEvents btn_23 As System.Windows.Forms.Button
+    Friend WithEvents btn_22 As System.Windows.Forms.Button
+    Friend WithEvents btn_21 As System.Windows.Forms.Button
+    Friend WithEvents btn_20 As System.Windows.Forms.Button
+    Friend WithEvents btn_19 As System.Windows.Forms.Button
+    Friend WithEvents btn_18 As System.Windows.Forms.Button
+    Friend WithEvents btn_17 As System.Windows.Forms.Button
+    Friend WithEvents btn_16 As System.Windows.Forms.Button
+    Friend WithEvents btn_15 As System.Windows.Forms.Button
+    Friend WithEvents btn_14 As System.Windows.Forms.Button
+    Friend WithEvents btn_13 As System.Windows.Forms.Button
+    Friend WithEvents btn_12 As System.Windows.Forms.Button
+    Friend WithEvents btn_11 As System.Windows.Forms.Button
+    Friend WithEvents btn_10 As System.Windows.Forms.Button
+    Friend WithEvents btn_9 As System.Windows.Forms.Button
+    Friend WithEvents btn_8 As System.Windows.Forms.Button
+    Friend WithEvents btn_7 As System.Windows.Forms.Button
+    Friend WithEvents btn_6 As System.Windows.Forms.Button
+    Friend WithEvents btn_5 As System.Windows.Forms.Button
+    Friend WithEvents btn_4 As System.Windows.Forms.Button
+    Friend WithEvents btn_3 As System.Windows.Forms.Button
+    Friend WithEvents btn_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_1 As System.Windows.Forms.Button
+    Friend WithEvents btn_print As System.Windows.Forms.Button
+    Friend WithEvents rd_inch As System.Windows.Forms.RadioButton
+    Friend WithEvents rd_mm As System.Windows.Forms.RadioButton
+    Friend WithEvents btn_edit_print As System.Windows.Forms.Button
+    Friend WithEvents btn_add_print As System.Windows.Forms.Button
+    Friend WithEvents btn_clear_print As System.Windows.Forms.Button
+    Friend WithEvents PictureBox3 As System.Windows.Forms.PictureBox
+    Friend WithEvents txt_POSY As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents txt_POSX As System.Windows.Forms.TextBox
+    Friend WithEvents Label28 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,52 @@
+Partial Class ForSet
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cb_on As System.Windows.Forms.CheckBox
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents tp_email As System.Windows.Forms.TabPage
+    Friend WithEvents PictureBox29 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox28 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox27 As System.Windows.Forms.PictureBox
+    Friend WithEvents PictureBox9 As System.Windows.Forms.PictureBox
+    Friend WithEvents btn_smtp As System.Windows.Forms.Button
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents Label37 As System.Windows.Forms.Label
+    Friend WithEvents Label36 As System.Windows.Forms.Label
+    Friend WithEvents txt_port As System.Windows.Forms.TextBox
+    Friend WithEvents txt_pwd As System.Windows.Forms.TextBox
+    Friend WithEvents txt_email As System.Windows.Forms.TextBox
+    Friend WithEvents txt_server As System.Windows.Forms.TextBox
+    Friend WithEvents Label35 As System.Windows.Forms.Label
+    Friend WithEvents txt_filename As System.Windows.Forms.TextBox
+    Friend WithEvents Label39 As System.Windows.Forms.Label
+    Friend WithEvents Label50 As System.Windows.Forms.Label
+    Friend WithEvents btn_fild As System.Windows.Forms.Button
+    Friend WithEvents PictureBox31 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label43 As System.Windows.Forms.Label
+    Friend WithEvents btn_ok As System.Windows.Forms.Button
+    Friend WithEvents txt_dbpath As System.Windows.Forms.TextBox
+    Friend WithEvents btn_select_dbpath As System.Windows.Forms.Button
+    Friend WithEvents tp_ip As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btn_select As System.Windows.Forms.Button
+    Friend WithEvents btn_system_bs As System.Windows.Forms.Button
+    Friend WithEvents txt_database_path As System.Windows.Forms.TextBox
+    Friend WithEvents rb_server As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_client As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_standalone As System.Windows.Forms.RadioButton
+    Friend WithEvents PictureBox30 As System.Windows.Forms.PictureBox
+    Friend WithEvents dg_ip As System.Windows.Forms.DataGrid
+    Friend WithEvents btn_delip As System.Windows.Forms.Button
+    Friend WithEvents Label40 As System.Windows.Forms.Label
+    Friend WithEvents Label45 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox32 As System.Windows.Forms.PictureBox
+    Friend WithEvents txt_dispaly_name As System.Windows.Forms.TextBox
+    Friend WithEvents txt_re_email As System.Windows.Forms.TextBox
+    Friend WithEvents PictureBox33 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label46 As System.Windows.Forms.Label
+    Friend WithEvents Pb_help As System.Windows.Forms.PictureBox
+    Friend WithEvents gb_add_license As System.Windows.Forms.GroupBox
+    Friend WithEvents PictureBox34 As System.Windows.Forms.PictureBox
+    Friend WithEvents Label51 As System.Windows.Forms.Label
+    Friend WithEvents Label52 As System.Windows.Forms.Label
+End Class
