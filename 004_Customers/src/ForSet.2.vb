@@ -71,7 +71,7 @@ Partial Public Class ForSet
     Private mbln As Boolean = False
 
 
-    Private pdoc As New System.Drawing.Printing.PrintDocument()
+    'pdoc は ForSet.8.vb で WithEvents として宣言し、InitializeComponent で生成する
 
 
 End Class

@@ -311,4 +311,103 @@ Partial Public Class ForSet
         End If
     End Sub
 
+    ''' <summary>
+    ''' 印刷設定値を画面にセット（SetPrintItem の逆）。rd_mm が選ばれていれば mm、でなければ inch の値を表示する。
+    ''' </summary>
+    Private Sub SetPrintText(ByVal item As PrintSetInfo)
+        With item
+            Me.txt_TATE_COUNT.Text = .ProTATE_COUNT '縦行数
+            Me.txt_YOKO_COUNT.Text = .ProYOKO_COUNT '横行数
+            If Me.rd_mm.Checked = True Then
+                Me.txt_UPMARGIN.Text = .ProUPMARGIN_MM
+                Me.txt_BTMARGIN.Text = .ProBTMARGIN_MM
+                Me.txt_LFMARGIN.Text = .ProLFMARGIN_MM
+                Me.txt_RTMARGIN.Text = .ProRTMARGIN_MM
+                Me.txt_YOKOMARGIN.Text = .ProYOKOMARGIN_MM
+                Me.txt_TATEMARGIN.Text = .ProTATEMARGIN_MM
+                Me.txt_LBLHEIGHT.Text = .ProLBLHEIGHT_MM
+                Me.txt_LBLWIDTH.Text = .ProLBLWIDTH_MM
+                Me.txt_POSX.Text = .ProPOSX_MM
+                Me.txt_POSY.Text = .ProPOSY_MM
+            Else
+                Me.txt_UPMARGIN.Text = .ProUPMARGIN_INCH
+                Me.txt_BTMARGIN.Text = .ProBTMARGIN_INCH
+                Me.txt_LFMARGIN.Text = .ProLFMARGIN_INCH
+                Me.txt_RTMARGIN.Text = .ProRTMARGIN_INCH
+                Me.txt_YOKOMARGIN.Text = .ProYOKOMARGIN_INCH
+                Me.txt_TATEMARGIN.Text = .ProTATEMARGIN_INCH
+                Me.txt_LBLHEIGHT.Text = .ProLBLHEIGHT_INCH
+                Me.txt_LBLWIDTH.Text = .ProLBLWIDTH_INCH
+                Me.txt_POSX.Text = .ProPOSX_INCH
+                Me.txt_POSY.Text = .ProPOSY_INCH
+            End If
+        End With
+    End Sub
+
+    ''' <summary>
+    ''' 印刷設定の入力チェック（SetPrintItem の前に呼ぶ）。印刷名は必須、行数・列数は 1 以上の整数、他は 0 以上の数値。
+    ''' </summary>
+    Private Function CheckPrintValues() As Boolean
+        If Me.cmb_PRINT_NAME.Text.Trim = "" Then
+            MsgBox("印刷名を正しく入力してください。", MsgBoxStyle.Information, "印刷設定")
+            Me.cmb_PRINT_NAME.Focus()
+            Return False
+        End If
+        Dim counts() As TextBox = {Me.txt_TATE_COUNT, Me.txt_YOKO_COUNT}
+        Dim counts_name() As String = {"縦行数", "横列数"}
+        For i As Integer = 0 To counts.Length - 1
+            If System.Text.RegularExpressions.Regex.IsMatch(counts(i).Text.Trim, "^[0-9]*[1-9][0-9]*$") = False Then
+                MsgBox(counts_name(i) & "を正しく入力してください。", MsgBoxStyle.Information, "印刷設定")
+                counts(i).Focus()
+                Return False
+            End If
+        Next
+        Dim values() As TextBox = {Me.txt_UPMARGIN, Me.txt_BTMARGIN, Me.txt_LFMARGIN, Me.txt_RTMARGIN, Me.txt_YOKOMARGIN, _
+                                   Me.txt_TATEMARGIN, Me.txt_LBLHEIGHT, Me.txt_LBLWIDTH, Me.txt_POSX, Me.txt_POSY}
+        Dim values_name() As String = {"上マージン", "下マージン", "左マージン", "右マージン", "横の間隔", _
+                                       "縦の間隔", "ラベルの高さ", "ラベルの幅", "X軸補正", "Y軸補正"}
+        For i As Integer = 0 To values.Length - 1
+            If System.Text.RegularExpressions.Regex.IsMatch(values(i).Text.Trim, "^\d+(\.\d+)?$") = False Then
+                MsgBox(values_name(i) & "を正しく入力してください。", MsgBoxStyle.Information, "印刷設定")
+                values(i).Focus()
+                Return False
+            End If
+        Next
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' btn_1 … btn_24：各数値欄の右の ▲（奇数）▼（偶数）。行数・列数は 1 ずつ（1 以上）、
+    ''' 他は mm なら 0.1、inch なら 0.01 ずつ（0 以上）増減する。
+    ''' </summary>
+    Private Sub btn_updown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+        Handles btn_1.Click, btn_2.Click, btn_3.Click, btn_4.Click, btn_5.Click, btn_6.Click, btn_7.Click, btn_8.Click, btn_9.Click, btn_10.Click, btn_11.Click, btn_12.Click, btn_13.Click, btn_14.Click, btn_15.Click, btn_16.Click, btn_17.Click, btn_18.Click, btn_19.Click, btn_20.Click, btn_21.Click, btn_22.Click, btn_23.Click, btn_24.Click
+        Dim btns() As Button = {btn_1, btn_2, btn_3, btn_4, btn_5, btn_6, btn_7, btn_8, btn_9, btn_10, btn_11, btn_12, btn_13, btn_14, btn_15, btn_16, btn_17, btn_18, btn_19, btn_20, btn_21, btn_22, btn_23, btn_24}
+        Dim txts() As TextBox = {Me.txt_TATE_COUNT, Me.txt_YOKO_COUNT, Me.txt_UPMARGIN, Me.txt_BTMARGIN, Me.txt_LFMARGIN, Me.txt_RTMARGIN, _
+                                 Me.txt_YOKOMARGIN, Me.txt_TATEMARGIN, Me.txt_LBLHEIGHT, Me.txt_LBLWIDTH, Me.txt_POSX, Me.txt_POSY}
+        Dim i As Integer = Array.IndexOf(btns, sender)
+        Dim txt As TextBox = txts(i \ 2)
+        Dim stp As Double
+        Dim min As Double
+        If i < 4 Then
+            stp = 1
+            min = 1
+        ElseIf Me.rd_mm.Checked = True Then
+            stp = 0.1
+            min = 0
+        Else
+            stp = 0.01
+            min = 0
+        End If
+        Dim val As Double = 0
+        If IsNumeric(txt.Text.Trim) Then val = CDbl(txt.Text.Trim)
+        If i Mod 2 = 0 Then
+            val = val + stp
+        Else
+            val = val - stp
+        End If
+        If val < min Then val = min
+        txt.Text = Math.Round(val, 3)
+    End Sub
+
 End Class
