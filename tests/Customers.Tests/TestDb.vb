@@ -1,0 +1,66 @@
+' Test support: a fresh database for each test, and the program's settings pointed at it.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Public Module TestDb
+
+    ''' <summary>Makes a fresh customer2.mdb from the shipped schema in a new temporary folder,
+    ''' points the program's settings (the test assembly's .config) at that folder, puts the program in
+    ''' its unregistered state and returns the folder.</summary>
+    Public Function Fresh() As String
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "kokyaku_" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(folder)
+        Dim dbpath As String = Path.Combine(folder, "customer2.mdb")
+        Dim schema As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "customer2.sql"))
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbpath)
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(schema, con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        For Each f As String In New String() {"FileFolder", "ExcelFolder", "BackupFolder", "LicenseFolder"}
+            Directory.CreateDirectory(Path.Combine(folder, f))
+        Next
+        Dim sw As New StringWriter
+        sw.WriteLine("<?xml version=""1.0"" encoding=""utf-8"" ?>")
+        sw.WriteLine("<configuration><appSettings>")
+        sw.WriteLine("<add key=""dbpath"" value=""" & dbpath & """/>")
+        For Each f As String In New String() {"FileFolder", "ExcelFolder", "BackupFolder", "LicenseFolder"}
+            sw.WriteLine("<add key=""" & f & """ value=""" & Path.Combine(folder, f) & """/>")
+        Next
+        sw.WriteLine("<add key=""SystemBs"" value=""standalone""/>")
+        sw.WriteLine("</appSettings></configuration>")
+        File.WriteAllText(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, sw.ToString())
+        System.Configuration.ConfigurationManager.RefreshSection("appSettings")
+        Module1.Bln_Registrat = False
+        Module1.EMPLOYEE_ing = New SqlEmployee().Login(1, "admin")
+        Return folder
+    End Function
+
+    ''' <summary>Runs a SQL statement on the test database (for arranging rows and checking results).</summary>
+    Public Function Scalar(ByVal sql As String) As Object
+        Return New SqlBasic().GetFirstColFirstRowValue(sql)
+    End Function
+
+    ''' <summary>Runs act on the next modal form (a dialog or a message box) that opens after this call,
+    ''' so that a test can fill and close it while the code under test waits in ShowDialog or MsgBox.</summary>
+    Public Sub OnNextDialog(ByVal act As Action(Of Form))
+        Dim before As New List(Of Form)
+        For Each f As Form In Application.OpenForms
+            before.Add(f)
+        Next
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                   Dim f As Form = Application.OpenForms(i)
+                                   If f.Modal AndAlso f.Visible AndAlso Not before.Contains(f) Then
+                                       t.Stop()
+                                       t.Dispose()
+                                       act(f)
+                                       Return
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+End Module
