@@ -63,4 +63,12 @@ Public Module TestDb
         t.Start()
     End Sub
 
+    ''' <summary>Raises a control's event as a user's action would (e.g. Fire(tab, "Click"),
+    ''' Fire(list, "DoubleClick"), Fire(text, "KeyDown", New KeyEventArgs(Keys.Enter))), so that the
+    ''' handlers the form joins to it run.</summary>
+    Public Sub Fire(ByVal ctl As Control, ByVal eventName As String, Optional ByVal e As EventArgs = Nothing)
+        Dim m = ctl.GetType().GetMethod("On" & eventName, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        m.Invoke(ctl, New Object() {If(e, EventArgs.Empty)})
+    End Sub
+
 End Module
