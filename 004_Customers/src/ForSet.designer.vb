@@ -1845,17 +1845,17 @@ Partial Public Class ForSet
         '
         'btn_1
         '
-        Me.btn_1.Location = New System.Drawing.Point(188, 47)
+        Me.btn_1.Location = New System.Drawing.Point(188, 46)
         Me.btn_1.Name = "btn_1"
-        Me.btn_1.Size = New System.Drawing.Size(24, 22)
+        Me.btn_1.Size = New System.Drawing.Size(30, 24)
         Me.btn_1.TabIndex = 7
         Me.btn_1.Text = "▲"
         '
         'btn_2
         '
-        Me.btn_2.Location = New System.Drawing.Point(214, 47)
+        Me.btn_2.Location = New System.Drawing.Point(220, 46)
         Me.btn_2.Name = "btn_2"
-        Me.btn_2.Size = New System.Drawing.Size(24, 22)
+        Me.btn_2.Size = New System.Drawing.Size(30, 24)
         Me.btn_2.TabIndex = 8
         Me.btn_2.Text = "▼"
         '
@@ -1876,17 +1876,17 @@ Partial Public Class ForSet
         '
         'btn_3
         '
-        Me.btn_3.Location = New System.Drawing.Point(188, 77)
+        Me.btn_3.Location = New System.Drawing.Point(188, 76)
         Me.btn_3.Name = "btn_3"
-        Me.btn_3.Size = New System.Drawing.Size(24, 22)
+        Me.btn_3.Size = New System.Drawing.Size(30, 24)
         Me.btn_3.TabIndex = 11
         Me.btn_3.Text = "▲"
         '
         'btn_4
         '
-        Me.btn_4.Location = New System.Drawing.Point(214, 77)
+        Me.btn_4.Location = New System.Drawing.Point(220, 76)
         Me.btn_4.Name = "btn_4"
-        Me.btn_4.Size = New System.Drawing.Size(24, 22)
+        Me.btn_4.Size = New System.Drawing.Size(30, 24)
         Me.btn_4.TabIndex = 12
         Me.btn_4.Text = "▼"
         '
@@ -1907,17 +1907,17 @@ Partial Public Class ForSet
         '
         'btn_5
         '
-        Me.btn_5.Location = New System.Drawing.Point(188, 107)
+        Me.btn_5.Location = New System.Drawing.Point(188, 106)
         Me.btn_5.Name = "btn_5"
-        Me.btn_5.Size = New System.Drawing.Size(24, 22)
+        Me.btn_5.Size = New System.Drawing.Size(30, 24)
         Me.btn_5.TabIndex = 15
         Me.btn_5.Text = "▲"
         '
         'btn_6
         '
-        Me.btn_6.Location = New System.Drawing.Point(214, 107)
+        Me.btn_6.Location = New System.Drawing.Point(220, 106)
         Me.btn_6.Name = "btn_6"
-        Me.btn_6.Size = New System.Drawing.Size(24, 22)
+        Me.btn_6.Size = New System.Drawing.Size(30, 24)
         Me.btn_6.TabIndex = 16
         Me.btn_6.Text = "▼"
         '
@@ -1938,17 +1938,17 @@ Partial Public Class ForSet
         '
         'btn_7
         '
-        Me.btn_7.Location = New System.Drawing.Point(188, 137)
+        Me.btn_7.Location = New System.Drawing.Point(188, 136)
         Me.btn_7.Name = "btn_7"
-        Me.btn_7.Size = New System.Drawing.Size(24, 22)
+        Me.btn_7.Size = New System.Drawing.Size(30, 24)
         Me.btn_7.TabIndex = 19
         Me.btn_7.Text = "▲"
         '
         'btn_8
         '
-        Me.btn_8.Location = New System.Drawing.Point(214, 137)
+        Me.btn_8.Location = New System.Drawing.Point(220, 136)
         Me.btn_8.Name = "btn_8"
-        Me.btn_8.Size = New System.Drawing.Size(24, 22)
+        Me.btn_8.Size = New System.Drawing.Size(30, 24)
         Me.btn_8.TabIndex = 20
         Me.btn_8.Text = "▼"
         '
@@ -1969,17 +1969,17 @@ Partial Public Class ForSet
         '
         'btn_9
         '
-        Me.btn_9.Location = New System.Drawing.Point(188, 167)
+        Me.btn_9.Location = New System.Drawing.Point(188, 166)
         Me.btn_9.Name = "btn_9"
-        Me.btn_9.Size = New System.Drawing.Size(24, 22)
+        Me.btn_9.Size = New System.Drawing.Size(30, 24)
         Me.btn_9.TabIndex = 23
         Me.btn_9.Text = "▲"
         '
         'btn_10
         '
-        Me.btn_10.Location = New System.Drawing.Point(214, 167)
+        Me.btn_10.Location = New System.Drawing.Point(220, 166)
         Me.btn_10.Name = "btn_10"
-        Me.btn_10.Size = New System.Drawing.Size(24, 22)
+        Me.btn_10.Size = New System.Drawing.Size(30, 24)
         Me.btn_10.TabIndex = 24
         Me.btn_10.Text = "▼"
         '
@@ -2000,30 +2000,30 @@ Partial Public Class ForSet
         '
         'btn_11
         '
-        Me.btn_11.Location = New System.Drawing.Point(188, 197)
+        Me.btn_11.Location = New System.Drawing.Point(188, 196)
         Me.btn_11.Name = "btn_11"
-        Me.btn_11.Size = New System.Drawing.Size(24, 22)
+        Me.btn_11.Size = New System.Drawing.Size(30, 24)
         Me.btn_11.TabIndex = 27
         Me.btn_11.Text = "▲"
         '
         'btn_12
         '
-        Me.btn_12.Location = New System.Drawing.Point(214, 197)
+        Me.btn_12.Location = New System.Drawing.Point(220, 196)
         Me.btn_12.Name = "btn_12"
-        Me.btn_12.Size = New System.Drawing.Size(24, 22)
+        Me.btn_12.Size = New System.Drawing.Size(30, 24)
         Me.btn_12.TabIndex = 28
         Me.btn_12.Text = "▼"
         '
         'Label24
         '
-        Me.Label24.Location = New System.Drawing.Point(280, 50)
+        Me.Label24.Location = New System.Drawing.Point(288, 50)
         Me.Label24.Name = "Label24"
         Me.Label24.Size = New System.Drawing.Size(96, 16)
         Me.Label24.Text = "横の間隔"
         '
         'txt_YOKOMARGIN
         '
-        Me.txt_YOKOMARGIN.Location = New System.Drawing.Point(376, 48)
+        Me.txt_YOKOMARGIN.Location = New System.Drawing.Point(384, 48)
         Me.txt_YOKOMARGIN.Name = "txt_YOKOMARGIN"
         Me.txt_YOKOMARGIN.Size = New System.Drawing.Size(72, 20)
         Me.txt_YOKOMARGIN.TabIndex = 30
@@ -2031,30 +2031,30 @@ Partial Public Class ForSet
         '
         'btn_13
         '
-        Me.btn_13.Location = New System.Drawing.Point(452, 47)
+        Me.btn_13.Location = New System.Drawing.Point(460, 46)
         Me.btn_13.Name = "btn_13"
-        Me.btn_13.Size = New System.Drawing.Size(24, 22)
+        Me.btn_13.Size = New System.Drawing.Size(30, 24)
         Me.btn_13.TabIndex = 31
         Me.btn_13.Text = "▲"
         '
         'btn_14
         '
-        Me.btn_14.Location = New System.Drawing.Point(478, 47)
+        Me.btn_14.Location = New System.Drawing.Point(492, 46)
         Me.btn_14.Name = "btn_14"
-        Me.btn_14.Size = New System.Drawing.Size(24, 22)
+        Me.btn_14.Size = New System.Drawing.Size(30, 24)
         Me.btn_14.TabIndex = 32
         Me.btn_14.Text = "▼"
         '
         'Label23
         '
-        Me.Label23.Location = New System.Drawing.Point(280, 80)
+        Me.Label23.Location = New System.Drawing.Point(288, 80)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(96, 16)
         Me.Label23.Text = "縦の間隔"
         '
         'txt_TATEMARGIN
         '
-        Me.txt_TATEMARGIN.Location = New System.Drawing.Point(376, 78)
+        Me.txt_TATEMARGIN.Location = New System.Drawing.Point(384, 78)
         Me.txt_TATEMARGIN.Name = "txt_TATEMARGIN"
         Me.txt_TATEMARGIN.Size = New System.Drawing.Size(72, 20)
         Me.txt_TATEMARGIN.TabIndex = 34
@@ -2062,30 +2062,30 @@ Partial Public Class ForSet
         '
         'btn_15
         '
-        Me.btn_15.Location = New System.Drawing.Point(452, 77)
+        Me.btn_15.Location = New System.Drawing.Point(460, 76)
         Me.btn_15.Name = "btn_15"
-        Me.btn_15.Size = New System.Drawing.Size(24, 22)
+        Me.btn_15.Size = New System.Drawing.Size(30, 24)
         Me.btn_15.TabIndex = 35
         Me.btn_15.Text = "▲"
         '
         'btn_16
         '
-        Me.btn_16.Location = New System.Drawing.Point(478, 77)
+        Me.btn_16.Location = New System.Drawing.Point(492, 76)
         Me.btn_16.Name = "btn_16"
-        Me.btn_16.Size = New System.Drawing.Size(24, 22)
+        Me.btn_16.Size = New System.Drawing.Size(30, 24)
         Me.btn_16.TabIndex = 36
         Me.btn_16.Text = "▼"
         '
         'Label26
         '
-        Me.Label26.Location = New System.Drawing.Point(280, 110)
+        Me.Label26.Location = New System.Drawing.Point(288, 110)
         Me.Label26.Name = "Label26"
         Me.Label26.Size = New System.Drawing.Size(96, 16)
         Me.Label26.Text = "ラベルの高さ"
         '
         'txt_LBLHEIGHT
         '
-        Me.txt_LBLHEIGHT.Location = New System.Drawing.Point(376, 108)
+        Me.txt_LBLHEIGHT.Location = New System.Drawing.Point(384, 108)
         Me.txt_LBLHEIGHT.Name = "txt_LBLHEIGHT"
         Me.txt_LBLHEIGHT.Size = New System.Drawing.Size(72, 20)
         Me.txt_LBLHEIGHT.TabIndex = 38
@@ -2093,30 +2093,30 @@ Partial Public Class ForSet
         '
         'btn_17
         '
-        Me.btn_17.Location = New System.Drawing.Point(452, 107)
+        Me.btn_17.Location = New System.Drawing.Point(460, 106)
         Me.btn_17.Name = "btn_17"
-        Me.btn_17.Size = New System.Drawing.Size(24, 22)
+        Me.btn_17.Size = New System.Drawing.Size(30, 24)
         Me.btn_17.TabIndex = 39
         Me.btn_17.Text = "▲"
         '
         'btn_18
         '
-        Me.btn_18.Location = New System.Drawing.Point(478, 107)
+        Me.btn_18.Location = New System.Drawing.Point(492, 106)
         Me.btn_18.Name = "btn_18"
-        Me.btn_18.Size = New System.Drawing.Size(24, 22)
+        Me.btn_18.Size = New System.Drawing.Size(30, 24)
         Me.btn_18.TabIndex = 40
         Me.btn_18.Text = "▼"
         '
         'Label25
         '
-        Me.Label25.Location = New System.Drawing.Point(280, 140)
+        Me.Label25.Location = New System.Drawing.Point(288, 140)
         Me.Label25.Name = "Label25"
         Me.Label25.Size = New System.Drawing.Size(96, 16)
         Me.Label25.Text = "ラベルの幅"
         '
         'txt_LBLWIDTH
         '
-        Me.txt_LBLWIDTH.Location = New System.Drawing.Point(376, 138)
+        Me.txt_LBLWIDTH.Location = New System.Drawing.Point(384, 138)
         Me.txt_LBLWIDTH.Name = "txt_LBLWIDTH"
         Me.txt_LBLWIDTH.Size = New System.Drawing.Size(72, 20)
         Me.txt_LBLWIDTH.TabIndex = 42
@@ -2124,30 +2124,30 @@ Partial Public Class ForSet
         '
         'btn_19
         '
-        Me.btn_19.Location = New System.Drawing.Point(452, 137)
+        Me.btn_19.Location = New System.Drawing.Point(460, 136)
         Me.btn_19.Name = "btn_19"
-        Me.btn_19.Size = New System.Drawing.Size(24, 22)
+        Me.btn_19.Size = New System.Drawing.Size(30, 24)
         Me.btn_19.TabIndex = 43
         Me.btn_19.Text = "▲"
         '
         'btn_20
         '
-        Me.btn_20.Location = New System.Drawing.Point(478, 137)
+        Me.btn_20.Location = New System.Drawing.Point(492, 136)
         Me.btn_20.Name = "btn_20"
-        Me.btn_20.Size = New System.Drawing.Size(24, 22)
+        Me.btn_20.Size = New System.Drawing.Size(30, 24)
         Me.btn_20.TabIndex = 44
         Me.btn_20.Text = "▼"
         '
         'Label28
         '
-        Me.Label28.Location = New System.Drawing.Point(280, 170)
+        Me.Label28.Location = New System.Drawing.Point(288, 170)
         Me.Label28.Name = "Label28"
         Me.Label28.Size = New System.Drawing.Size(96, 16)
         Me.Label28.Text = "X軸補正"
         '
         'txt_POSX
         '
-        Me.txt_POSX.Location = New System.Drawing.Point(376, 168)
+        Me.txt_POSX.Location = New System.Drawing.Point(384, 168)
         Me.txt_POSX.Name = "txt_POSX"
         Me.txt_POSX.Size = New System.Drawing.Size(72, 20)
         Me.txt_POSX.TabIndex = 46
@@ -2155,30 +2155,30 @@ Partial Public Class ForSet
         '
         'btn_21
         '
-        Me.btn_21.Location = New System.Drawing.Point(452, 167)
+        Me.btn_21.Location = New System.Drawing.Point(460, 166)
         Me.btn_21.Name = "btn_21"
-        Me.btn_21.Size = New System.Drawing.Size(24, 22)
+        Me.btn_21.Size = New System.Drawing.Size(30, 24)
         Me.btn_21.TabIndex = 47
         Me.btn_21.Text = "▲"
         '
         'btn_22
         '
-        Me.btn_22.Location = New System.Drawing.Point(478, 167)
+        Me.btn_22.Location = New System.Drawing.Point(492, 166)
         Me.btn_22.Name = "btn_22"
-        Me.btn_22.Size = New System.Drawing.Size(24, 22)
+        Me.btn_22.Size = New System.Drawing.Size(30, 24)
         Me.btn_22.TabIndex = 48
         Me.btn_22.Text = "▼"
         '
         'Label27
         '
-        Me.Label27.Location = New System.Drawing.Point(280, 200)
+        Me.Label27.Location = New System.Drawing.Point(288, 200)
         Me.Label27.Name = "Label27"
         Me.Label27.Size = New System.Drawing.Size(96, 16)
         Me.Label27.Text = "Y軸補正"
         '
         'txt_POSY
         '
-        Me.txt_POSY.Location = New System.Drawing.Point(376, 198)
+        Me.txt_POSY.Location = New System.Drawing.Point(384, 198)
         Me.txt_POSY.Name = "txt_POSY"
         Me.txt_POSY.Size = New System.Drawing.Size(72, 20)
         Me.txt_POSY.TabIndex = 50
@@ -2186,17 +2186,17 @@ Partial Public Class ForSet
         '
         'btn_23
         '
-        Me.btn_23.Location = New System.Drawing.Point(452, 197)
+        Me.btn_23.Location = New System.Drawing.Point(460, 196)
         Me.btn_23.Name = "btn_23"
-        Me.btn_23.Size = New System.Drawing.Size(24, 22)
+        Me.btn_23.Size = New System.Drawing.Size(30, 24)
         Me.btn_23.TabIndex = 51
         Me.btn_23.Text = "▲"
         '
         'btn_24
         '
-        Me.btn_24.Location = New System.Drawing.Point(478, 197)
+        Me.btn_24.Location = New System.Drawing.Point(492, 196)
         Me.btn_24.Name = "btn_24"
-        Me.btn_24.Size = New System.Drawing.Size(24, 22)
+        Me.btn_24.Size = New System.Drawing.Size(30, 24)
         Me.btn_24.TabIndex = 52
         Me.btn_24.Text = "▼"
         '
@@ -2207,8 +2207,9 @@ Partial Public Class ForSet
         Me.TextBox11.Size = New System.Drawing.Size(488, 20)
         Me.TextBox11.TabIndex = 53
         Me.TextBox11.Text = "▲▼で数値を増減します。"
-        Me.TextBox11.ReadOnly = True
+        Me.TextBox11.BackColor = System.Drawing.Color.FromArgb(CType(250, Byte), CType(247, Byte), CType(238, Byte))
         Me.TextBox11.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.TextBox11.ReadOnly = True
         '
         'btn_clear_print
         '
@@ -2695,7 +2696,7 @@ Partial Public Class ForSet
         '
         'ForSet
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.ClientSize = New System.Drawing.Size(760, 568)
         Me.Controls.Add(Me.rb_1)
         Me.Controls.Add(Me.rb_2)
