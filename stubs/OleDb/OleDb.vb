@@ -35,6 +35,8 @@ Namespace Global.System.Data.OleDb
         Implements IDisposable
 
         Friend Inner As SqliteConnection
+        ' The transaction open on this connection, if any.
+        Friend OpenTransaction As OleDbTransaction
         ' The workbook path while a connection with Excel extended properties is open.
         Friend ExcelFile As String
 
@@ -79,21 +81,27 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         ''' <summary>
-        ''' Before closing, what this connection wrote is copied from the WAL into the file itself,
-        ''' so that a copy of customer2.mdb (the backup) holds it.
+        ''' Before closing, what was written is copied from the WAL into the file itself, so that a
+        ''' copy of customer2.mdb (the backup) holds it: not while a transaction is open on this
+        ''' connection (closing rolls it back), and only as far as other connections' open
+        ''' transactions allow.
         ''' </summary>
         Public Sub Close()
             ExcelFile = Nothing
             If Inner Is Nothing OrElse Inner.State <> ConnectionState.Open Then Return
-            Using c As SqliteCommand = Inner.CreateCommand()
-                c.CommandText = "PRAGMA wal_checkpoint(PASSIVE)"
-                c.ExecuteNonQuery()
-            End Using
+            If OpenTransaction Is Nothing Then
+                Using c As SqliteCommand = Inner.CreateCommand()
+                    c.CommandText = "PRAGMA wal_checkpoint(PASSIVE)"
+                    c.ExecuteNonQuery()
+                End Using
+            End If
+            OpenTransaction = Nothing
             Inner.Close()
         End Sub
 
         Public Function BeginTransaction() As OleDbTransaction
-            Return New OleDbTransaction(Me)
+            OpenTransaction = New OleDbTransaction(Me)
+            Return OpenTransaction
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -120,14 +128,21 @@ Namespace Global.System.Data.OleDb
 
         Public Sub Commit()
             Inner.Commit()
+            Ended()
         End Sub
 
         Public Sub Rollback()
             Inner.Rollback()
+            Ended()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             Inner.Dispose()
+            Ended()
+        End Sub
+
+        Private Sub Ended()
+            If cn.OpenTransaction Is Me Then cn.OpenTransaction = Nothing
         End Sub
     End Class
 
@@ -254,10 +269,14 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Public Function ExecuteReader(ByVal behavior As CommandBehavior) As OleDbDataReader
+            Dim closeWith As OleDbConnection = Nothing
+            If (behavior And CommandBehavior.CloseConnection) <> 0 Then closeWith = Connection
             If Connection.ExcelFile IsNot Nothing Then
-                Return New OleDbDataReader(JetSql.ReadExcel(Connection.ExcelFile, CommandText).CreateDataReader())
+                Return New OleDbDataReader(JetSql.ReadExcel(Connection.ExcelFile, CommandText).CreateDataReader(), closeWith)
             End If
-            Return New OleDbDataReader(ToSqlite().ExecuteReader(behavior))
+            Using c As SqliteCommand = ToSqlite()
+                Return New OleDbDataReader(c.ExecuteReader(), closeWith)
+            End Using
         End Function
 
         ''' <summary>
@@ -332,86 +351,104 @@ Namespace Global.System.Data.OleDb
     ''' <summary>
     ''' Reads SQLite rows (or workbook rows). Values come typed by the declared column types
     ''' (DATETIME, BIT, DECIMAL, INTEGER, DOUBLE); the Get* methods convert from what is stored.
+    ''' All rows are read when the reader is made, so no SQLite statement stays open on the file:
+    ''' a reader that the caller never closes holds no lock and keeps no old snapshot of the file.
     ''' </summary>
     Public Class OleDbDataReader
         Implements IDisposable
 
-        Private ReadOnly r As DbDataReader
+        Private ReadOnly names As String()
+        Private ReadOnly rows As New List(Of Object())
+        Private pos As Integer = -1
+        ' The connection to close with the reader (CommandBehavior.CloseConnection).
+        Private closeWith As OleDbConnection
 
-        Friend Sub New(ByVal reader As DbDataReader)
-            r = reader
+        Friend Sub New(ByVal reader As IDataReader, ByVal closeWith As OleDbConnection)
+            ReDim names(reader.FieldCount - 1)
+            For i As Integer = 0 To names.Length - 1
+                names(i) = reader.GetName(i)
+            Next
+            While reader.Read()
+                Dim values(names.Length - 1) As Object
+                reader.GetValues(values)
+                rows.Add(values)
+            End While
+            reader.Close()
+            Me.closeWith = closeWith
         End Sub
 
         Public Function Read() As Boolean
-            Return r.Read()
+            pos += 1
+            Return pos < rows.Count
         End Function
 
         Public ReadOnly Property HasRows As Boolean
             Get
-                Return r.HasRows
+                Return rows.Count > 0
             End Get
         End Property
 
         Public ReadOnly Property FieldCount As Integer
             Get
-                Return r.FieldCount
+                Return names.Length
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ByVal ordinal As Integer) As Object
             Get
-                Return r.GetValue(ordinal)
+                Return rows(pos)(ordinal)
             End Get
         End Property
 
         Default Public ReadOnly Property Item(ByVal name As String) As Object
             Get
-                Return r(name)
+                Return rows(pos)(Array.FindIndex(names, Function(n) String.Compare(n, name, True) = 0))
             End Get
         End Property
 
         Public Function GetValue(ByVal ordinal As Integer) As Object
-            Return r.GetValue(ordinal)
+            Return rows(pos)(ordinal)
         End Function
 
         Public Function IsDBNull(ByVal ordinal As Integer) As Boolean
-            Return r.IsDBNull(ordinal)
+            Return TypeOf rows(pos)(ordinal) Is DBNull
         End Function
 
         Public Function GetString(ByVal ordinal As Integer) As String
-            Return Convert.ToString(r.GetValue(ordinal))
+            Return Convert.ToString(rows(pos)(ordinal))
         End Function
 
         Public Function GetDateTime(ByVal ordinal As Integer) As DateTime
-            Dim v As Object = r.GetValue(ordinal)
+            Dim v As Object = rows(pos)(ordinal)
             If TypeOf v Is String Then Return DateTime.Parse(CStr(v), CultureInfo.InvariantCulture)
             Return Convert.ToDateTime(v)
         End Function
 
         Public Function GetDecimal(ByVal ordinal As Integer) As Decimal
-            Return Convert.ToDecimal(r.GetValue(ordinal), CultureInfo.InvariantCulture)
+            Return Convert.ToDecimal(rows(pos)(ordinal), CultureInfo.InvariantCulture)
         End Function
 
         Public Function GetDouble(ByVal ordinal As Integer) As Double
-            Return Convert.ToDouble(r.GetValue(ordinal), CultureInfo.InvariantCulture)
+            Return Convert.ToDouble(rows(pos)(ordinal), CultureInfo.InvariantCulture)
         End Function
 
         Public Function GetInt32(ByVal ordinal As Integer) As Integer
-            Return Convert.ToInt32(r.GetValue(ordinal), CultureInfo.InvariantCulture)
+            Return Convert.ToInt32(rows(pos)(ordinal), CultureInfo.InvariantCulture)
         End Function
 
         Public Function GetBoolean(ByVal ordinal As Integer) As Boolean
-            Dim v As Object = r.GetValue(ordinal)
+            Dim v As Object = rows(pos)(ordinal)
             If TypeOf v Is String Then v = Convert.ToDouble(v, CultureInfo.InvariantCulture)
             Return Convert.ToBoolean(v)
         End Function
 
         Public Sub Close()
-            r.Close()
+            If closeWith IsNot Nothing Then closeWith.Close()
+            closeWith = Nothing
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
-            r.Dispose()
+            Close()
         End Sub
     End Class
 
