@@ -91,29 +91,34 @@ Partial Public Class ForEditCustomer
 #Region "定数・enum定義"
     ''' <summary>フォーム項目抽出モード定数</summary>
     Enum EnumFormMode
-        ''' <summary>編集画面モード</summary>
-        Normal
-        ''' <summary>選択画面モード</summary>
-        Select_
+        ''' <summary>新規登録モード</summary>
+        Insert
+        ''' <summary>修正モード</summary>
+        Update
+        ''' <summary>参照モード</summary>
+        look
     End Enum
 
     ''' <summary>フォーム終了時ステータス定数</summary>
     Enum EnumFormEnd
         ''' <summary>キャンセル終了</summary>
         Cancel
-        ''' <summary>通常終了</summary>
-        Normal
+        ''' <summary>登録終了</summary>
+        Register
+        ''' <summary>非表示設定終了</summary>
+        v_false
+        ''' <summary>削除終了</summary>
+        Delete
     End Enum
 #End Region
 
 #Region "テーブル定数定義"
     ''' <summary>
-    ''' With no initializer this starts as Normal, the first member of EnumFormMode, so the form is
-    ''' in edit mode unless another mode is assigned.
+    ''' With no initializer this starts as Insert, the first member of EnumFormMode.
     ''' </summary>
     Dim menmFormMode As EnumFormMode
     ''' <summary>
-    ''' Starts as Cancel, so any close that never assigns Normal is reported as a cancelled end.
+    ''' Starts as Cancel, so any close that never assigns another end is reported as a cancelled end.
     ''' </summary>
     Dim menmFormEnd As EnumFormEnd = EnumFormEnd.Cancel
 
