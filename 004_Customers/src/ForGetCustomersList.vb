@@ -175,15 +175,6 @@ Partial Public Class ForGetCustomersList
         dg_customer.TableStyles.Add(ts)
     End Sub
 
-    Private Sub ForGetCustomersList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Showing the form binds the combo boxes again, which selects their first rows.
-        Dim ctl As Control
-        For Each ctl In gb_where.Controls
-            If TypeOf ctl Is ComboBox And mfilter Is Nothing Then
-                CType(ctl, ComboBox).SelectedIndex = -1
-            End If
-        Next
-    End Sub
 #End Region
 
 #Region " 抽出 "
