@@ -110,6 +110,21 @@ Partial Public Class ForEditCustomer
                 'デフォルト値を設定
                 Me.ckb_canemail.Checked = True
             End If
+            If Me.menmFormMode <> EnumFormMode.Insert Then
+                If SetCustomerControls(mcustomer, customerinfo) = False Then Exit Try
+            Else
+                ClearControls()
+            End If
+            AddHandler cmb_KUBUN1.SelectedIndexChanged, AddressOf cmb_KUBUN1_SelectedIndexChanged
+            AddHandler cmb_KUBUN2.SelectedIndexChanged, AddressOf cmb_KUBUN2_SelectedIndexChanged
+            AddHandler cmb_KUBUN3.SelectedIndexChanged, AddressOf cmb_KUBUN3_SelectedIndexChanged
+            AddHandler cmb_BUNRUI1.SelectedIndexChanged, AddressOf cmb_BUNRUI1_SelectedIndexChanged
+            AddHandler cmb_BUNRUI2.SelectedIndexChanged, AddressOf cmb_BUNRUI2_SelectedIndexChanged
+            AddHandler cmb_BUNRUI3.SelectedIndexChanged, AddressOf cmb_BUNRUI3_SelectedIndexChanged
+            AddHandler cmb_C_STATUS.SelectedIndexChanged, AddressOf cmb_C_STATUS_SelectedIndexChanged
+            AddHandler cmb_ACTION.SelectedIndexChanged, AddressOf cmb_ACTION_SelectedIndexChanged
+            AddHandler cmb_DELETE.SelectedIndexChanged, AddressOf cmb_DELETE_SelectedIndexChanged
+            AddHandler cmb_employee_basic.SelectedIndexChanged, AddressOf cmb_employee_basic_SelectedIndexChanged
             '画面の初期表示色を設定する(他の画面と統一)
             Dim objColor As Color
             ' One fixed background color is applied to the form, the tab control and both tab
@@ -546,5 +561,115 @@ Partial Public Class ForEditCustomer
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
         Me.Hide()
     End Sub
+
+#Region " 選択値の保持 "
+    ' Each list keeps its chosen code in its M_* field for SetCustomerItem; -1 when nothing is chosen.
+    Private Function GetComboValue(ByVal cmb As ComboBox) As Decimal
+        If cmb.SelectedIndex = -1 Then Return -1
+        Return CDec(cmb.SelectedValue)
+    End Function
+
+    Private Sub cmb_KUBUN1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_KUBUN1 = GetComboValue(Me.cmb_KUBUN1)
+    End Sub
+
+    Private Sub cmb_KUBUN2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_KUBUN2 = GetComboValue(Me.cmb_KUBUN2)
+    End Sub
+
+    Private Sub cmb_KUBUN3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_KUBUN3 = GetComboValue(Me.cmb_KUBUN3)
+    End Sub
+
+    Private Sub cmb_BUNRUI1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_BUNRUI1 = GetComboValue(Me.cmb_BUNRUI1)
+    End Sub
+
+    Private Sub cmb_BUNRUI2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_BUNRUI2 = GetComboValue(Me.cmb_BUNRUI2)
+    End Sub
+
+    Private Sub cmb_BUNRUI3_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_BUNRUI3 = GetComboValue(Me.cmb_BUNRUI3)
+    End Sub
+
+    Private Sub cmb_C_STATUS_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_C_STATUS = GetComboValue(Me.cmb_C_STATUS)
+    End Sub
+
+    Private Sub cmb_ACTION_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_ACTION = GetComboValue(Me.cmb_ACTION)
+    End Sub
+
+    Private Sub cmb_DELETE_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_DELETE = GetComboValue(Me.cmb_DELETE)
+    End Sub
+
+    Private Sub cmb_employee_basic_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        Me.M_employee_basic = GetComboValue(Me.cmb_employee_basic)
+    End Sub
+#End Region
+
+#Region " 画面操作 "
+    Private Sub ForEditCustomer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.ActiveControl = Me.txt_NAME
+    End Sub
+
+    Private Sub Pb_help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pb_help.Click
+        If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") = True Then
+            WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 1)
+        End If
+    End Sub
+
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
+        ' The first input of the page that opens takes the focus.
+        If Me.TabControl1.SelectedIndex = 0 Then
+            Me.txt_POSTAL_CODE.Focus()
+        Else
+            Me.cmb_KUBUN1.Focus()
+        End If
+    End Sub
+
+    Private Sub btn_select_postcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_select_postcode.Click
+        ' Searches the postal code from the address typed so far.
+        Dim _form As New ForSelectPostCode
+        With _form
+            .Address = Me.txt_ADDR.Text.Trim
+            .ShowDialog()
+            If .FormState = ForSelectPostCode.EnumFormEnd.Selected Then
+                Me.txt_POSTAL_CODE.Text = .GetPostCode
+                Me.txt_ADDR.Text = .Address
+                Me.txt_ADDR_KANA.Text = .AddressKana
+            End If
+            .Dispose()
+        End With
+    End Sub
+
+    Private Sub cb_C_DELDATE_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cb_C_DELDATE.CheckedChanged
+        ' The deletion date is entered only while the box is checked.
+        Me.dtp_DELDATE.Enabled = Me.cb_C_DELDATE.Checked
+    End Sub
+
+    Private Sub Input_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        txt_NAME.GotFocus, txt_NAME_KANA.GotFocus, txt_TANTOU.GotFocus, txt_PHONE.GotFocus, txt_FAX.GotFocus, _
+        cmb_ACTION.GotFocus, cmb_BUNRUI3.GotFocus, cmb_C_STATUS.GotFocus, cmb_DELETE.GotFocus, cmb_c_show.GotFocus
+        Call SetControlBackColor(sender)
+    End Sub
+
+    Private Sub Input_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles _
+        txt_NAME.LostFocus, txt_NAME_KANA.LostFocus, txt_TANTOU.LostFocus, txt_PHONE.LostFocus, txt_FAX.LostFocus, _
+        cmb_ACTION.LostFocus, cmb_BUNRUI3.LostFocus, cmb_C_STATUS.LostFocus, cmb_DELETE.LostFocus, cmb_c_show.LostFocus
+        Call CleanControlBackColor(sender)
+    End Sub
+
+    Private Sub Input_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles _
+        txt_NAME.KeyDown, txt_NAME_KANA.KeyDown, txt_TANTOU.KeyDown, txt_PHONE.KeyDown, txt_FAX.KeyDown, _
+        cmb_ACTION.KeyDown, cmb_BUNRUI3.KeyDown, cmb_C_STATUS.KeyDown, cmb_DELETE.KeyDown, cmb_c_show.KeyDown, _
+        dtp_REGDATE.KeyDown, ckb_canemail.KeyDown, TabControl1.KeyDown, btn_select_postcode.KeyDown, _
+        btn_Edit.KeyDown, btn_v_false.KeyDown, btn_del.KeyDown, btn_cancel.KeyDown
+        ' Enter moves to the next control, like Tab.
+        If e.KeyCode = Keys.Enter Then SelectNextControl(Me.ActiveControl, True, True, True, True)
+    End Sub
+#End Region
 
 End Class

@@ -492,7 +492,7 @@ Partial Public Class ForMain
         Next
     End Function
 
-    Private Sub btn_go_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_go_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_go.Click
         ' Blank or whitespace-only input does nothing, so an empty pattern never lists every
         ' customer.
         If txt_go.Text.Trim() = "" Then
@@ -617,7 +617,7 @@ Partial Public Class ForMain
     ''' Opens the selected customer in look mode. It needs both a selection and a filled ID label,
     ''' which only SetCustomerControls sets.
     ''' </summary>
-    Private Sub lb_customers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lb_customers_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lb_customers.DoubleClick
         If lb_customers.SelectedIndex = -1 Then
             Exit Sub
         End If

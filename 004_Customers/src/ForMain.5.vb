@@ -131,7 +131,7 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub btn_edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_edit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_edit.Click
         EditCustmoer()
     End Sub
 

@@ -499,7 +499,7 @@ Partial Public Class ForMain
 #End Region
 
 #Region "イベント処理"
-    Private Sub btn_addcustomer_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_addcustomer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_addcustomer.Click
 
         AddCustmoer()
     End Sub

@@ -74,7 +74,7 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub txt_go_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_go_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_go.KeyDown
         If e.KeyCode = Keys.Enter Then
             ' Enter acts like Tab. It moves forward through tab stops, including nested controls,
             ' and wraps to the first control after the last.
@@ -83,14 +83,14 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub btn_go_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_go_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_go.KeyDown
         If e.KeyCode = Keys.Enter Then
             SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
 
     End Sub
 
-    Private Sub lb_customers_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub lb_customers_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lb_customers.KeyDown
         If e.KeyCode = Keys.Enter Then
             SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
@@ -118,14 +118,14 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub btn_addcustomer_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_addcustomer_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_addcustomer.KeyDown
         If e.KeyCode = Keys.Enter Then
             SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
 
     End Sub
 
-    Private Sub btn_edit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_edit_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_edit.KeyDown
         If e.KeyCode = Keys.Enter Then
             SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
@@ -160,13 +160,13 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub txt_go_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_go_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_go.GotFocus
         ' The highlight is set on focus and removed in LostFocus, so the two handlers must stay
         ' paired.
         SetControlBackColor(Me.txt_go)
     End Sub
 
-    Private Sub txt_go_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_go_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_go.LostFocus
         CleanControlBackColor(Me.txt_go)
     End Sub
 
@@ -177,7 +177,7 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub pb_china_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pb_china_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pb_china.Click
         Try
             ' Any failure to launch the browser is shown as a warning and is not passed up to the
             ' caller.
@@ -215,7 +215,7 @@ Partial Public Class ForMain
 
     End Function
 
-    Private Sub txt_go_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_go_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_go.MouseHover
         If helptextfalg = True Then
             Dim myPoint As Point
             myPoint = Me.txt_go.Location
@@ -230,7 +230,7 @@ Partial Public Class ForMain
         End If
     End Sub
 
-    Private Sub txt_go_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txt_go_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_go.MouseLeave
 
         Me.lab_mg.Visible = False
 
@@ -406,7 +406,7 @@ Partial Public Class ForMain
     ''' This tick hides every hint label, whichever one started the timer, and then stops the timer.
     ''' One tick therefore clears all hints at once.
     ''' </summary>
-    Private Sub myTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub myTimer_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles myTimer.Tick
         If Me.lab_meg_business.Visible = True Then
             Me.lab_meg_business.Visible = False
         End If
