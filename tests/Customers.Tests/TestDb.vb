@@ -10,7 +10,7 @@ Public Module TestDb
         Dim folder As String = Path.Combine(Path.GetTempPath(), "kokyaku_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Dim dbpath As String = Path.Combine(folder, "customer2.mdb")
-        Dim schema As String = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "customer2.sql"))
+        Dim schema As String = File.ReadAllText(Path.Combine(Path.GetDirectoryName(GetType(TestDb).Assembly.Location), "customer2.sql"))
         Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & dbpath)
             con.Open()
             Using cmd As New Mono.Data.Sqlite.SqliteCommand(schema, con)
@@ -31,6 +31,9 @@ Public Module TestDb
         sw.WriteLine("</appSettings></configuration>")
         File.WriteAllText(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, sw.ToString())
         System.Configuration.ConfigurationManager.RefreshSection("appSettings")
+        ' Mono keeps the file it read first: drop its cached configuration so the new file is read.
+        Dim cs As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        cs.GetType().GetField("cfg", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(cs, Nothing)
         Module1.Bln_Registrat = False
         Module1.EMPLOYEE_ing = New SqlEmployee().Login(1, "admin")
         Return folder
