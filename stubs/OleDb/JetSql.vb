@@ -15,7 +15,10 @@ Namespace Global.System.Data.OleDb
         ''' </summary>
         Friend Const Canonical As String = "yyyy-MM-dd HH:mm:ss"
 
-        ' Jet to SQLite, applied in this order once the literals are set aside (pattern, replacement).
+        ' Jet to SQLite, applied in this order once the literals are set aside (pattern, replacement):
+        ' a [select ...]. derived table, year(), month(), cdate(), & joining text, + joining the text
+        ' of the M_PREF address columns (the only place the code joins text with +), true/false, and
+        ' a closing ;.
         Private Shared ReadOnly Rules As String(,) = { _
             {"\[\s*(select\b[^\[\]]*)\]\s*\.", "($1)"}, _
             {"\byear\s*\(\s*([\w.]+)\s*\)", "CAST(strftime('%Y',$1) AS INTEGER)"}, _
