@@ -1,0 +1,3 @@
+' Declared only as the type of Module1's unused field mcrpto.
+Public Class Crypto
+End Class
