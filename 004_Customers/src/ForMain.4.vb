@@ -453,7 +453,7 @@ Partial Public Class ForMain
         dg_business.TableStyles.Add(gridTableStyle)
 
     End Sub
-    Private Sub dg_mitsumori_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub dg_mitsumori_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles dg_mitsumori.Paint
         Dim dv As DataView = dg_mitsumori.DataSource
         If dv Is Nothing Then
             Exit Sub
@@ -520,7 +520,7 @@ Partial Public Class ForMain
 
     End Sub
 
-    Private Sub dg_skyu_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub dg_skyu_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles dg_skyu.Paint
         Dim dv As DataView = dg_skyu.DataSource
 
         If dv Is Nothing Then

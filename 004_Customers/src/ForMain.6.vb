@@ -161,7 +161,7 @@ Partial Public Class ForMain
         End Try
     End Function
 
-    Private Sub dg_mitsumori_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_mitsumori_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_mitsumori.DoubleClick
         EditMit_H()
     End Sub
 #End Region
@@ -295,7 +295,7 @@ Partial Public Class ForMain
         End Try
     End Function
 
-    Private Sub dg_skyu_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_skyu_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_skyu.DoubleClick
         EditSkyu_H()
     End Sub
 
@@ -519,11 +519,11 @@ Partial Public Class ForMain
         Addbusiness()
     End Sub
 
-    Private Sub btn_addmitsumori_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_addmitsumori_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_addmitsumori.Click
         AddMit_H()
     End Sub
 
-    Private Sub btn_addskyu_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btn_addskyu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_addskyu.Click
         AddSkyu_H()
     End Sub
 

@@ -337,7 +337,7 @@ Partial Public Class ForMain
         Me.lab_meg_business.Visible = False
     End Sub
 
-    Private Sub dg_mitsumori_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_mitsumori_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_mitsumori.MouseHover
         If helptextfalg = True Then
             Me.lab_meg_mits.Size = New System.Drawing.Size(180, 30)
             Dim myPoint As Point
@@ -354,11 +354,11 @@ Partial Public Class ForMain
         End If
     End Sub
 
-    Private Sub dg_mitsumori_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_mitsumori_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_mitsumori.MouseLeave
         Me.lab_meg_mits.Visible = False
     End Sub
 
-    Private Sub dg_skyu_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_skyu_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_skyu.MouseHover
         If helptextfalg = True Then
             Me.lab_meg_skyu.Size = New System.Drawing.Size(180, 30)
             Dim myPoint As Point
@@ -375,7 +375,7 @@ Partial Public Class ForMain
         End If
     End Sub
 
-    Private Sub dg_skyu_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dg_skyu_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles dg_skyu.MouseLeave
         Me.lab_meg_skyu.Visible = False
     End Sub
 
