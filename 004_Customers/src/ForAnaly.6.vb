@@ -266,7 +266,7 @@ Partial Public Class ForAnaly
     ''' <summary>
     ''' 内容分析検索ボタンのキーダウンイベント処理を行う
     ''' </summary>
-    Private Sub btn_ok_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_ok_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_ok.KeyDown
         If e.KeyCode = Keys.Enter Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
@@ -276,7 +276,7 @@ Partial Public Class ForAnaly
     ''' <summary>
     ''' 内容分析保存ボタンのキーダウンイベント処理を行う
     ''' </summary>
-    Private Sub btn_save_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_save_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_save.KeyDown
         If e.KeyCode = Keys.Enter Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
@@ -286,7 +286,7 @@ Partial Public Class ForAnaly
     ''' <summary>
     ''' 内容分析キャンセルボタンのキーダウンイベント処理を行う
     ''' </summary>
-    Private Sub btn_cancel_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub btn_cancel_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_cancel.KeyDown
         If e.KeyCode = Keys.Enter Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
