@@ -5,6 +5,7 @@ Public Class Issue9Tests
     Private Function OpenSet() As ForSet
         Dim f As New ForSet
         Assert.True(f.SetForm())
+        f.Show()
         Return f
     End Function
 
@@ -86,6 +87,8 @@ Public Class Issue9Tests
     Public Sub AddedTaxRateIsChosenByDate()
         TestDb.Fresh()
         Dim f As ForSet = OpenSet()
+        ' the tax tab on screen (a date picker gives its text only once it is shown)
+        f.TabControl1.SelectedTab = f.tp_tax
         TestDb.Fire(f.btn_cleartax, "Click")
         f.txt_TAX_NAME.Text = "新税率"
         f.txt_TAX.Text = "12"
