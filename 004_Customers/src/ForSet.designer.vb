@@ -1089,6 +1089,7 @@ Partial Public Class ForSet
         Me.pbr_product.Name = "pbr_product"
         Me.pbr_product.Size = New System.Drawing.Size(392, 16)
         Me.pbr_product.TabIndex = 10
+        Me.pbr_product.Visible = False
         '
         'dg_product_input
         '
