@@ -319,26 +319,41 @@ Namespace Global.System.Data.OleDb
         Public Property SelectCommand As OleDbCommand
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Return Run(Function(a) a.Fill(dataSet))
+            Return Fill(dataSet, "Table")
         End Function
 
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Return Run(Function(a) a.Fill(dataSet, srcTable))
+            If Not dataSet.Tables.Contains(srcTable) Then dataSet.Tables.Add(srcTable)
+            Return Fill(dataSet.Tables(srcTable))
         End Function
 
+        ' A closed connection is opened for the fill and closed again, as the provider does. Rows
+        ' are loaded by column name into the table (merged by its primary key where it has one), and
+        ' whole numbers come as Decimal, as Jet's numbers do for the code's Decimal keys and values.
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Return Run(Function(a) a.Fill(dataTable))
-        End Function
-
-        ' A closed connection is opened for the fill and closed again, as the provider does.
-        Private Function Run(ByVal doFill As Func(Of SqliteDataAdapter, Integer)) As Integer
             Dim cn As OleDbConnection = SelectCommand.Connection
             Dim opened As Boolean = cn.State <> ConnectionState.Open
             If opened Then cn.Open()
             Try
+                Dim tmp As New DataTable
                 Using a As New SqliteDataAdapter(SelectCommand.ToSqlite())
-                    Return doFill(a)
+                    a.Fill(tmp)
                 End Using
+                For Each c As DataColumn In tmp.Columns
+                    If Not dataTable.Columns.Contains(c.ColumnName) Then
+                        dataTable.Columns.Add(c.ColumnName, If(c.DataType Is GetType(Long), GetType(Decimal), c.DataType))
+                    End If
+                Next
+                dataTable.BeginLoadData()
+                For Each r As DataRow In tmp.Rows
+                    Dim values(dataTable.Columns.Count - 1) As Object
+                    For Each c As DataColumn In tmp.Columns
+                        values(dataTable.Columns(c.ColumnName).Ordinal) = r(c)
+                    Next
+                    dataTable.LoadDataRow(values, True)
+                Next
+                dataTable.EndLoadData()
+                Return tmp.Rows.Count
             Finally
                 If opened Then cn.Close()
             End Try
