@@ -442,9 +442,9 @@ Partial Public Class ForMain
                 ' Binding a new DataSource raises SelectedIndexChanged; the handler is detached
                 ' around the binding so details are loaded once, explicitly, for the first row
                 ' below.
-                lb_customers.DataSource = ds.Tables(0)
                 lb_customers.DisplayMember = "C_NAME"
                 lb_customers.ValueMember = "C_ID"
+                lb_customers.DataSource = ds.Tables(0)
 
                 'フィールドをクリアー
                 ClearControls()
@@ -555,9 +555,9 @@ Partial Public Class ForMain
                 RemoveHandler lb_customers.SelectedIndexChanged, AddressOf lb_customers_SelectedIndexChanged
                 ' Detached for the same reason as in GetCustomersLike; the caller loads the first
                 ' row's details itself.
-                lb_customers.DataSource = dst.Tables(0)
                 lb_customers.DisplayMember = "C_NAME"
                 lb_customers.ValueMember = "C_ID"
+                lb_customers.DataSource = dst.Tables(0)
                 AddHandler lb_customers.SelectedIndexChanged, AddressOf lb_customers_SelectedIndexChanged
             End If
 
