@@ -171,7 +171,7 @@ Partial Public Class ForSet
                 ' This branch repeats the queries and insert calls of the four single-category
                 ' branches, customers first and properties last. A change to one of those branches
                 ' has to be made here too.
-                If cmb_tabl.Text = "全表" Then
+                If cmb_tabl.Text = "全データ" Then
 
                     If Bln_Registrat = False Then
                         SQL = " top 10 "
