@@ -46,6 +46,9 @@ Imports System.Configuration.Install
 
     Public Overrides Sub Install(ByVal stateSaver As System.Collections.IDictionary)
         MyBase.Install(stateSaver)
+        ' Mono's installutil gives the installer no Context: the parameters are then read from its
+        ' command line (targetdir=/opt/app/ or /targetdir=/opt/app/ after the assembly).
+        If Context Is Nothing Then Context = New InstallContext(Nothing, Array.ConvertAll(Environment.GetCommandLineArgs(), Function(a) a.TrimStart("/"c, "-"c)))
         ' targetdir is concatenated with no separator, so it must end in a backslash, e.g.
         ' "C:\App\" gives "C:\App\customer2.mdb".
         Dim dbpath As String = Context.Parameters.Item("targetdir") & "customer2.mdb"
@@ -110,13 +113,17 @@ Imports System.Configuration.Install
         End If
 
         Dim prc As New Process
+        Dim frm As New forread
 
         Try
+            ' forread asks first; the readme opens only when the user chooses to read it.
+            frm.ShowDialog()
             ' Opens the readme with its associated program through the shell.
-            Process.Start(Context.Parameters.Item("targetdir") & "readme.txt")
+            If frm.FormState = forread.EnumFormEnd.read Then Process.Start(Context.Parameters.Item("targetdir") & "readme.txt")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
         Finally
+            frm.Dispose()
             If prc IsNot Nothing Then prc.Dispose()
             prc = Nothing
         End Try

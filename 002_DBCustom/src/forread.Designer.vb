@@ -46,7 +46,7 @@ Partial Public Class forread
         Me.rd_1.Name = "rd_1"
         Me.rd_1.Size = New System.Drawing.Size(368, 24)
         Me.rd_1.TabIndex = 0
-        Me.rd_1.Text = "ﾕhﾃ" & ChrW(&HE578) & "・readme.txt)､" & ChrW(&HE20C) & "i､・"
+        Me.rd_1.Text = "説明書(readme.txt)を読む"
         '
         'rd_2
         '
@@ -56,7 +56,7 @@ Partial Public Class forread
         Me.rd_2.Name = "rd_2"
         Me.rd_2.Size = New System.Drawing.Size(256, 24)
         Me.rd_2.TabIndex = 1
-        Me.rd_2.Text = "､ｳ､ﾎ､ﾞ､ﾞ･､･" & ChrW(&HE298) & "ｹ･ﾈｩ`･・" & ChrW(&HE1F4) & "Kﾁﾋ､ｹ､・"
+        Me.rd_2.Text = "このままインストールを終了する"
         '
         'Label1
         '
@@ -66,8 +66,7 @@ Partial Public Class forread
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(232, 48)
         Me.Label1.TabIndex = 2
-        Me.Label1.Text = "｡ｺ遧ｿﾍﾍ" & ChrW(&HE1F7) & "ｴ｣｡｡ｻ･､･" & ChrW(&HE298) & "ｹ･ﾈｩ`･・・ﾋ､ｷ､ﾞ､ｷ､ｿ｡｣｡ｸｴﾎ､ﾘ｡ｹ･ﾜ･ｿ･" & ChrW(&HE297) & ChrW(&HE208) & "ｺ､ｷ､ﾆｽKﾁﾋ､ｷ" & _
-        "､ﾆ､ｯ､ﾀ､ｵ､､｡｣"
+        Me.Label1.Text = "インストールが完了しました。「OK」ボタンを押して終了してください。"
         '
         'PictureBox1
         '
@@ -86,7 +85,7 @@ Partial Public Class forread
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(296, 16)
         Me.Label2.TabIndex = 7
-        Me.Label2.Text = "｡ｺ遧ｿﾍﾍ" & ChrW(&HE1F7) & "ｴ｣｡｡ｻ･､･" & ChrW(&HE298) & "ｹ･ﾈｩ`･・・ﾋ"
+        Me.Label2.Text = "インストールの完了"
         '
         'GroupBox1
         '
@@ -128,7 +127,7 @@ Partial Public Class forread
         Me.MaximizeBox = False
         Me.Name = "forread"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
-        Me.Text = "遧ｿﾍﾍ" & ChrW(&HE1F7) & "ｴ"
+        Me.Text = "インストール"
         Me.ResumeLayout(False)
 
     End Sub

@@ -11,9 +11,18 @@ Partial Public Class forread
     Public Sub New()
         MyBase.New()
 
+        ' The images are read through System.Resources.Extensions, which the build names as version
+        ' 4.0.0.0: installutil's config has no binding redirect to the copy beside this assembly.
+        AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf ResolveResourcesExtensions
+
         'This call is required by the Windows Form Designer.
         InitializeComponent()
     End Sub
+
+    Private Shared Function ResolveResourcesExtensions(ByVal sender As Object, ByVal e As ResolveEventArgs) As System.Reflection.Assembly
+        If New System.Reflection.AssemblyName(e.Name).Name <> "System.Resources.Extensions" Then Return Nothing
+        Return System.Reflection.Assembly.LoadFrom(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(GetType(forread).Assembly.Location), "System.Resources.Extensions.dll"))
+    End Function
 
     Public Enum EnumFormEnd
         read
