@@ -1,0 +1,76 @@
+' Issue 15: the installer custom action (DBCustom) writes the program's config and offers the readme.
+Public Class Issue15Tests
+
+    ''' <summary>Runs DBCustom.Install with targetdir as installutil gives it, and returns the installer.</summary>
+    Private Function Install(ByVal folder As String) As DBCustom.DBCustom
+        Dim inst As New DBCustom.DBCustom
+        inst.Context = New System.Configuration.Install.InstallContext(Nothing, New String() {"targetdir=" & folder & "/"})
+        inst.Install(New Hashtable)
+        Return inst
+    End Function
+
+    <Fact>
+    Public Sub InstallWritesTheConfigTheProgramReads()
+        Dim folder As String = TestDb.Fresh()
+        Install(folder)
+        Dim config As String = Path.Combine(folder, "kokyakubanrai.exe.config")
+        Dim doc As New Xml.XmlDocument
+        doc.Load(config)
+        For Each key As String In New String() {"dbpath", "FileFolder", "ExcelFolder", "BackupFolder", "LicenseFolder"}
+            Assert.StartsWith(folder, doc.SelectSingleNode("//add[@key='" & key & "']/@value").Value)
+        Next
+        Assert.Equal("standalone", doc.SelectSingleNode("//add[@key='SystemBs']/@value").Value)
+
+        ' the program's settings read from that file, as TestDb points them at its own
+        File.Copy(config, AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, True)
+        Dim cs As Object = GetType(System.Configuration.ConfigurationManager).GetField("configSystem", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        cs.GetType().GetField("cfg", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(cs, Nothing)
+        Assert.Equal("管理者", New SqlEmployee().Login(1, "admin").ProEMP_NAME)
+        Assert.True(Directory.Exists(System.Configuration.ConfigurationManager.AppSettings("FileFolder")))
+    End Sub
+
+    <Fact>
+    Public Sub LongerConfigIsReplacedNotLeftTrailing()
+        Dim folder As String = TestDb.Fresh()
+        Dim config As String = Path.Combine(folder, "kokyakubanrai.exe.config")
+        File.WriteAllText(config, New String("x"c, 5000))
+        Install(folder)
+        Dim text As String = File.ReadAllText(config)
+        Assert.EndsWith("</configuration>", text.TrimEnd())
+        Assert.True(text.Length < 5000)
+    End Sub
+
+    <Fact>
+    Public Sub AfterInstallAsksAndOpensNoReadmeWhenDeclined()
+        Dim folder As String = TestDb.Fresh()
+        Dim inst As DBCustom.DBCustom = Install(folder)
+        Dim asked As Form = Nothing
+        Dim okImage As Image = Nothing
+        Dim other As String = Nothing
+        ' declines in forread; any other dialog (the error of an attempt to open the readme) is noted and closed
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms
+                                   If Not (f.Modal AndAlso f.Visible) OrElse f Is asked Then Continue For
+                                   If f.Name = "forread" Then
+                                       asked = f
+                                       okImage = CType(f.Controls("pb_ok"), PictureBox).BackgroundImage
+                                       CType(f.Controls("rd_2"), RadioButton).Checked = True
+                                       TestDb.Fire(f.Controls("pb_ok"), "Click")
+                                   Else
+                                       other = f.Text
+                                       f.Close()
+                                   End If
+                                   Exit For
+                               Next
+                           End Sub
+        t.Start()
+        ' installutil raises AfterInstall after Install
+        GetType(System.Configuration.Install.Installer).GetMethod("OnAfterInstall", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(inst, New Object() {New Hashtable})
+        t.Dispose()
+        Assert.NotNull(asked)
+        Assert.NotNull(okImage)
+        Assert.Null(other)
+    End Sub
+
+End Class
