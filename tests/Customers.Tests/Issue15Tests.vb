@@ -46,12 +46,13 @@ Public Class Issue15Tests
         Dim inst As DBCustom.DBCustom = Install(folder)
         Dim asked As Form = Nothing
         Dim okImage As Image = Nothing
+        Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim other As String = Nothing
         ' declines in forread; any other dialog (the error of an attempt to open the readme) is noted and closed
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If Not (f.Modal AndAlso f.Visible) OrElse f Is asked Then Continue For
+                                   If Not (f.Modal AndAlso f.Visible) OrElse f Is asked OrElse before.Contains(f) Then Continue For
                                    If f.Name = "forread" Then
                                        asked = f
                                        okImage = CType(f.Controls("pb_ok"), PictureBox).BackgroundImage
