@@ -176,6 +176,7 @@ Public Class Issue5Tests
                                 TestDb.OnNextDialog(Sub(g)
                                                         Dim o As ForSelect_C_CSV_Filds_M = CType(g, ForSelect_C_CSV_Filds_M)
                                                         o.btn_move_all.PerformClick()
+                                                        o.cb_csv.Checked = True
                                                         o.SaveFileDialog1.FileName = csv
                                                         TestDb.OnNextDialog(Sub(save) save.AcceptButton.PerformClick())
                                                         AnswerOK(captions)
