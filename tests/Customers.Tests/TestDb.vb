@@ -7,6 +7,11 @@ Public Module TestDb
     ''' points the program's settings (the test assembly's .config) at that folder, puts the program in
     ''' its unregistered state and returns the folder.</summary>
     Public Function Fresh() As String
+        ' A dialog that a failed test waited for must not be answered in the next test.
+        For Each t As Timer In pending
+            t.Dispose()
+        Next
+        pending.Clear()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "kokyaku_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(folder)
         Dim dbpath As String = Path.Combine(folder, "customer2.mdb")
@@ -44,6 +49,8 @@ Public Module TestDb
         Return New SqlBasic().GetFirstColFirstRowValue(sql)
     End Function
 
+    Private ReadOnly pending As New List(Of Timer)
+
     ''' <summary>Runs act on the next modal form (a dialog or a message box) that opens after this call,
     ''' so that a test can fill and close it while the code under test waits in ShowDialog or MsgBox.</summary>
     Public Sub OnNextDialog(ByVal act As Action(Of Form))
@@ -52,12 +59,14 @@ Public Module TestDb
             before.Add(f)
         Next
         Dim t As New Timer With {.Interval = 100}
+        pending.Add(t)
         AddHandler t.Tick, Sub()
                                For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
                                    Dim f As Form = Application.OpenForms(i)
                                    If f.Modal AndAlso f.Visible AndAlso Not before.Contains(f) Then
                                        t.Stop()
                                        t.Dispose()
+                                       pending.Remove(t)
                                        act(f)
                                        Return
                                    End If
