@@ -1,7 +1,8 @@
 ' Issue 3: the main window's customer jobs and the customer dialog's address help.
 Public Class Issue3Tests
 
-    Private Shared ReadOnly OK As Action(Of Form) = Sub(box) box.DialogResult = DialogResult.OK
+    ' Answers a message box with its OK button.
+    Private Shared ReadOnly OK As Action(Of Form) = Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
 
     Private Shared Function OpenMain() As ForMain
         Dim m As New ForMain
@@ -49,6 +50,7 @@ Public Class Issue3Tests
         m.tbc_first.SelectedIndex = 1
         TestDb.Fire(m.tbc_first, "Click")
         Assert.Equal(0, m.lb_customers.Items.Count)
+        m.tbc_first.SelectedIndex = 0
         m.txt_go.Text = "商店"
         m.btn_go.PerformClick()
         Assert.Equal(1, m.lb_customers.Items.Count)
@@ -156,7 +158,7 @@ Public Class Issue3Tests
                                 s.btn_Search.PerformClick()
                                 s.btn_ok.PerformClick()
                             End Sub)
-        d.btn_select_postcode.PerformClick()
+        TestDb.Fire(d.btn_select_postcode, "Click")
         Assert.Equal("1500001", d.txt_POSTAL_CODE.Text)
         Assert.Equal("ﾄｳｷｮｳﾄｼﾌﾞﾔｸｼﾞﾝｸﾞｳﾏｴ", d.txt_ADDR_KANA.Text)
         d.Dispose()
