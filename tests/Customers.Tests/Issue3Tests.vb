@@ -30,7 +30,7 @@ Public Class Issue3Tests
     End Sub
 
     Private Shared Sub AddThroughDialog(ByVal m As ForMain, ByVal name As String, ByVal kana As String)
-        InDialog(Sub() m.btn_addcustomer.PerformClick(),
+        InDialog(Sub() TestDb.Fire(m.btn_addcustomer, "Click"),
                  Sub(d)
                      d.txt_NAME.Text = name
                      d.txt_NAME_KANA.Text = kana
@@ -52,7 +52,7 @@ Public Class Issue3Tests
         Assert.Equal(0, m.lb_customers.Items.Count)
         m.tbc_first.SelectedIndex = 0
         m.txt_go.Text = "商店"
-        m.btn_go.PerformClick()
+        TestDb.Fire(m.btn_go, "Click")
         Assert.Equal(1, m.lb_customers.Items.Count)
         Assert.Equal("山田商店", m.lab_name.Text)
         m.Dispose()
@@ -64,9 +64,9 @@ Public Class Issue3Tests
         Dim id = Issue2Tests.AddCustomer("加藤商事", "かとうしょうじ")
         Dim m = OpenMain()
         m.txt_go.Text = "加藤"
-        m.btn_go.PerformClick()
+        TestDb.Fire(m.btn_go, "Click")
         Dim shownName As String = Nothing
-        InDialog(Sub() m.btn_edit.PerformClick(),
+        InDialog(Sub() TestDb.Fire(m.btn_edit, "Click"),
                  Sub(d)
                      shownName = d.txt_NAME.Text
                      d.txt_PHONE.Text = "03-1111-2222"
@@ -76,11 +76,11 @@ Public Class Issue3Tests
         Assert.Equal("03-1111-2222", CStr(TestDb.Scalar("select C_PHONE from M_CUSTOMER where C_ID=" & id)))
         Assert.Equal("かとうしょうじ", code2jp(CStr(TestDb.Scalar("select C_NAME_KANA from M_CUSTOMER where C_ID=" & id))))
 
-        InDialog(Sub() m.btn_edit.PerformClick(), Sub(d) d.btn_v_false.PerformClick(), 2)
+        InDialog(Sub() TestDb.Fire(m.btn_edit, "Click"), Sub(d) d.btn_v_false.PerformClick(), 2)
         Assert.Equal(1D, CDec(TestDb.Scalar("select C_DELETE from M_CUSTOMER where C_ID=" & id)))
 
         Call New SqlBasic().execute("insert into T_ACTION (C_ID,SALES_ACT,EVENT_ID,ACT_DATE,RESPONSE,EMPLOYEE) values (" & id & ",1,0,'2026-01-05 00:00:00',0,1)")
-        InDialog(Sub() m.btn_edit.PerformClick(), Sub(d) d.btn_del.PerformClick(), 2)
+        InDialog(Sub() TestDb.Fire(m.btn_edit, "Click"), Sub(d) d.btn_del.PerformClick(), 2)
         Assert.Null(TestDb.Scalar("select C_ID from M_CUSTOMER where C_ID=" & id))
         Assert.Equal(0L, CLng(TestDb.Scalar("select count(*) from T_ACTION")))
         Assert.Equal(0, m.lb_customers.Items.Count)
@@ -143,7 +143,7 @@ Public Class Issue3Tests
         d.Show()
         ' Prefecture, city and town lists.
         TestDb.OnNextDialog(Sub(p) DirectCast(p, ForSetPref).btn_ok.PerformClick())
-        d.bnt_selectaddress.PerformClick()
+        TestDb.Fire(d.bnt_selectaddress, "Click")
         Assert.Equal("1500001", d.txt_POSTAL_CODE.Text)
         Assert.Equal("東京都渋谷区神宮前", d.txt_ADDR.Text)
         ' The postal code fills the address when the field is left.
@@ -172,7 +172,7 @@ Public Class Issue3Tests
         Next
         Dim m = OpenMain()
         Dim caption As String = Nothing
-        InDialog(Sub() m.btn_addcustomer.PerformClick(),
+        InDialog(Sub() TestDb.Fire(m.btn_addcustomer, "Click"),
                  Sub(d)
                      d.txt_NAME.Text = "十一番目"
                      TestDb.OnNextDialog(Sub(box)
