@@ -58,9 +58,33 @@ Module Module1
     Public Const CON_M_PRODUCT_MAX_COUNT As Decimal = 10
 
 
+    ' Visible modal windows at the last idle time (see EnableAfterDialog).
+    Private mintModalCount As Integer
+
+    ''' <summary>
+    ''' Under Mono a dialog that ends with Hide leaves the window below it disabled, so the window
+    ''' that is on top again once a dialog has ended is enabled anew.
+    ''' </summary>
+    Private Sub EnableAfterDialog(ByVal sender As Object, ByVal e As EventArgs)
+        Dim top As Form = Nothing
+        Dim count As Integer = 0
+        For Each f As Form In Application.OpenForms
+            If f.Visible AndAlso f.Modal Then
+                count += 1
+                top = f
+            End If
+        Next
+        If count < mintModalCount AndAlso top IsNot Nothing Then
+            top.Enabled = False
+            top.Enabled = True
+        End If
+        mintModalCount = count
+    End Sub
+
     <STAThread()> _
     Public Sub main()
 
+        AddHandler Application.Idle, AddressOf EnableAfterDialog
         Dim frm As New Forlogin
         If Not frm.SetForm() Then
             frm.Dispose()
