@@ -31,6 +31,10 @@ Public Class Issue4Tests
         Return CType(m.dg_business.DataSource, DataView).Count
     End Function
 
+    Private Function GridName(ByVal m As ForMain) As String
+        Return CStr(CType(m.dg_business.DataSource, DataView)(0)("B_NAME"))
+    End Function
+
     <Fact>
     Public Sub Business_AddEditDelete_ShowsInGrid()
         TestDb.Fresh()
@@ -45,7 +49,7 @@ Public Class Issue4Tests
                             End Sub)
         TestDb.Fire(m.btn_addbusiness, "Click")
         Assert.Equal(1, GridRows(m))
-        Assert.Equal("新店舗の件", CStr(m.dg_business.Item(0, 2)))
+        Assert.Equal("新店舗の件", GridName(m))
 
         ' Edit: the dialog shows the stored entry, and the change reaches the grid.
         Dim shown As String = Nothing
@@ -59,7 +63,7 @@ Public Class Issue4Tests
         TestDb.Fire(m.dg_business, "DoubleClick")
         Assert.Equal("新店舗の件", shown)
         Assert.Equal(1, GridRows(m))
-        Assert.Equal("本店改装の件", CStr(m.dg_business.Item(0, 2)))
+        Assert.Equal("本店改装の件", GridName(m))
 
         ' Delete: confirmed, then gone from the grid and the table.
         TestDb.OnNextDialog(Sub(f)

@@ -6,6 +6,7 @@ Public Class Issue6Tests
         Assert.True(m.SetForm())
         m.Show()
         m.lab_C_ID.Text = "1"
+        m.tbc_second.SelectedTab = m.tp_files
         Return m
     End Function
 
