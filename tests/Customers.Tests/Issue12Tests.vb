@@ -26,6 +26,7 @@ Public Class Issue12Tests
         File.WriteAllText(Path.Combine(parts, "xl", "worksheets", "sheet1.xml"), "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>" & rows.ToString() & "</sheetData></worksheet>")
         Dim book As String = Path.Combine(folder, name)
         ZipFile.CreateFromDirectory(parts, book)
+        Directory.Delete(parts, True)
         Return book
     End Function
 
