@@ -269,6 +269,9 @@ Module Module1
             .MappingName = strmapname
             .HeaderText = strheadtext
             .NullText = ""
+            ' The grids only list rows. Under Mono a click on a cell would open its editing box,
+            ' which then takes the double-click that opens the row's dialog.
+            .TextBox.Enabled = False
             .Alignment = HorizontalAlignment.Left
             If .MappingName.IndexOf("_dtm") > 0 Then
                 .Format = String.Format("yyyy-MM-dd")
