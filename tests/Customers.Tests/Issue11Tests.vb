@@ -34,11 +34,12 @@ Public Class Issue11Tests
         Return shown
     End Function
 
-    ''' <summary>The settings window on its 印刷設定 tab.</summary>
+    ''' <summary>The settings window on its 印刷設定 tab (the system settings side, then the tab).</summary>
     Private Shared Function OpenPrintTab() As ForSet
         Dim f As New ForSet
         Assert.True(f.SetForm())
         f.Show()
+        f.rb_2.Checked = True
         f.TabControl2.SelectedTab = f.tp_printset
         Return f
     End Function
