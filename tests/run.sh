@@ -8,10 +8,11 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 export MONO_IOMAP=all
 cmd=(mono --debug "$runner" bin/tests/Customers.Tests.dll -noshadow -noappdomain -parallel none "$@")
 if [ -z "$DISPLAY" ]; then cmd=(xvfb-run -a "${cmd[@]}"); fi
+log=$(mktemp)
 set +e
-"${cmd[@]}" | tee /tmp/kokyaku-tests.log
+"${cmd[@]}" | tee "$log"
 rc=${PIPESTATUS[0]}
 set -e
 # The plain closing line: N passed, N failed.
-awk '/Total: /{gsub(",","");for(i=1;i<=NF;i++){if($i=="Total:")t=$(i+1);if($i=="Failed:")f=$(i+1);if($i=="Errors:")e=$(i+1)}} END{if(t!="")print t-f-e " passed, " f+e " failed"}' /tmp/kokyaku-tests.log
+awk '/Total: /{gsub(",","");for(i=1;i<=NF;i++){if($i=="Total:")t=$(i+1);if($i=="Failed:")f=$(i+1);if($i=="Errors:")e=$(i+1)}} END{if(t!="")print t-f-e " passed, " f+e " failed"}' "$log"
 exit $rc
