@@ -133,7 +133,7 @@ Public Class ForEditMitsumori
                 Me.Text = "   お見積書を新規追加"
             End If
             Setdg_mits_mDataGridStyles()
-            Me.dg_mits_m.DataSource = mdst_mit_m.Tables(0).DefaultView
+            dg_mits_m_Fresh()
             SetTotals()
 
             Me.BackColor = System.Drawing.Color.FromArgb(250, 247, 238)
@@ -324,6 +324,16 @@ Public Class ForEditMitsumori
         Me.dg_mits_m.TableStyles.Add(gridTableStyle)
     End Sub
 
+    '明細グリッドの内容を作成する
+    Private Sub dg_mits_m_Fresh()
+        ' A new view each time: the grid shows rows added to the table only when it is bound again.
+        Dim dv As New DataView(mdst_mit_m.Tables(0))
+        dv.AllowDelete = False
+        dv.AllowEdit = False
+        dv.AllowNew = False
+        Me.dg_mits_m.DataSource = dv
+    End Sub
+
     ''' <summary>
     ''' Sums the lines (a 値引 line, SALES_KUBUN 1, counts against the sum), takes the tax at the
     ''' estimate's rate with the rounding setting, and shows the totals.
@@ -440,6 +450,7 @@ Public Class ForEditMitsumori
                         db.DelItem_M(CStr(mm_no), ldr("DISP_NO"))
                 End Select
                 FreshMits_M(db)
+                dg_mits_m_Fresh()
                 SetTotals()
                 SaveTotals(db)
             Else
@@ -461,6 +472,7 @@ Public Class ForEditMitsumori
                             mdst_mit_m.Tables(0).Rows(i)("DISP_NO") = i
                         Next
                 End Select
+                dg_mits_m_Fresh()
                 SetTotals()
             End If
         Catch ex As Exception

@@ -123,7 +123,7 @@ Public Class ForEditSkyu
                 Me.Text = "   請求書を新規追加"
             End If
             Setdg_skyu_mDataGridStyles()
-            Me.dg_skyu_m.DataSource = mdst_skyu_m.Tables(0).DefaultView
+            dg_skyu_m_Fresh()
             SetTotals()
 
             Me.BackColor = System.Drawing.Color.FromArgb(250, 247, 238)
@@ -320,6 +320,16 @@ Public Class ForEditSkyu
         Me.dg_skyu_m.TableStyles.Add(gridTableStyle)
     End Sub
 
+    '明細グリッドの内容を作成する
+    Private Sub dg_skyu_m_Fresh()
+        ' A new view each time: the grid shows rows added to the table only when it is bound again.
+        Dim dv As New DataView(mdst_skyu_m.Tables(0))
+        dv.AllowDelete = False
+        dv.AllowEdit = False
+        dv.AllowNew = False
+        Me.dg_skyu_m.DataSource = dv
+    End Sub
+
     ''' <summary>
     ''' Sums the lines (a 値引 line, SALES_KUBUN 1, counts against the sum), takes the tax at the
     ''' invoice's rate with the rounding setting, and shows the totals.
@@ -436,6 +446,7 @@ Public Class ForEditSkyu
                         db.DelItem_M(mm_no, ldr("DISP_NO"))
                 End Select
                 FreshSkyu_M(db)
+                dg_skyu_m_Fresh()
                 SetTotals()
                 SaveTotals(db)
             Else
@@ -457,6 +468,7 @@ Public Class ForEditSkyu
                             mdst_skyu_m.Tables(0).Rows(i)("DISP_NO") = i
                         Next
                 End Select
+                dg_skyu_m_Fresh()
                 SetTotals()
             End If
         Catch ex As Exception
