@@ -367,7 +367,7 @@ Public Class ProductInfo
     Private TEIKA As Double
     Private BAIKA As Double
     Private SURYO As Decimal
-    Private TANI As Double
+    Private TANI As Decimal
     Private KAKE As Decimal
     Private FRACTIONS As Decimal
     Private TAXUSE As Decimal
@@ -446,11 +446,11 @@ Public Class ProductInfo
             SURYO = Value
         End Set
     End Property
-    Public Property ProTANI() As Double
+    Public Property ProTANI() As Decimal
         Get
             Return TANI
         End Get
-        Set(ByVal Value As Double)
+        Set(ByVal Value As Decimal)
             TANI = Value
         End Set
     End Property
