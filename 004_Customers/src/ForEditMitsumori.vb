@@ -133,7 +133,7 @@ Public Class ForEditMitsumori
                 Me.Text = "   お見積書を新規追加"
             End If
             Setdg_mits_mDataGridStyles()
-            Me.dg_mits_m.DataSource = mdst_mit_m.Tables(0).DefaultView
+            dg_mits_m_Fresh()
             SetTotals()
 
             Me.BackColor = System.Drawing.Color.FromArgb(250, 247, 238)
@@ -197,6 +197,14 @@ Public Class ForEditMitsumori
     End Function
 
     ''' <summary>
+    ''' SelectedValue finds a value of the list column's own type, which for EMP_ID may differ from the
+    ''' Decimal kept in the header.
+    ''' </summary>
+    Private Sub SelectEmployee(ByVal empid As Decimal)
+        Me.cmb_EMPLOYEE.SelectedValue = Convert.ChangeType(empid, CType(Me.cmb_EMPLOYEE.DataSource, DataTable).Columns("EMP_ID").DataType)
+    End Sub
+
+    ''' <summary>
     ''' The rate (%) of the M_TAX period that holds the given day, or 0 when none does.
     ''' </summary>
     Private Function GetTaxVal(ByVal day As DateTime) As Double
@@ -230,7 +238,7 @@ Public Class ForEditMitsumori
         Me.dtp_NOUHIN_DATE.Value = Now
         Me.dtp_M_CREDATE.Value = Now
         Me.dtp_M_YUKOUDATE.Value = Now.AddMonths(1)
-        Me.cmb_EMPLOYEE.SelectedValue = EMPLOYEE_ing.ProEMP_ID
+        SelectEmployee(EMPLOYEE_ing.ProEMP_ID)
         Me.txt_BIKOU.Text = ""
     End Sub
 
@@ -243,7 +251,7 @@ Public Class ForEditMitsumori
             Me.cmb_SHIHARAI.SelectedValue = .ProSHIHARAI
             Me.dtp_M_CREDATE.Value = .ProM_CREDATE
             Me.dtp_M_YUKOUDATE.Value = .ProM_YUKOUDATE
-            Me.cmb_EMPLOYEE.SelectedValue = .ProEMPLOYEE
+            SelectEmployee(.ProEMPLOYEE)
             Me.txt_BIKOU.Text = .ProBIKOU
         End With
     End Sub
@@ -314,6 +322,16 @@ Public Class ForEditMitsumori
         SetDataGridStyles(gridTableStyle, "TANI", "単位")
         SetDataGridStyles(gridTableStyle, "TOTAL_num", "金額")
         Me.dg_mits_m.TableStyles.Add(gridTableStyle)
+    End Sub
+
+    '明細グリッドの内容を作成する
+    Private Sub dg_mits_m_Fresh()
+        ' A new view each time: the grid shows rows added to the table only when it is bound again.
+        Dim dv As New DataView(mdst_mit_m.Tables(0))
+        dv.AllowDelete = False
+        dv.AllowEdit = False
+        dv.AllowNew = False
+        Me.dg_mits_m.DataSource = dv
     End Sub
 
     ''' <summary>
@@ -432,6 +450,7 @@ Public Class ForEditMitsumori
                         db.DelItem_M(CStr(mm_no), ldr("DISP_NO"))
                 End Select
                 FreshMits_M(db)
+                dg_mits_m_Fresh()
                 SetTotals()
                 SaveTotals(db)
             Else
@@ -453,6 +472,7 @@ Public Class ForEditMitsumori
                             mdst_mit_m.Tables(0).Rows(i)("DISP_NO") = i
                         Next
                 End Select
+                dg_mits_m_Fresh()
                 SetTotals()
             End If
         Catch ex As Exception
