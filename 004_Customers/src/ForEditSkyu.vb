@@ -123,7 +123,7 @@ Public Class ForEditSkyu
                 Me.Text = "   請求書を新規追加"
             End If
             Setdg_skyu_mDataGridStyles()
-            Me.dg_skyu_m.DataSource = mdst_skyu_m.Tables(0).DefaultView
+            dg_skyu_m_Fresh()
             SetTotals()
 
             Me.BackColor = System.Drawing.Color.FromArgb(250, 247, 238)
@@ -187,6 +187,14 @@ Public Class ForEditSkyu
     End Function
 
     ''' <summary>
+    ''' SelectedValue finds a value of the list column's own type, which for EMP_ID may differ from the
+    ''' Decimal kept in the header.
+    ''' </summary>
+    Private Sub SelectEmployee(ByVal empid As Decimal)
+        Me.cmb_EMPLOYEE.SelectedValue = Convert.ChangeType(empid, CType(Me.cmb_EMPLOYEE.DataSource, DataTable).Columns("EMP_ID").DataType)
+    End Sub
+
+    ''' <summary>
     ''' The rate (%) of the M_TAX period that holds the given day, or 0 when none does.
     ''' </summary>
     Private Function GetTaxVal(ByVal day As DateTime) As Double
@@ -219,7 +227,7 @@ Public Class ForEditSkyu
         Me.dtp_S_DATE.Value = Now
         Me.dtp_S_SHIHARAIDATE.Value = Now.AddMonths(1)
         Me.rb_mikaisyu.Checked = True
-        Me.cmb_EMPLOYEE.SelectedValue = EMPLOYEE_ing.ProEMP_ID
+        SelectEmployee(EMPLOYEE_ing.ProEMP_ID)
         Me.txt_BIKOU.Text = ""
     End Sub
 
@@ -236,7 +244,7 @@ Public Class ForEditSkyu
             Else
                 Me.rb_mikaisyu.Checked = True
             End If
-            Me.cmb_EMPLOYEE.SelectedValue = .ProEMPLOYEE
+            SelectEmployee(.ProEMPLOYEE)
             Me.txt_BIKOU.Text = .ProBIKOU
         End With
     End Sub
@@ -310,6 +318,16 @@ Public Class ForEditSkyu
         SetDataGridStyles(gridTableStyle, "TANI", "単位")
         SetDataGridStyles(gridTableStyle, "TOTAL_num", "金額")
         Me.dg_skyu_m.TableStyles.Add(gridTableStyle)
+    End Sub
+
+    '明細グリッドの内容を作成する
+    Private Sub dg_skyu_m_Fresh()
+        ' A new view each time: the grid shows rows added to the table only when it is bound again.
+        Dim dv As New DataView(mdst_skyu_m.Tables(0))
+        dv.AllowDelete = False
+        dv.AllowEdit = False
+        dv.AllowNew = False
+        Me.dg_skyu_m.DataSource = dv
     End Sub
 
     ''' <summary>
@@ -428,6 +446,7 @@ Public Class ForEditSkyu
                         db.DelItem_M(mm_no, ldr("DISP_NO"))
                 End Select
                 FreshSkyu_M(db)
+                dg_skyu_m_Fresh()
                 SetTotals()
                 SaveTotals(db)
             Else
@@ -449,6 +468,7 @@ Public Class ForEditSkyu
                             mdst_skyu_m.Tables(0).Rows(i)("DISP_NO") = i
                         Next
                 End Select
+                dg_skyu_m_Fresh()
                 SetTotals()
             End If
         Catch ex As Exception
