@@ -1070,6 +1070,7 @@ Partial Public Class ForDmevent
         Me.Label37.Text = "STEP4"
         'ForDmevent
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.SystemColors.Control
         Me.ClientSize = New System.Drawing.Size(584, 509)
         Me.Controls.Add(Me.Label37)
