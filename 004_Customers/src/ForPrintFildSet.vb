@@ -1,4 +1,3 @@
-Imports Model
 Imports System.Data.OleDb
 
 ''' <summary>
