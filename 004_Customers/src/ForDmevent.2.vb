@@ -260,8 +260,6 @@ Partial Public Class ForDmevent
                         Exit Sub
                     End If
                     .ShowDialog(Me) '子フォーム呼出し
-                    ' Mono leaves the owner disabled when a dialog ends with Hide.
-                    Me.Enabled = True
                     If .FormState = ForGetCustomersList.EnumFormEnd.Register Then
 
                         ' The grid binds to Tables(0), so an empty table with the display columns

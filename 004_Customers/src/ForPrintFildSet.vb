@@ -245,7 +245,7 @@ Public Class ForPrintFildSet
             db = New SqlPrintSet
             db.InsertItem_M(mdst.Tables("table"), mlable_no)
             MsgBox("印刷項目を設定しました。", MsgBoxStyle.Information, "印刷項目設定")
-            Me.Close()
+            Me.Hide()
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
         Finally
@@ -254,11 +254,8 @@ Public Class ForPrintFildSet
         End Try
     End Sub
 
-    ''' <summary>
-    ''' 閉じる（Hide ではなく Close：Mono では Hide で終えたダイアログの呼び出し元が使えないまま残る）。
-    ''' </summary>
     Private Sub btn_cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_cancel.Click
-        Me.Close()
+        Me.Hide()
     End Sub
 
     ''' <summary>
