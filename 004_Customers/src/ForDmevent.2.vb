@@ -449,7 +449,7 @@ Partial Public Class ForDmevent
                                 row("C_SHOW_NAME") = dr2("C_SHOW_NAME")
                             End If
                             If Not IsDBNull(dr2("C_TANTOU")) Then
-                                row("C_TANTOU") = dr2("C_TANTOU")
+                                row("C_TANTOU") = code2jp(dr2("C_TANTOU"))
                             End If
 
                         End If
