@@ -260,8 +260,6 @@ Partial Public Class ForDmevent
                         Exit Sub
                     End If
                     .ShowDialog(Me) '子フォーム呼出し
-                    ' Mono leaves the owner disabled when a dialog ends with Hide.
-                    Me.Enabled = True
                     If .FormState = ForGetCustomersList.EnumFormEnd.Register Then
 
                         ' The grid binds to Tables(0), so an empty table with the display columns
@@ -451,7 +449,7 @@ Partial Public Class ForDmevent
                                 row("C_SHOW_NAME") = dr2("C_SHOW_NAME")
                             End If
                             If Not IsDBNull(dr2("C_TANTOU")) Then
-                                row("C_TANTOU") = dr2("C_TANTOU")
+                                row("C_TANTOU") = code2jp(dr2("C_TANTOU"))
                             End If
 
                         End If
