@@ -28,8 +28,8 @@ Partial Public Class ForSet
             ' Returning here still runs Finally, which restores the cursor.
             If System.IO.File.Exists(txt_product_path.Text.Trim) = False Then Return
 
-            ' Encoding.Default reads the file in the system ANSI code page, not UTF-8.
-            rd = New System.IO.StreamReader(txt_product_path.Text.Trim, System.Text.Encoding.Default)
+            ' The file is read as Shift-JIS, the encoding the product CSV export writes.
+            rd = New System.IO.StreamReader(txt_product_path.Text.Trim, System.Text.Encoding.GetEncoding("shift-jis"))
             'レコード数　商品の制限をかける
             Count = mdb.GetFirstColFirstRowValuedel("select count(ITEM_NO) from M_PRODUCT")
 

@@ -252,9 +252,8 @@ Partial Public Class ForSet
             If System.IO.File.Exists(Me.txt_customer_path.Text.Trim) = False Then
                 Exit Sub
             Else
-                ' Encoding.Default is the system ANSI code page, so the CSV must be saved in that
-                ' encoding.
-                reader = New System.IO.StreamReader(Me.txt_customer_path.Text.Trim, System.Text.Encoding.Default)
+                ' The CSV is read as Shift-JIS, the encoding the program's own CSV exports write.
+                reader = New System.IO.StreamReader(Me.txt_customer_path.Text.Trim, System.Text.Encoding.GetEncoding("shift-jis"))
             End If
 
             count = sql.GetFirstColFirstRowValuedel("select count(C_ID) from M_CUSTOMER")

@@ -1,0 +1,112 @@
+' Issue 10: the product master and the CSV imports (products, customers, postal codes) on the
+' settings window, driven through ForSet's own buttons and grid.
+Public Class Issue10Tests
+
+    Private Shared ReadOnly SJis As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift-jis")
+
+    ''' <summary>The settings window, shown, on its product tab.</summary>
+    Private Function OpenSet() As ForSet
+        Dim f As New ForSet
+        Assert.True(f.SetForm())
+        f.Show()
+        f.TabControl1.SelectedTab = f.tp_product
+        Return f
+    End Function
+
+    ''' <summary>Closes the next message box with OK and keeps its caption.</summary>
+    Private Sub AnswerOK(ByVal captions As List(Of String))
+        TestDb.OnNextDialog(Sub(box)
+                                captions.Add(box.Text)
+                                box.DialogResult = DialogResult.OK
+                            End Sub)
+    End Sub
+
+    Private Shared Sub ClickButton(ByVal parent As Control, ByVal text As String)
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text Then
+                CType(c, Button).PerformClick()
+                Exit Sub
+            End If
+        Next
+        Throw New InvalidOperationException("no button " & text)
+    End Sub
+
+    ''' <summary>Moves a field to the chosen list of a CSV field window (its ＞ button).</summary>
+    Private Shared Sub MoveField(ByVal list As ListBox, ByVal button As Button, ByVal value As String)
+        list.SelectedValue = value
+        button.PerformClick()
+    End Sub
+
+    Private Shared Function ProductName(ByVal no As String) As Object
+        Return TestDb.Scalar("select ITEM_NAME from M_PRODUCT where ITEM_NO='" & no & "'")
+    End Function
+
+    <Fact>
+    Public Sub ProductIsAddedEditedAndDeleted()
+        TestDb.Fresh()
+        Dim f As ForSet = OpenSet()
+        Dim captions As New List(Of String)
+
+        ' 追加: the dialog proposes the counter's number.
+        Dim proposed As String = Nothing
+        TestDb.OnNextDialog(Sub(d)
+                                Dim p = DirectCast(d, ForEditProduct)
+                                proposed = p.txt_ITEM_NO.Text
+                                p.txt_ITEM_NAME.Text = "ボールペン"
+                                p.txt_TEIKA.Text = "200"
+                                p.txt_BAIKA.Text = "150"
+                                AnswerOK(captions)
+                                p.btn_Edit.PerformClick()
+                            End Sub)
+        f.btn_addproduct.PerformClick()
+        Assert.Equal("1000", proposed)
+        Assert.Equal("ボールペン", ProductName("1000"))
+        Assert.Equal("1001", CStr(TestDb.Scalar("select SYSTEM_VALUE from M_SYSTEM where SYSTE_ID='system_product_item_no'")))
+        Assert.Equal(1, f.dg_product.BindingContext(f.dg_product.DataSource).Count)
+
+        ' Double-click: edit the name.
+        TestDb.OnNextDialog(Sub(d)
+                                Dim p = DirectCast(d, ForEditProduct)
+                                Assert.Equal("ボールペン", p.txt_ITEM_NAME.Text)
+                                p.txt_ITEM_NAME.Text = "赤ボールペン"
+                                AnswerOK(captions)
+                                p.btn_Edit.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.dg_product, "DoubleClick")
+        Assert.Equal("赤ボールペン", ProductName("1000"))
+
+        ' Double-click: delete, confirmed.
+        TestDb.OnNextDialog(Sub(d)
+                                Dim p = DirectCast(d, ForEditProduct)
+                                TestDb.OnNextDialog(Sub(confirm)
+                                                        AnswerOK(captions)
+                                                        confirm.DialogResult = DialogResult.OK
+                                                    End Sub)
+                                p.btn_del.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.dg_product, "DoubleClick")
+        Assert.Null(ProductName("1000"))
+        Assert.Equal(New String() {"商品マスタ", "商品マスタ", "商品マスタ"}, captions.ToArray())
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProductWithoutNameIsRefused()
+        TestDb.Fresh()
+        Dim d As New ForEditProduct
+        d.FormMode = ForEditProduct.EnumFormMode.Insert
+        Assert.True(d.SetForm())
+        d.Show()
+        Dim caption As String = Nothing
+        TestDb.OnNextDialog(Sub(box)
+                                caption = box.Text
+                                box.Close()
+                            End Sub)
+        d.btn_Edit.PerformClick()
+        Assert.Equal("商品情報", caption)
+        Assert.Equal(ForEditProduct.EnumFormEnd.Cancel, d.FormState)
+        Assert.True(d.Visible)
+        d.Dispose()
+    End Sub
+
+End Class
