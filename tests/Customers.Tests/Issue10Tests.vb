@@ -58,7 +58,7 @@ Public Class Issue10Tests
                                 AnswerOK(captions)
                                 p.btn_Edit.PerformClick()
                             End Sub)
-        f.btn_addproduct.PerformClick()
+        TestDb.Fire(f.btn_addproduct, "Click")
         Assert.Equal("1000", proposed)
         Assert.Equal("ボールペン", ProductName("1000"))
         Assert.Equal("1001", CStr(TestDb.Scalar("select SYSTEM_VALUE from M_SYSTEM where SYSTE_ID='system_product_item_no'")))
@@ -87,6 +87,78 @@ Public Class Issue10Tests
         TestDb.Fire(f.dg_product, "DoubleClick")
         Assert.Null(ProductName("1000"))
         Assert.Equal(New String() {"商品マスタ", "商品マスタ", "商品マスタ"}, captions.ToArray())
+        f.Dispose()
+    End Sub
+
+    ''' <summary>Reads a CSV on the product tab and maps its columns 商品No, 商品名 in the field window;
+    ''' when the window refuses the file, gives its message's caption and cancels the window.</summary>
+    Private Function ReadAndMapProducts(ByVal f As ForSet, ByVal csv As String, ByVal refusal As Boolean) As String
+        Dim caption As String = Nothing
+        f.txt_product_path.Text = csv
+        TestDb.Fire(f.btn_read_product, "Click")
+        TestDb.OnNextDialog(Sub(d)
+                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
+                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
+                                If refusal Then TestDb.OnNextDialog(Sub(box)
+                                                                        caption = box.Text
+                                                                        box.Close()
+                                                                    End Sub)
+                                c.btn_output.PerformClick()
+                                If refusal Then c.btn_cancel.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.btn_fildset_product, "Click")
+        Return caption
+    End Function
+
+    <Fact>
+    Public Sub ProductsAreExportedAndImportedBack()
+        Dim folder As String = TestDb.Fresh()
+        Dim db As New SqlProduct
+        For Each name As String In New String() {"ノート", "消しゴム"}
+            Dim p As New ProductInfo With {.ProITEM_NAME = name, .ProUPDATE = Now}
+            db.InsertItem(p)
+        Next
+        Dim f As ForSet = OpenSet()
+        Dim csv As String = Path.Combine(folder, "products.csv")
+
+        ' CSV出力 with the fields 商品No, 商品名.
+        TestDb.OnNextDialog(Sub(d)
+                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
+                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
+                                TestDb.OnNextDialog(Sub(save)
+                                                        save.Controls.OfType(Of ComboBox)().First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.Text = "").Text = csv
+                                                        TestDb.OnNextDialog(Sub(m) m.Close())
+                                                        ClickButton(save, "Save")
+                                                    End Sub)
+                                c.btn_output.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.btn_outproduct, "Click")
+        Assert.Equal({"1001,消しゴム", "1000,ノート"}, File.ReadAllLines(csv, SJis))
+
+        ' Names changed since, and a new row added to the file: the import puts the names back and
+        ' gives the new row the counter's next number.
+        db.execute("update M_PRODUCT set ITEM_NAME='x'")
+        File.AppendAllText(csv, "*,定規" & vbCrLf, SJis)
+        ReadAndMapProducts(f, csv, False)
+        Dim captions As New List(Of String)
+        AnswerOK(captions)
+        TestDb.Fire(f.btn_product_input, "Click")
+        Assert.Equal({"商品情報"}, captions.ToArray())
+        Assert.Equal("ノート", ProductName("1000"))
+        Assert.Equal("消しゴム", ProductName("1001"))
+        Assert.Equal("定規", ProductName("1002"))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ProductRowWithoutNumberOrNameIsRejected()
+        Dim folder As String = TestDb.Fresh()
+        Dim csv As String = Path.Combine(folder, "bad.csv")
+        File.WriteAllText(csv, "*,ペン" & vbCrLf & "*," & vbCrLf, SJis)
+        Dim f As ForSet = OpenSet()
+        Assert.Equal("商品情報", ReadAndMapProducts(f, csv, True))
+        TestDb.Fire(f.btn_product_input, "Click")
+        Assert.Equal(0L, CLng(TestDb.Scalar("select count(*) from M_PRODUCT")))
         f.Dispose()
     End Sub
 
