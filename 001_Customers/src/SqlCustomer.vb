@@ -155,8 +155,8 @@ Public Class SqlCustomer : Inherits SqlBasic
                     .ProC_TANTOU_ADDR = reader.GetString(17).Trim
                 End If
 
-                .ProC_REGDATE = IIf(Not reader.IsDBNull(18), reader.GetDateTime(18), "1900-01-01 12:00:00")
-                .ProC_DELDATE = IIf(Not reader.IsDBNull(19), reader.GetDateTime(19), "1900-01-01 12:00:00")
+                .ProC_REGDATE = If(Not reader.IsDBNull(18), reader.GetDateTime(18), "1900-01-01 12:00:00")
+                .ProC_DELDATE = If(Not reader.IsDBNull(19), reader.GetDateTime(19), "1900-01-01 12:00:00")
 
                 .ProC_SUPPORT_MAN = IIf(Not reader.IsDBNull(20), reader.GetValue(20), -1)
                 .ProC_DELETE = IIf(Not reader.IsDBNull(21), reader.GetValue(21), -1)
@@ -164,7 +164,7 @@ Public Class SqlCustomer : Inherits SqlBasic
                 .ProC_ACTION = IIf(Not reader.IsDBNull(22), reader.GetValue(22), -1)
                 .ProC_SHOW = IIf(Not reader.IsDBNull(23), reader.GetValue(23), -1)
                 .ProC_CANEMAIL = CDec(reader.GetValue(24))
-                .ProC_UPDATE = IIf(Not reader.IsDBNull(25), reader.GetDateTime(25), "1900-01-01 12:00:00")
+                .ProC_UPDATE = If(Not reader.IsDBNull(25), reader.GetDateTime(25), "1900-01-01 12:00:00")
 
             End With
             Return aItem
@@ -589,7 +589,7 @@ Public Class SqlCustomer : Inherits SqlBasic
                             ' restored above.
                             If dst_table.Rows(tableCount).Item(j + 1) <> "" Then
 
-                                Dim jch As String = upcmdname.Parameters(j + 1).ParameterName
+                                Dim jch As String = upcmdname.Parameters(j).ParameterName
                                 If jch = "C_NAME" _
                                 Or jch = "C_NAME_KANA" _
                                 Or jch = "C_ADDR" _

@@ -162,6 +162,80 @@ Public Class Issue10Tests
         f.Dispose()
     End Sub
 
+    ''' <summary>The names the main window lists under one kana tab.</summary>
+    Private Shared Function UnderTab(ByVal m As ForMain, ByVal tab As Integer) As List(Of String)
+        m.tbc_first.SelectedIndex = tab
+        TestDb.Fire(m.tbc_first, "Click")
+        Dim names As New List(Of String)
+        For Each item As Object In m.lb_customers.Items
+            names.Add(CStr(CType(item, DataRowView)("C_NAME")))
+        Next
+        Return names
+    End Function
+
+    <Fact>
+    Public Sub ImportedCustomersGoUnderTheTabOfTheirReading()
+        Dim folder As String = TestDb.Fresh()
+        Dim csv As String = Path.Combine(folder, "customers.csv")
+        File.WriteAllText(csv, "*,山田商店" & vbCrLf & "*,すずき工業" & vbCrLf, SJis)
+        Dim f As ForSet = OpenSet()
+        f.TabControl1.SelectedTab = f.tp_customer
+        f.txt_customer_path.Text = csv
+        TestDb.Fire(f.btn_read_customer, "Click")
+        TestDb.OnNextDialog(Sub(d)
+                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds)
+                                MoveField(c.lb_filds_list, c.btn_move_one, "C_NAME")
+                                c.btn_output.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.btn_fildset, "Click")
+        Dim captions As New List(Of String)
+        AnswerOK(captions)
+        TestDb.Fire(f.btn_customer_input, "Click")
+        Assert.Equal({"顧客情報"}, captions.ToArray())
+        f.Dispose()
+
+        ' The main window's や and さ tabs list them and show the first one's details.
+        Dim m As New ForMain
+        Assert.True(m.SetForm())
+        m.Show()
+        Dim boxes As New List(Of String)
+        TestDb.OnNextDialog(Sub(b)
+                                boxes.Add(b.Text)
+                                b.Close()
+                            End Sub)
+        Assert.Equal({"山田商店"}, UnderTab(m, 8).ToArray())
+        Assert.Equal("山田商店", m.lab_name.Text)
+        Assert.Equal({"すずき工業"}, UnderTab(m, 3).ToArray())
+        Assert.Equal("すずき工業", m.lab_name.Text)
+        Assert.Empty(boxes)
+        m.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ImportedPostalCodeFillsTheCustomerAddress()
+        Dim folder As String = TestDb.Fresh()
+        Dim csv As String = Path.Combine(folder, "KEN_ALL.CSV")
+        File.WriteAllText(csv, "13113,""150  "",""1500001"",""ﾄｳｷｮｳﾄ"",""ｼﾌﾞﾔｸ"",""ｼﾞﾝｸﾞｳﾏｴ"",""東京都"",""渋谷区"",""神宮前"",0,0,1,0,0,0" & vbCrLf, SJis)
+        Dim f As ForSet = OpenSet()
+        f.rb_2.Checked = True
+        f.TabControl2.SelectedTab = f.tp_postcode
+        f.txt_path.Text = csv
+        Dim captions As New List(Of String)
+        AnswerOK(captions)
+        TestDb.Fire(f.btn_pref_input, "Click")
+        Assert.Equal({"郵便番号"}, captions.ToArray())
+        f.Dispose()
+
+        Dim d As New ForEditCustomer
+        d.FormMode = ForEditCustomer.EnumFormMode.Insert
+        Assert.True(d.SetForm())
+        d.Show()
+        d.txt_POSTAL_CODE.Text = "1500001"
+        TestDb.Fire(d.txt_POSTAL_CODE, "LostFocus")
+        Assert.Equal("東京都渋谷区神宮前", d.txt_ADDR.Text)
+        d.Dispose()
+    End Sub
+
     <Fact>
     Public Sub ProductWithoutNameIsRefused()
         TestDb.Fresh()
