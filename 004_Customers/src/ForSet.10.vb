@@ -544,6 +544,9 @@ Partial Public Class ForSet
         dv.AllowEdit = False
         dv.AllowNew = False
 
+        ' Mono's DataGrid draws no rows for a reloaded view bound again as the same object, so the
+        ' grid is unbound first.
+        dg_product.DataSource = Nothing
         dg_product.DataSource = dv
         AdjustColWidth(dg_product, "table", New Integer() { _
                                                       CInt(Enum_product.product_no), _

@@ -62,7 +62,7 @@ Public Class Issue10Tests
         Assert.Equal("1000", proposed)
         Assert.Equal("ボールペン", ProductName("1000"))
         Assert.Equal("1001", CStr(TestDb.Scalar("select SYSTEM_VALUE from M_SYSTEM where SYSTE_ID='system_product_item_no'")))
-        Assert.Equal(1, f.dg_product.BindingContext(f.dg_product.DataSource).Count)
+        Assert.Equal(1, f.dg_product.VisibleRowCount)
 
         ' Double-click: edit the name.
         TestDb.OnNextDialog(Sub(d)
