@@ -636,6 +636,7 @@ Partial Public Class ForSet
         dv.AllowEdit = False
         dv.AllowNew = False
         '作ったビューにデータグリッドテーブルスタイル適用
+        dg_tax.DataSource = Nothing
         dg_tax.DataSource = dv
 
         '幅の一括設定

@@ -456,6 +456,7 @@ Partial Public Class ForSet
         v.AllowDelete = False
         v.AllowEdit = False
         v.AllowNew = False
+        dg_ip.DataSource = Nothing
         dg_ip.DataSource = v
         Dim r
         'ヘッダー

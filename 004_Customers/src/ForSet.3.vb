@@ -311,6 +311,7 @@ Partial Public Class ForSet
         dv.AllowDelete = False
         dv.AllowEdit = False
         dv.AllowNew = False
+        dg_employee.DataSource = Nothing
         dg_employee.DataSource = dv
 
         '取得カラムのみ設定

@@ -185,6 +185,7 @@ Partial Public Class ForSet
         dView.AllowDelete = False
         dView.AllowEdit = False
         dView.AllowNew = False
+        Me.dg_dmevent.DataSource = Nothing
         Me.dg_dmevent.DataSource = dView
         Dim col_width As Integer() = {0, 1, 2, 3}
         Module1.AdjustColWidth(Me.dg_dmevent, "table", col_width, False)

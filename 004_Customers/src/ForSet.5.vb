@@ -116,6 +116,7 @@ Partial Public Class ForSet
         dataview.AllowEdit = False
         dataview.AllowNew = False
 
+        dg_property.DataSource = Nothing
         dg_property.DataSource = dataview
         Dim ReturnValue
         Dim Col() As Integer = New Integer(2) {0, 1, 2}
