@@ -28,8 +28,8 @@ Partial Public Class ForSet
             ' Returning here still runs Finally, which restores the cursor.
             If System.IO.File.Exists(txt_product_path.Text.Trim) = False Then Return
 
-            ' Encoding.Default reads the file in the system ANSI code page, not UTF-8.
-            rd = New System.IO.StreamReader(txt_product_path.Text.Trim, System.Text.Encoding.Default)
+            ' The file is read as Shift-JIS, the encoding the product CSV export writes.
+            rd = New System.IO.StreamReader(txt_product_path.Text.Trim, System.Text.Encoding.GetEncoding("shift-jis"))
             'レコード数　商品の制限をかける
             Count = mdb.GetFirstColFirstRowValuedel("select count(ITEM_NO) from M_PRODUCT")
 
@@ -636,6 +636,7 @@ Partial Public Class ForSet
         dv.AllowEdit = False
         dv.AllowNew = False
         '作ったビューにデータグリッドテーブルスタイル適用
+        dg_tax.DataSource = Nothing
         dg_tax.DataSource = dv
 
         '幅の一括設定
