@@ -17,7 +17,7 @@ Public Class Issue13Tests
         "create table T_CUSTOMER_OUTITEMS(C_OUT_NO,C_OUT_FILD_VALUE,C_OUT_FILD_NAME);" &
         "create table M_SYSTEM(SYSTE_ID,SYSTEM_NAME,SYSTEM_VALUE,C_UPDATE);" &
         "create table M_PROPERTY(CATEGORY_NO,CATEGORY,INNER_NO,SORT_NO,P_VAL,DISP_FLG,C_UPDATE);" &
-        "insert into M_CUSTOMER(C_ID,C_NAME,C_REGDATE,C_UPDATE,WORDTYPE) values(7,'旧顧客','2005-04-01 00:00:00','2005-04-01 00:00:00',1);" &
+        "insert into M_CUSTOMER values(7,1,1,1,99,99,99,0,'旧顧客','あさひ',NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,'2005-04-01 00:00:00','1900-01-01 12:00:00',1,0,0,'2005-04-01 00:00:00',1);" &
         "insert into T_CALL(C_ID,CALL_DATE,MEMOS,C_UPDATE) values(7,'2005-05-01 10:00:00','旧コール','2005-05-01 10:00:00');" &
         "insert into M_EMPLOYEE(EMP_ID,EMP_NAME,AUTHORITY,PWD) values(1,'旧管理者','11111111','old'),(5,'佐藤','10000000','pw');" &
         "insert into M_SYSTEM values('system_fraction','端数処理','1','2005-01-01 00:00:00');" &
@@ -84,6 +84,14 @@ Public Class Issue13Tests
         Assert.Equal(" データ移行機能", Migrate(f, "全データ"))
         f.Dispose()
         AssertMigrated()
+        ' the main window lists the migrated customer under its kana tab
+        Dim m As New ForMain
+        Assert.True(m.SetForm())
+        m.Show()
+        m.tbc_first.SelectedIndex = 1
+        TestDb.Fire(m.tbc_first, "Click")
+        Assert.Equal("旧顧客", m.lab_name.Text)
+        m.Dispose()
     End Sub
 
     <Fact>
