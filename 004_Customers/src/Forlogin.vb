@@ -51,6 +51,8 @@ Public Class Forlogin
                 .DisplayMember = "EMP_NAME"
                 .ValueMember = "EMP_ID"
             End With
+            ' The mouse-over hints start as the settings window last saved them.
+            helptextfalg = (db.GetFirstColFirstRowValue("select SYSTEM_VALUE from M_SYSTEM where SYSTE_ID='system_helptext'") = "ON")
             Me.BackColor = System.Drawing.Color.FromArgb(250, 247, 238)
             bret = True
         Catch ex As Exception

@@ -113,6 +113,19 @@ Public Class Issue9Tests
     End Sub
 
     <Fact>
+    Public Sub HintsSwitchedOnAreOnAtTheNextLogin()
+        TestDb.Fresh()
+        Dim f As ForSet = OpenSet()
+        TestDb.Fire(f.cb_on, "Click")
+        f.Dispose()
+        Module1.helptextfalg = False
+        Dim login As New Forlogin
+        Assert.True(login.SetForm())
+        Assert.True(Module1.helptextfalg)
+        login.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub BackupCopiesTheDatabaseFile()
         Dim folder As String = TestDb.Fresh()
         Dim f As ForSet = OpenSet()
