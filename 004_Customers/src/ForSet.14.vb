@@ -357,7 +357,7 @@ Partial Public Class ForSet
 
         Dim config_sw As System.IO.StreamWriter
 
-        ' The file is deleted and written anew, so it holds only the five appSettings keys below,
+        ' The file is deleted and written anew, so it holds only the six appSettings keys below,
         ' and any other setting it had is lost. .NET reads this exe's config at startup, which is
         ' why the message asks for a restart.
         Dim Configfilename As String = System.AppDomain.CurrentDomain.BaseDirectory & "kokyakubanrai.exe.config"
@@ -398,6 +398,8 @@ Partial Public Class ForSet
             config_sw.WriteLine("<add key=" & """" & "FileFolder" & """" & " value=" & """" & strFileFolder & """" & "/>")
             config_sw.WriteLine("<add key=" & """" & "ExcelFolder" & """" & " value=" & """" & strExcelFolder & """" & "/>")
             config_sw.WriteLine("<add key=" & """" & "LicenseFolder" & """" & " value=" & """" & strLicenseFolder & """" & "/>")
+            ' The backup folder of deleted files, as the installer writes it.
+            config_sw.WriteLine("<add key=" & """" & "BackupFolder" & """" & " value=" & """" & strFileFolder & "" & "BackupFolder" & """" & "/>")
             config_sw.WriteLine("<add key=" & """" & "SystemBs" & """" & " value=" & """" & strSyestemBs & """" & "/>")
             config_sw.WriteLine("</appSettings>")
             config_sw.WriteLine("</configuration>")
