@@ -4,7 +4,8 @@
 set -eo pipefail
 cd "$(dirname "$0")/.."
 dotnet build Customers.slnx -v q -nologo
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
+packages=$(dotnet nuget locals global-packages -l | sed "s/^global-packages: //")
+runner=$(ls "$packages"xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 export MONO_IOMAP=all
 export FONTCONFIG_FILE="$PWD/bin/fonts.conf"
 cmd=(mono --debug "$runner" bin/tests/Customers.Tests.dll -noshadow -noappdomain -parallel none "$@")
