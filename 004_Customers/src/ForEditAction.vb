@@ -146,25 +146,17 @@ Public Class ForEditAction
 
     Private Sub SetActionControls(ByVal action As ActionInfo)
         With action
-            SetCombValue(Me.cmb_SALES_ACT, .ProSALES_ACT)
+            Me.cmb_SALES_ACT.SelectedValue = .ProSALES_ACT
             Me.dtp_ACT_DATE.Value = .ProACT_DATE
             If .ProRESPONSE = ECondition.ConditionActive Then
                 Me.rdb_have.Checked = True
             Else
                 Me.rdb_no.Checked = True
             End If
-            SetCombValue(Me.cmb_event, .ProEVNET_ID)
-            SetCombValue(Me.cmb_employee_action, .ProEMPLOYEE)
+            Me.cmb_event.SelectedValue = .ProEVNET_ID
+            Me.cmb_employee_action.SelectedValue = .ProEMPLOYEE
             Me.txt_MEMO_ACTION.Text = .ProMEMO
         End With
-    End Sub
-
-    ''' <summary>
-    ''' Selects the row whose value is the stored code. The code is converted to the list column's
-    ''' own type first, because the list compares values without converting them.
-    ''' </summary>
-    Private Sub SetCombValue(ByVal cmb As ComboBox, ByVal value As Decimal)
-        cmb.SelectedValue = Convert.ChangeType(value, CType(cmb.DataSource, DataTable).Columns(cmb.ValueMember).DataType)
     End Sub
 
     Private Sub SetActionItem()

@@ -132,21 +132,13 @@ Public Class ForEditBusiness
 
     Private Sub SetBusinessControls(ByVal business As BusinesslogInfo)
         With business
-            SetCombValue(Me.cmb_B_STATUS, .ProB_STATUS)
+            Me.cmb_B_STATUS.SelectedValue = .ProB_STATUS
             Me.dtp_B_DATE.Value = .ProB_DATE
             Me.txt_B_NAME.Text = .ProB_NAME
-            SetCombValue(Me.cmb_B_JUCHU, .ProB_JUCHU)
-            SetCombValue(Me.cmb_employee_business, .ProEMPLOYEE)
+            Me.cmb_B_JUCHU.SelectedValue = .ProB_JUCHU
+            Me.cmb_employee_business.SelectedValue = .ProEMPLOYEE
             Me.txt_MEMO_BUSINESS.Text = .ProMEMO
         End With
-    End Sub
-
-    ''' <summary>
-    ''' Selects the row whose value is the stored code. The code is converted to the list column's
-    ''' own type first, because the list compares values without converting them.
-    ''' </summary>
-    Private Sub SetCombValue(ByVal cmb As ComboBox, ByVal value As Decimal)
-        cmb.SelectedValue = Convert.ChangeType(value, CType(cmb.DataSource, DataTable).Columns(cmb.ValueMember).DataType)
     End Sub
 
     Private Sub SetBusinessItem()

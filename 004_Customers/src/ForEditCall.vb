@@ -141,28 +141,20 @@ Public Class ForEditCall
 
     Private Sub SetCallControls(ByVal callitem As CallInfo)
         With callitem
-            SetCombValue(Me.cmb_CALL_KUBUN, .ProCALL_KUBUN)
+            Me.cmb_CALL_KUBUN.SelectedValue = .ProCALL_KUBUN
             Me.dtp_CALL_DATE.Value = .ProCALL_DATE
-            SetCombValue(Me.cmb_CALL_VAL, .ProCALL_VAL)
-            SetCombValue(Me.cmb_RECV, .ProRECV)
-            SetCombValue(Me.cmb_employee_call, .ProEMPLOYEE)
+            Me.cmb_CALL_VAL.SelectedValue = .ProCALL_VAL
+            Me.cmb_RECV.SelectedValue = .ProRECV
+            Me.cmb_employee_call.SelectedValue = .ProEMPLOYEE
             Me.txt_MEMO_CALL.Text = .ProMEMO
             ' -1 is "no solution chosen".
-            If .ProSOLUTE <> -1 Then SetCombValue(Me.cmb_SOLUTE, .ProSOLUTE)
+            If .ProSOLUTE <> -1 Then Me.cmb_SOLUTE.SelectedValue = .ProSOLUTE
             ' The 1900 date stored by an unchecked box leaves the box unchecked.
             If .ProSOL_DATE.Year > 1900 Then
                 Me.ckb_SOL_DATE.Checked = True
                 Me.dtp_SOL_DATE.Value = .ProSOL_DATE
             End If
         End With
-    End Sub
-
-    ''' <summary>
-    ''' Selects the row whose value is the stored code. The code is converted to the list column's
-    ''' own type first, because the list compares values without converting them.
-    ''' </summary>
-    Private Sub SetCombValue(ByVal cmb As ComboBox, ByVal value As Decimal)
-        cmb.SelectedValue = Convert.ChangeType(value, CType(cmb.DataSource, DataTable).Columns(cmb.ValueMember).DataType)
     End Sub
 
     Private Sub SetCallItem()

@@ -197,14 +197,6 @@ Public Class ForEditMitsumori
     End Function
 
     ''' <summary>
-    ''' SelectedValue finds a value of the list column's own type, which for EMP_ID may differ from the
-    ''' Decimal kept in the header.
-    ''' </summary>
-    Private Sub SelectEmployee(ByVal empid As Decimal)
-        Me.cmb_EMPLOYEE.SelectedValue = Convert.ChangeType(empid, CType(Me.cmb_EMPLOYEE.DataSource, DataTable).Columns("EMP_ID").DataType)
-    End Sub
-
-    ''' <summary>
     ''' The rate (%) of the M_TAX period that holds the given day, or 0 when none does.
     ''' </summary>
     Private Function GetTaxVal(ByVal day As DateTime) As Double
@@ -238,7 +230,7 @@ Public Class ForEditMitsumori
         Me.dtp_NOUHIN_DATE.Value = Now
         Me.dtp_M_CREDATE.Value = Now
         Me.dtp_M_YUKOUDATE.Value = Now.AddMonths(1)
-        SelectEmployee(EMPLOYEE_ing.ProEMP_ID)
+        Me.cmb_EMPLOYEE.SelectedValue = EMPLOYEE_ing.ProEMP_ID
         Me.txt_BIKOU.Text = ""
     End Sub
 
@@ -251,7 +243,7 @@ Public Class ForEditMitsumori
             Me.cmb_SHIHARAI.SelectedValue = .ProSHIHARAI
             Me.dtp_M_CREDATE.Value = .ProM_CREDATE
             Me.dtp_M_YUKOUDATE.Value = .ProM_YUKOUDATE
-            SelectEmployee(.ProEMPLOYEE)
+            Me.cmb_EMPLOYEE.SelectedValue = .ProEMPLOYEE
             Me.txt_BIKOU.Text = .ProBIKOU
         End With
     End Sub

@@ -187,14 +187,6 @@ Public Class ForEditSkyu
     End Function
 
     ''' <summary>
-    ''' SelectedValue finds a value of the list column's own type, which for EMP_ID may differ from the
-    ''' Decimal kept in the header.
-    ''' </summary>
-    Private Sub SelectEmployee(ByVal empid As Decimal)
-        Me.cmb_EMPLOYEE.SelectedValue = Convert.ChangeType(empid, CType(Me.cmb_EMPLOYEE.DataSource, DataTable).Columns("EMP_ID").DataType)
-    End Sub
-
-    ''' <summary>
     ''' The rate (%) of the M_TAX period that holds the given day, or 0 when none does.
     ''' </summary>
     Private Function GetTaxVal(ByVal day As DateTime) As Double
@@ -227,7 +219,7 @@ Public Class ForEditSkyu
         Me.dtp_S_DATE.Value = Now
         Me.dtp_S_SHIHARAIDATE.Value = Now.AddMonths(1)
         Me.rb_mikaisyu.Checked = True
-        SelectEmployee(EMPLOYEE_ing.ProEMP_ID)
+        Me.cmb_EMPLOYEE.SelectedValue = EMPLOYEE_ing.ProEMP_ID
         Me.txt_BIKOU.Text = ""
     End Sub
 
@@ -244,7 +236,7 @@ Public Class ForEditSkyu
             Else
                 Me.rb_mikaisyu.Checked = True
             End If
-            SelectEmployee(.ProEMPLOYEE)
+            Me.cmb_EMPLOYEE.SelectedValue = .ProEMPLOYEE
             Me.txt_BIKOU.Text = .ProBIKOU
         End With
     End Sub

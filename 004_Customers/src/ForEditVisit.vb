@@ -128,19 +128,11 @@ Public Class ForEditVisit
 
     Private Sub SetVistControls(ByVal vist As VisitlogInfo)
         With vist
-            SetCombValue(Me.cmb_V_MOTIVE, .ProV_MOTIVE)
+            Me.cmb_V_MOTIVE.SelectedValue = .ProV_MOTIVE
             Me.dtp_vist_DATE.Value = .ProV_DATE
-            SetCombValue(Me.cmb_employee_vist, .ProEMPLOYEE)
+            Me.cmb_employee_vist.SelectedValue = .ProEMPLOYEE
             Me.txt_MEMO_VIST.Text = .ProV_MEMO
         End With
-    End Sub
-
-    ''' <summary>
-    ''' Selects the row whose value is the stored code. The code is converted to the list column's
-    ''' own type first, because the list compares values without converting them.
-    ''' </summary>
-    Private Sub SetCombValue(ByVal cmb As ComboBox, ByVal value As Decimal)
-        cmb.SelectedValue = Convert.ChangeType(value, CType(cmb.DataSource, DataTable).Columns(cmb.ValueMember).DataType)
     End Sub
 
     Private Sub SetVistItem()

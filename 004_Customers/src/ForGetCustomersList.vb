@@ -372,21 +372,11 @@ Partial Public Class ForGetCustomersList
                     Case "TextBox"
                         CType(ctls(0), TextBox).Text = conditionItem.ProControl_Value
                     Case "ComboBox"
-                        SetCombValue(CType(ctls(0), ComboBox), CDec(conditionItem.ProControl_Value))
+                        CType(ctls(0), ComboBox).SelectedValue = CDec(conditionItem.ProControl_Value)
                     Case "DateTimePicker"
                         cb_C_REGDATE.Checked = True
                         CType(ctls(0), DateTimePicker).Value = CDate(conditionItem.ProControl_Value)
                 End Select
-            End If
-        Next
-    End Sub
-
-    Private Sub SetCombValue(ByVal cmb As ComboBox, ByVal value As Decimal)
-        Dim i As Integer
-        For i = 0 To cmb.Items.Count - 1
-            If CDec(CType(cmb.Items(i), DataRowView)("INNER_NO")) = value Then
-                cmb.SelectedIndex = i
-                Exit Sub
             End If
         Next
     End Sub
