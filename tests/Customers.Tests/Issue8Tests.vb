@@ -6,11 +6,12 @@ Imports System.Text
 Imports System.Threading
 
 ''' <summary>A small SMTP server on 127.0.0.1 that takes every message, refusing one recipient
-''' address with 550, and keeps each accepted message's recipient and decoded body.</summary>
+''' address with 550, and keeps each accepted message's recipient and decoded body, and the message as sent.</summary>
 Friend Class LocalSmtp
     Private ReadOnly listener As New TcpListener(IPAddress.Loopback, 0)
     Private ReadOnly refused As String
     Public ReadOnly Messages As New List(Of KeyValuePair(Of String, String))
+    Public ReadOnly Raw As New List(Of String)
 
     Public Sub New(ByVal refusedAddress As String)
         refused = refusedAddress
@@ -50,6 +51,7 @@ Friend Class LocalSmtp
                             If line = "." Then
                                 SyncLock Messages
                                     Messages.Add(New KeyValuePair(Of String, String)(rcpt, Decode(data.ToString())))
+                                    Raw.Add(data.ToString())
                                 End SyncLock
                                 data = Nothing
                                 reply("250 queued")
@@ -74,6 +76,7 @@ Friend Class LocalSmtp
         Catch ex As SocketException
             ' Stop closed the listener.
         Catch ex As ObjectDisposedException
+        Catch ex As InvalidOperationException
         End Try
     End Sub
 
