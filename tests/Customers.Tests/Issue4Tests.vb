@@ -11,14 +11,6 @@ Public Class Issue4Tests
         Return m
     End Function
 
-    ''' <summary>Closes the next message box with OK and keeps its caption.</summary>
-    Private Sub AnswerOK(ByVal captions As List(Of String))
-        TestDb.OnNextDialog(Sub(box)
-                                captions.Add(box.Text)
-                                box.DialogResult = DialogResult.OK
-                            End Sub)
-    End Sub
-
     ''' <summary>Fills every field of the open negotiation dialog with the first choices.</summary>
     Private Sub FillBusiness(ByVal d As ForEditBusiness, ByVal name As String)
         d.cmb_B_STATUS.SelectedIndex = 0

@@ -10,14 +10,6 @@ Public Class Issue6Tests
         Return m
     End Function
 
-    ''' <summary>Closes the next message box with OK and keeps its caption.</summary>
-    Private Sub AnswerOK(ByVal captions As List(Of String))
-        TestDb.OnNextDialog(Sub(box)
-                                captions.Add(box.Text)
-                                box.DialogResult = DialogResult.OK
-                            End Sub)
-    End Sub
-
     <Fact>
     Public Sub File_AttachEditMemoDelete_MovesCopyToBackup()
         Dim folder As String = TestDb.Fresh()

@@ -83,4 +83,12 @@ Public Module TestDb
         m.Invoke(ctl, New Object() {If(e, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Closes the next message box with OK and keeps its caption.</summary>
+    Public Sub AnswerOK(ByVal captions As List(Of String))
+        OnNextDialog(Sub(box)
+                         captions.Add(box.Text)
+                         box.DialogResult = DialogResult.OK
+                     End Sub)
+    End Sub
+
 End Module
