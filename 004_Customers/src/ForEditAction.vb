@@ -81,13 +81,13 @@ Public Class ForEditAction
                     If maction Is Nothing Then Exit Try
                     '販売促進活動
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_SALES_ACT, cn, PROPERTY_CIFM1, "", False, maction.ProSALES_ACT)
-                    Init_Comb_Employee(db, maction.ProEMPLOYEE)
+                    Set_Comb_Employee(Me.cmb_employee_action, db, maction.ProEMPLOYEE)
                     .Text = "   販売促進履歴を修正"
                 Else
                     ' A new entry has nothing stored to delete.
                     Me.btn_del.Visible = False
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_SALES_ACT, cn, PROPERTY_CIFM1, "", True, -1D)
-                    Init_Comb_Employee(db, -1D)
+                    Set_Comb_Employee(Me.cmb_employee_action, db, -1D)
                     .Text = "   販売促進履歴を新規追加"
                 End If
                 Init_Comb_Event(db)
@@ -105,21 +105,6 @@ Public Class ForEditAction
         End Try
         Return bret
     End Function
-
-    ''' <summary>
-    ''' 対応スタッフ: the employees not retired (STATUS 2), plus the stored one when it is.
-    ''' </summary>
-    Private Sub Init_Comb_Employee(ByVal db As SqlBasic, ByVal nowvalue As Decimal)
-        Dim ds As New DataSet
-        Dim para As New OleDb.OleDbParameter("EMP_ID", OleDb.OleDbType.Numeric)
-        para.Value = nowvalue
-        db.GetItems("select EMP_ID,EMP_NAME from M_EMPLOYEE where STATUS<>2 or EMP_ID=?", ds, "table", para)
-        With Me.cmb_employee_action
-            .DataSource = ds.Tables(0)
-            .DisplayMember = "EMP_NAME"
-            .ValueMember = "EMP_ID"
-        End With
-    End Sub
 
     ''' <summary>
     ''' 案内ID: the DM events, newest first.

@@ -81,14 +81,14 @@ Public Class ForEditBusiness
                     '交渉ステータス・受注見込み
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_B_STATUS, cn, PROPERTY_NEGKB, "", False, mbusiness.ProB_STATUS)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_B_JUCHU, cn, PROPERTY_ODRPR, "", False, mbusiness.ProB_JUCHU)
-                    Init_Comb_Employee(db, mbusiness.ProEMPLOYEE)
+                    Set_Comb_Employee(Me.cmb_employee_business, db, mbusiness.ProEMPLOYEE)
                     .Text = "   交渉履歴を修正"
                 Else
                     ' A new entry has nothing stored to delete.
                     Me.btn_del.Visible = False
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_B_STATUS, cn, PROPERTY_NEGKB, "", True, -1D)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_B_JUCHU, cn, PROPERTY_ODRPR, "", True, -1D)
-                    Init_Comb_Employee(db, -1D)
+                    Set_Comb_Employee(Me.cmb_employee_business, db, -1D)
                     .Text = "   交渉履歴を新規追加"
                 End If
 
@@ -105,21 +105,6 @@ Public Class ForEditBusiness
         End Try
         Return bret
     End Function
-
-    ''' <summary>
-    ''' 担当者: the employees not retired (STATUS 2), plus the stored one when it is.
-    ''' </summary>
-    Private Sub Init_Comb_Employee(ByVal db As SqlBasic, ByVal nowvalue As Decimal)
-        Dim ds As New DataSet
-        Dim para As New OleDb.OleDbParameter("EMP_ID", OleDb.OleDbType.Numeric)
-        para.Value = nowvalue
-        db.GetItems("select EMP_ID,EMP_NAME from M_EMPLOYEE where STATUS<>2 or EMP_ID=?", ds, "table", para)
-        With Me.cmb_employee_business
-            .DataSource = ds.Tables(0)
-            .DisplayMember = "EMP_NAME"
-            .ValueMember = "EMP_ID"
-        End With
-    End Sub
 
     Private Sub ClearBusinessControls()
         Me.cmb_B_STATUS.SelectedIndex = -1

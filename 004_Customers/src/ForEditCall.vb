@@ -83,7 +83,7 @@ Public Class ForEditCall
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_CALL_VAL, cn, PROPERTY_QTKBN, "", False, mcall.ProCALL_VAL)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_RECV, cn, PROPERTY_RECVM, "", False, mcall.ProRECV)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_SOLUTE, cn, PROPERTY_SOLUT, "", False, mcall.ProSOLUTE)
-                    Init_Comb_Employee(db, mcall.ProEMPLOYEE)
+                    Set_Comb_Employee(Me.cmb_employee_call, db, mcall.ProEMPLOYEE)
                     .Text = "   お問合せ履歴を修正"
                 Else
                     ' A new entry has nothing stored to delete.
@@ -92,7 +92,7 @@ Public Class ForEditCall
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_CALL_VAL, cn, PROPERTY_QTKBN, "", True, -1D)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_RECV, cn, PROPERTY_RECVM, "", True, -1D)
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_SOLUTE, cn, PROPERTY_SOLUT, "", True, -1D)
-                    Init_Comb_Employee(db, -1D)
+                    Set_Comb_Employee(Me.cmb_employee_call, db, -1D)
                     .Text = "   お問合せ履歴を新規追加"
                 End If
 
@@ -109,21 +109,6 @@ Public Class ForEditCall
         End Try
         Return bret
     End Function
-
-    ''' <summary>
-    ''' 対応スタッフ: the employees not retired (STATUS 2), plus the stored one when it is.
-    ''' </summary>
-    Private Sub Init_Comb_Employee(ByVal db As SqlBasic, ByVal nowvalue As Decimal)
-        Dim ds As New DataSet
-        Dim para As New OleDb.OleDbParameter("EMP_ID", OleDb.OleDbType.Numeric)
-        para.Value = nowvalue
-        db.GetItems("select EMP_ID,EMP_NAME from M_EMPLOYEE where STATUS<>2 or EMP_ID=?", ds, "table", para)
-        With Me.cmb_employee_call
-            .DataSource = ds.Tables(0)
-            .DisplayMember = "EMP_NAME"
-            .ValueMember = "EMP_ID"
-        End With
-    End Sub
 
     Private Sub ClearCallControls()
         Me.cmb_CALL_KUBUN.SelectedIndex = -1

@@ -80,13 +80,13 @@ Public Class ForEditVisit
                     If mvist Is Nothing Then Exit Try
                     '来訪動機
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_V_MOTIVE, cn, PROPERTY_CMTV1, "", False, mvist.ProV_MOTIVE)
-                    Init_Comb_Employee(db, mvist.ProEMPLOYEE)
+                    Set_Comb_Employee(Me.cmb_employee_vist, db, mvist.ProEMPLOYEE)
                     .Text = "   来訪履歴を修正"
                 Else
                     ' A new entry has nothing stored to delete.
                     Me.btn_del.Visible = False
                     Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_V_MOTIVE, cn, PROPERTY_CMTV1, "", True, -1D)
-                    Init_Comb_Employee(db, -1D)
+                    Set_Comb_Employee(Me.cmb_employee_vist, db, -1D)
                     .Text = "   来訪履歴を新規追加"
                 End If
 
@@ -103,21 +103,6 @@ Public Class ForEditVisit
         End Try
         Return bret
     End Function
-
-    ''' <summary>
-    ''' 担当者: the employees not retired (STATUS 2), plus the stored one when it is.
-    ''' </summary>
-    Private Sub Init_Comb_Employee(ByVal db As SqlBasic, ByVal nowvalue As Decimal)
-        Dim ds As New DataSet
-        Dim para As New OleDb.OleDbParameter("EMP_ID", OleDb.OleDbType.Numeric)
-        para.Value = nowvalue
-        db.GetItems("select EMP_ID,EMP_NAME from M_EMPLOYEE where STATUS<>2 or EMP_ID=?", ds, "table", para)
-        With Me.cmb_employee_vist
-            .DataSource = ds.Tables(0)
-            .DisplayMember = "EMP_NAME"
-            .ValueMember = "EMP_ID"
-        End With
-    End Sub
 
     Private Sub ClearVistControls()
         Me.cmb_V_MOTIVE.SelectedIndex = -1

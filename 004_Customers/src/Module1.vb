@@ -235,6 +235,21 @@ Module Module1
             DataAp = Nothing
         End Try
     End Sub
+    ''' <summary>
+    ''' The staff list of a history entry: the employees not retired (STATUS 2), plus the stored one
+    ''' when it is.
+    ''' </summary>
+    Public Sub Set_Comb_Employee(ByVal pctlComb As ComboBox, ByVal db As SqlBasic, ByVal nowvalue As Decimal)
+        Dim ds As New DataSet
+        Dim para As New OleDb.OleDbParameter("EMP_ID", OleDb.OleDbType.Numeric)
+        para.Value = nowvalue
+        db.GetItems("select EMP_ID,EMP_NAME from M_EMPLOYEE where STATUS<>2 or EMP_ID=?", ds, "table", para)
+        With pctlComb
+            .DataSource = ds.Tables(0)
+            .DisplayMember = "EMP_NAME"
+            .ValueMember = "EMP_ID"
+        End With
+    End Sub
     Public Function IsValidEmail(ByVal strIn As String) As Boolean
         ' Return true if strIn is in valid e-mail format. 
         Return Regex.IsMatch(strIn, _
