@@ -118,8 +118,8 @@ Imports System.Configuration.Install
         Try
             ' forread asks first; the readme opens only when the user chooses to read it.
             frm.ShowDialog()
-            ' Opens the readme with its associated program through the shell.
-            If frm.FormState = forread.EnumFormEnd.read Then Process.Start(Context.Parameters.Item("targetdir") & "readme.txt")
+            ' Opens the readme through the desktop's opener (Mono's shell-execute of a document fails).
+            If frm.FormState = forread.EnumFormEnd.read Then Process.Start("xdg-open", """" & Context.Parameters.Item("targetdir") & "readme.txt""")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
         Finally

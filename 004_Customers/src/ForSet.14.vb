@@ -399,7 +399,7 @@ Partial Public Class ForSet
             config_sw.WriteLine("<add key=" & """" & "ExcelFolder" & """" & " value=" & """" & strExcelFolder & """" & "/>")
             config_sw.WriteLine("<add key=" & """" & "LicenseFolder" & """" & " value=" & """" & strLicenseFolder & """" & "/>")
             ' The backup folder of deleted files, as the installer writes it.
-            config_sw.WriteLine("<add key=" & """" & "BackupFolder" & """" & " value=" & """" & strFileFolder & "" & "BackupFolder" & """" & "/>")
+            config_sw.WriteLine("<add key=" & """" & "BackupFolder" & """" & " value=" & """" & strFileFolder & "\" & "BackupFolder" & """" & "/>")
             config_sw.WriteLine("<add key=" & """" & "SystemBs" & """" & " value=" & """" & strSyestemBs & """" & "/>")
             config_sw.WriteLine("</appSettings>")
             config_sw.WriteLine("</configuration>")

@@ -40,23 +40,22 @@ Public Class Issue15Tests
         Assert.True(text.Length < 5000)
     End Sub
 
-    <Fact>
-    Public Sub AfterInstallAsksAndOpensNoReadmeWhenDeclined()
-        Dim folder As String = TestDb.Fresh()
-        Dim inst As DBCustom.DBCustom = Install(folder)
-        Dim asked As Form = Nothing
-        Dim okImage As Image = Nothing
+    ''' <summary>Raises AfterInstall as installutil does and answers forread with the radio button
+    ''' choice; asked and okImage tell what forread showed. Returns the caption of any other dialog
+    ''' (the error box of a failed attempt to open the readme), which is closed, or Nothing.</summary>
+    Private Function AfterInstall(ByVal inst As DBCustom.DBCustom, ByVal choice As String, ByRef asked As Form, ByRef okImage As Image) As String
+        Dim shown As Form = Nothing
+        Dim image As Image = Nothing
         Dim before As New List(Of Form)(Application.OpenForms.Cast(Of Form)())
         Dim other As String = Nothing
-        ' declines in forread; any other dialog (the error of an attempt to open the readme) is noted and closed
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms
-                                   If Not (f.Modal AndAlso f.Visible) OrElse f Is asked OrElse before.Contains(f) Then Continue For
+                                   If Not (f.Modal AndAlso f.Visible) OrElse f Is shown OrElse before.Contains(f) Then Continue For
                                    If f.Name = "forread" Then
-                                       asked = f
-                                       okImage = CType(f.Controls("pb_ok"), PictureBox).BackgroundImage
-                                       CType(f.Controls("rd_2"), RadioButton).Checked = True
+                                       shown = f
+                                       image = CType(f.Controls("pb_ok"), PictureBox).BackgroundImage
+                                       CType(f.Controls(choice), RadioButton).Checked = True
                                        TestDb.Fire(f.Controls("pb_ok"), "Click")
                                    Else
                                        other = f.Text
@@ -66,12 +65,44 @@ Public Class Issue15Tests
                                Next
                            End Sub
         t.Start()
-        ' installutil raises AfterInstall after Install
         GetType(System.Configuration.Install.Installer).GetMethod("OnAfterInstall", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(inst, New Object() {New Hashtable})
         t.Dispose()
+        asked = shown
+        okImage = image
+        Return other
+    End Function
+
+    <Fact>
+    Public Sub AfterInstallAsksAndOpensNoReadmeWhenDeclined()
+        Dim folder As String = TestDb.Fresh()
+        Dim asked As Form = Nothing
+        Dim okImage As Image = Nothing
+        Assert.Null(AfterInstall(Install(folder), "rd_2", asked, okImage))
         Assert.NotNull(asked)
         Assert.NotNull(okImage)
-        Assert.Null(other)
+    End Sub
+
+    ' Issue 22: the choice to read hands readme.txt of the target folder to the desktop's opener.
+    <Fact>
+    Public Sub ReadChoiceHandsTheReadmeToXdgOpen()
+        Dim folder As String = TestDb.Fresh()
+        Dim opened As String = Path.Combine(folder, "opened.txt")
+        Dim bin As String = Path.Combine(folder, "bin")
+        Directory.CreateDirectory(bin)
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim pathBefore As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & pathBefore)
+        Try
+            Assert.Null(AfterInstall(Install(folder), "rd_1", Nothing, Nothing))
+        Finally
+            Environment.SetEnvironmentVariable("PATH", pathBefore)
+        End Try
+        For i As Integer = 1 To 50
+            If File.Exists(opened) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.Equal(folder & "/readme.txt", File.ReadAllText(opened).Trim())
     End Sub
 
 End Class
