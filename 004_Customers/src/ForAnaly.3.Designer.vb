@@ -269,7 +269,6 @@ Partial Class ForAnaly
         Me.cmb_ITEM_CATEGORY3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY3.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY3.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY3.Location = New System.Drawing.Point(96, 136)
         Me.cmb_ITEM_CATEGORY3.Name = "cmb_ITEM_CATEGORY3"
         Me.cmb_ITEM_CATEGORY3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -294,7 +293,6 @@ Partial Class ForAnaly
         Me.cmb_ITEM_CATEGORY2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY2.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY2.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY2.Location = New System.Drawing.Point(96, 112)
         Me.cmb_ITEM_CATEGORY2.Name = "cmb_ITEM_CATEGORY2"
         Me.cmb_ITEM_CATEGORY2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -319,7 +317,6 @@ Partial Class ForAnaly
         Me.cmb_ITEM_CATEGORY1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY1.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY1.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY1.Location = New System.Drawing.Point(96, 88)
         Me.cmb_ITEM_CATEGORY1.Name = "cmb_ITEM_CATEGORY1"
         Me.cmb_ITEM_CATEGORY1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -390,7 +387,6 @@ Partial Class ForAnaly
         Me.cmb_employee_skyu.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_skyu.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_skyu.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_skyu.ItemHeight = 12
         Me.cmb_employee_skyu.Location = New System.Drawing.Point(96, 160)
         Me.cmb_employee_skyu.Name = "cmb_employee_skyu"
         Me.cmb_employee_skyu.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -433,7 +429,6 @@ Partial Class ForAnaly
         Me.cmb_SOLUTE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_SOLUTE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_SOLUTE.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_SOLUTE.ItemHeight = 12
         Me.cmb_SOLUTE.Location = New System.Drawing.Point(96, 96)
         Me.cmb_SOLUTE.Name = "cmb_SOLUTE"
         Me.cmb_SOLUTE.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -458,7 +453,6 @@ Partial Class ForAnaly
         Me.cmb_CALL_VAL.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_CALL_VAL.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_CALL_VAL.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_CALL_VAL.ItemHeight = 12
         Me.cmb_CALL_VAL.Location = New System.Drawing.Point(96, 64)
         Me.cmb_CALL_VAL.Name = "cmb_CALL_VAL"
         Me.cmb_CALL_VAL.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -502,7 +496,6 @@ Partial Class ForAnaly
         Me.cmb_employee_call.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_call.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_call.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_call.ItemHeight = 12
         Me.cmb_employee_call.Location = New System.Drawing.Point(96, 128)
         Me.cmb_employee_call.Name = "cmb_employee_call"
         Me.cmb_employee_call.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -536,7 +529,6 @@ Partial Class ForAnaly
         Me.cmb_y.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_y.Font = New System.Drawing.Font("MS Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_y.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_y.ItemHeight = 12
         Me.cmb_y.Location = New System.Drawing.Point(80, 184)
         Me.cmb_y.Name = "cmb_y"
         Me.cmb_y.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -584,7 +576,6 @@ Partial Class ForAnaly
         Me.cmb_V_MOTIVE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_V_MOTIVE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_V_MOTIVE.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_V_MOTIVE.ItemHeight = 12
         Me.cmb_V_MOTIVE.Location = New System.Drawing.Point(96, 64)
         Me.cmb_V_MOTIVE.Name = "cmb_V_MOTIVE"
         Me.cmb_V_MOTIVE.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -609,7 +600,6 @@ Partial Class ForAnaly
         Me.cmb_employee_visit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_visit.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_visit.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_visit.ItemHeight = 12
         Me.cmb_employee_visit.Location = New System.Drawing.Point(96, 96)
         Me.cmb_employee_visit.Name = "cmb_employee_visit"
         Me.cmb_employee_visit.RightToLeft = System.Windows.Forms.RightToLeft.No

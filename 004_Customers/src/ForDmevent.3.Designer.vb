@@ -252,7 +252,6 @@ Partial Public Class ForDmevent
         Me.cmb_employee_vist.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_vist.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_vist.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_vist.ItemHeight = 12
         Me.cmb_employee_vist.Location = New System.Drawing.Point(88, 64)
         Me.cmb_employee_vist.Name = "cmb_employee_vist"
         Me.cmb_employee_vist.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -290,7 +289,6 @@ Partial Public Class ForDmevent
         Me.cmb_V_MOTIVE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_V_MOTIVE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_V_MOTIVE.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_V_MOTIVE.ItemHeight = 12
         Me.cmb_V_MOTIVE.Location = New System.Drawing.Point(88, 24)
         Me.cmb_V_MOTIVE.Name = "cmb_V_MOTIVE"
         Me.cmb_V_MOTIVE.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -310,7 +308,6 @@ Partial Public Class ForDmevent
         Me.cmb_select.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_select.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_select.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_select.ItemHeight = 13
         Me.cmb_select.Location = New System.Drawing.Point(200, 16)
         Me.cmb_select.Name = "cmb_select"
         Me.cmb_select.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -369,7 +366,6 @@ Partial Public Class ForDmevent
         Me.cmb_employee_call.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_call.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_call.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_call.ItemHeight = 12
         Me.cmb_employee_call.Location = New System.Drawing.Point(104, 80)
         Me.cmb_employee_call.Name = "cmb_employee_call"
         Me.cmb_employee_call.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -422,7 +418,6 @@ Partial Public Class ForDmevent
         Me.cmb_SOLUTE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_SOLUTE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_SOLUTE.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_SOLUTE.ItemHeight = 12
         Me.cmb_SOLUTE.Location = New System.Drawing.Point(320, 80)
         Me.cmb_SOLUTE.Name = "cmb_SOLUTE"
         Me.cmb_SOLUTE.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -442,7 +437,6 @@ Partial Public Class ForDmevent
         Me.cmb_RECV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_RECV.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_RECV.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_RECV.ItemHeight = 12
         Me.cmb_RECV.Location = New System.Drawing.Point(320, 48)
         Me.cmb_RECV.Name = "cmb_RECV"
         Me.cmb_RECV.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -462,7 +456,6 @@ Partial Public Class ForDmevent
         Me.cmb_CALL_VAL.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_CALL_VAL.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_CALL_VAL.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_CALL_VAL.ItemHeight = 12
         Me.cmb_CALL_VAL.Location = New System.Drawing.Point(104, 48)
         Me.cmb_CALL_VAL.Name = "cmb_CALL_VAL"
         Me.cmb_CALL_VAL.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -499,7 +492,6 @@ Partial Public Class ForDmevent
         Me.cmb_CALL_KUBUN.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_CALL_KUBUN.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_CALL_KUBUN.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_CALL_KUBUN.ItemHeight = 12
         Me.cmb_CALL_KUBUN.Location = New System.Drawing.Point(104, 16)
         Me.cmb_CALL_KUBUN.Name = "cmb_CALL_KUBUN"
         Me.cmb_CALL_KUBUN.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -546,7 +538,6 @@ Partial Public Class ForDmevent
         Me.cmb_event.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_event.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_event.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_event.ItemHeight = 12
         Me.cmb_event.Location = New System.Drawing.Point(112, 80)
         Me.cmb_event.Name = "cmb_event"
         Me.cmb_event.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -565,7 +556,6 @@ Partial Public Class ForDmevent
         Me.cmb_employee_action.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_action.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_action.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_action.ItemHeight = 12
         Me.cmb_employee_action.Location = New System.Drawing.Point(112, 112)
         Me.cmb_employee_action.Name = "cmb_employee_action"
         Me.cmb_employee_action.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -644,7 +634,6 @@ Partial Public Class ForDmevent
         Me.cmb_SALES_ACT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_SALES_ACT.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_SALES_ACT.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_SALES_ACT.ItemHeight = 12
         Me.cmb_SALES_ACT.Location = New System.Drawing.Point(112, 24)
         Me.cmb_SALES_ACT.Name = "cmb_SALES_ACT"
         Me.cmb_SALES_ACT.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -682,7 +671,6 @@ Partial Public Class ForDmevent
         Me.cmb_employee_business.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_business.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_business.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_business.ItemHeight = 12
         Me.cmb_employee_business.Location = New System.Drawing.Point(104, 96)
         Me.cmb_employee_business.Name = "cmb_employee_business"
         Me.cmb_employee_business.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -719,7 +707,6 @@ Partial Public Class ForDmevent
         Me.cmb_B_JUCHU.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_B_JUCHU.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_B_JUCHU.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_B_JUCHU.ItemHeight = 12
         Me.cmb_B_JUCHU.Location = New System.Drawing.Point(296, 56)
         Me.cmb_B_JUCHU.Name = "cmb_B_JUCHU"
         Me.cmb_B_JUCHU.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -771,7 +758,6 @@ Partial Public Class ForDmevent
         Me.cmb_B_STATUS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_B_STATUS.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_B_STATUS.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_B_STATUS.ItemHeight = 12
         Me.cmb_B_STATUS.Location = New System.Drawing.Point(104, 24)
         Me.cmb_B_STATUS.Name = "cmb_B_STATUS"
         Me.cmb_B_STATUS.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -881,7 +867,6 @@ Partial Public Class ForDmevent
         Me.cmb_PRINT_NAME.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_PRINT_NAME.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_PRINT_NAME.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_PRINT_NAME.ItemHeight = 13
         Me.cmb_PRINT_NAME.Location = New System.Drawing.Point(208, 32)
         Me.cmb_PRINT_NAME.Name = "cmb_PRINT_NAME"
         Me.cmb_PRINT_NAME.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -71,7 +71,6 @@ Partial Class ForEditAction
         Me.cmb_SALES_ACT.BackColor = System.Drawing.Color.White
         Me.cmb_SALES_ACT.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_SALES_ACT.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_SALES_ACT.ItemHeight = 12
         Me.cmb_SALES_ACT.Location = New System.Drawing.Point(112, 24)
         Me.cmb_SALES_ACT.Name = "cmb_SALES_ACT"
         Me.cmb_SALES_ACT.Size = New System.Drawing.Size(112, 20)
@@ -137,7 +136,6 @@ Partial Class ForEditAction
         '
         Me.cmb_event.BackColor = System.Drawing.Color.White
         Me.cmb_event.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_event.ItemHeight = 12
         Me.cmb_event.Location = New System.Drawing.Point(112, 80)
         Me.cmb_event.Name = "cmb_event"
         Me.cmb_event.Size = New System.Drawing.Size(176, 20)
@@ -157,7 +155,6 @@ Partial Class ForEditAction
         '
         Me.cmb_employee_action.BackColor = System.Drawing.Color.White
         Me.cmb_employee_action.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_employee_action.ItemHeight = 12
         Me.cmb_employee_action.Location = New System.Drawing.Point(112, 112)
         Me.cmb_employee_action.Name = "cmb_employee_action"
         Me.cmb_employee_action.Size = New System.Drawing.Size(112, 20)

@@ -68,7 +68,6 @@ Partial Class ForEditBusiness
         '
         Me.cmb_B_STATUS.BackColor = System.Drawing.Color.White
         Me.cmb_B_STATUS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_B_STATUS.ItemHeight = 12
         Me.cmb_B_STATUS.Location = New System.Drawing.Point(104, 24)
         Me.cmb_B_STATUS.Name = "cmb_B_STATUS"
         Me.cmb_B_STATUS.Size = New System.Drawing.Size(112, 20)
@@ -125,7 +124,6 @@ Partial Class ForEditBusiness
         '
         Me.cmb_B_JUCHU.BackColor = System.Drawing.Color.White
         Me.cmb_B_JUCHU.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_B_JUCHU.ItemHeight = 12
         Me.cmb_B_JUCHU.Location = New System.Drawing.Point(296, 58)
         Me.cmb_B_JUCHU.Name = "cmb_B_JUCHU"
         Me.cmb_B_JUCHU.Size = New System.Drawing.Size(112, 20)
@@ -145,7 +143,6 @@ Partial Class ForEditBusiness
         '
         Me.cmb_employee_business.BackColor = System.Drawing.Color.White
         Me.cmb_employee_business.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_employee_business.ItemHeight = 12
         Me.cmb_employee_business.Location = New System.Drawing.Point(104, 96)
         Me.cmb_employee_business.Name = "cmb_employee_business"
         Me.cmb_employee_business.Size = New System.Drawing.Size(112, 20)

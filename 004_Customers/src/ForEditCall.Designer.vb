@@ -76,7 +76,6 @@ Partial Class ForEditCall
         '
         Me.cmb_CALL_KUBUN.BackColor = System.Drawing.Color.White
         Me.cmb_CALL_KUBUN.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_CALL_KUBUN.ItemHeight = 12
         Me.cmb_CALL_KUBUN.Location = New System.Drawing.Point(104, 16)
         Me.cmb_CALL_KUBUN.Name = "cmb_CALL_KUBUN"
         Me.cmb_CALL_KUBUN.Size = New System.Drawing.Size(112, 20)
@@ -114,7 +113,6 @@ Partial Class ForEditCall
         '
         Me.cmb_CALL_VAL.BackColor = System.Drawing.Color.White
         Me.cmb_CALL_VAL.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_CALL_VAL.ItemHeight = 12
         Me.cmb_CALL_VAL.Location = New System.Drawing.Point(104, 48)
         Me.cmb_CALL_VAL.Name = "cmb_CALL_VAL"
         Me.cmb_CALL_VAL.Size = New System.Drawing.Size(112, 20)
@@ -134,7 +132,6 @@ Partial Class ForEditCall
         '
         Me.cmb_RECV.BackColor = System.Drawing.Color.White
         Me.cmb_RECV.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_RECV.ItemHeight = 12
         Me.cmb_RECV.Location = New System.Drawing.Point(320, 48)
         Me.cmb_RECV.Name = "cmb_RECV"
         Me.cmb_RECV.Size = New System.Drawing.Size(112, 20)
@@ -154,7 +151,6 @@ Partial Class ForEditCall
         '
         Me.cmb_employee_call.BackColor = System.Drawing.Color.White
         Me.cmb_employee_call.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_employee_call.ItemHeight = 12
         Me.cmb_employee_call.Location = New System.Drawing.Point(104, 80)
         Me.cmb_employee_call.Name = "cmb_employee_call"
         Me.cmb_employee_call.Size = New System.Drawing.Size(112, 20)
@@ -174,7 +170,6 @@ Partial Class ForEditCall
         '
         Me.cmb_SOLUTE.BackColor = System.Drawing.Color.White
         Me.cmb_SOLUTE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_SOLUTE.ItemHeight = 12
         Me.cmb_SOLUTE.Location = New System.Drawing.Point(320, 80)
         Me.cmb_SOLUTE.Name = "cmb_SOLUTE"
         Me.cmb_SOLUTE.Size = New System.Drawing.Size(112, 20)

@@ -303,7 +303,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_c_show.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_c_show.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_c_show.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_c_show.ItemHeight = 12
         Me.cmb_c_show.Location = New System.Drawing.Point(496, 56)
         Me.cmb_c_show.Name = "cmb_c_show"
         Me.cmb_c_show.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -424,7 +423,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_ACTION.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ACTION.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ACTION.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ACTION.ItemHeight = 12
         Me.cmb_ACTION.Location = New System.Drawing.Point(258, 24)
         Me.cmb_ACTION.Name = "cmb_ACTION"
         Me.cmb_ACTION.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -437,7 +435,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_DELETE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_DELETE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_DELETE.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_DELETE.ItemHeight = 12
         Me.cmb_DELETE.Location = New System.Drawing.Point(464, 24)
         Me.cmb_DELETE.Name = "cmb_DELETE"
         Me.cmb_DELETE.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -450,7 +447,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_C_STATUS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_STATUS.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_C_STATUS.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_C_STATUS.ItemHeight = 12
         Me.cmb_C_STATUS.Location = New System.Drawing.Point(92, 24)
         Me.cmb_C_STATUS.Name = "cmb_C_STATUS"
         Me.cmb_C_STATUS.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -608,7 +604,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_employee_basic.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_employee_basic.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_employee_basic.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_employee_basic.ItemHeight = 12
         Me.cmb_employee_basic.Location = New System.Drawing.Point(18, 232)
         Me.cmb_employee_basic.Name = "cmb_employee_basic"
         Me.cmb_employee_basic.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -796,7 +791,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_KUBUN3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_KUBUN3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_KUBUN3.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_KUBUN3.ItemHeight = 12
         Me.cmb_KUBUN3.Location = New System.Drawing.Point(440, 56)
         Me.cmb_KUBUN3.Name = "cmb_KUBUN3"
         Me.cmb_KUBUN3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -809,7 +803,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_KUBUN2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_KUBUN2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_KUBUN2.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_KUBUN2.ItemHeight = 12
         Me.cmb_KUBUN2.Location = New System.Drawing.Point(264, 56)
         Me.cmb_KUBUN2.Name = "cmb_KUBUN2"
         Me.cmb_KUBUN2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -822,7 +815,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_KUBUN1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_KUBUN1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_KUBUN1.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_KUBUN1.ItemHeight = 12
         Me.cmb_KUBUN1.Location = New System.Drawing.Point(88, 56)
         Me.cmb_KUBUN1.Name = "cmb_KUBUN1"
         Me.cmb_KUBUN1.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -903,7 +895,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_BUNRUI3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_BUNRUI3.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_BUNRUI3.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_BUNRUI3.ItemHeight = 13
         Me.cmb_BUNRUI3.Location = New System.Drawing.Point(440, 128)
         Me.cmb_BUNRUI3.Name = "cmb_BUNRUI3"
         Me.cmb_BUNRUI3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -916,7 +907,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_BUNRUI2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_BUNRUI2.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_BUNRUI2.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_BUNRUI2.ItemHeight = 13
         Me.cmb_BUNRUI2.Location = New System.Drawing.Point(264, 128)
         Me.cmb_BUNRUI2.Name = "cmb_BUNRUI2"
         Me.cmb_BUNRUI2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -929,7 +919,6 @@ Partial Public Class ForEditCustomer
         Me.cmb_BUNRUI1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_BUNRUI1.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_BUNRUI1.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_BUNRUI1.ItemHeight = 13
         Me.cmb_BUNRUI1.Location = New System.Drawing.Point(88, 128)
         Me.cmb_BUNRUI1.Name = "cmb_BUNRUI1"
         Me.cmb_BUNRUI1.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -110,7 +110,6 @@ Partial Class ForEditProduct
         Me.cmb_TANI.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_TANI.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_TANI.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_TANI.ItemHeight = 12
         Me.cmb_TANI.Location = New System.Drawing.Point(120, 184)
         Me.cmb_TANI.Name = "cmb_TANI"
         Me.cmb_TANI.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -267,7 +266,6 @@ Partial Class ForEditProduct
         Me.cmb_ITEM_CATEGORY3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY3.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY3.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY3.Location = New System.Drawing.Point(160, 112)
         Me.cmb_ITEM_CATEGORY3.Name = "cmb_ITEM_CATEGORY3"
         Me.cmb_ITEM_CATEGORY3.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -292,7 +290,6 @@ Partial Class ForEditProduct
         Me.cmb_ITEM_CATEGORY2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY2.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY2.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY2.Location = New System.Drawing.Point(160, 88)
         Me.cmb_ITEM_CATEGORY2.Name = "cmb_ITEM_CATEGORY2"
         Me.cmb_ITEM_CATEGORY2.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -359,7 +356,6 @@ Partial Class ForEditProduct
         Me.cmb_ITEM_CATEGORY1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_ITEM_CATEGORY1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_ITEM_CATEGORY1.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_ITEM_CATEGORY1.ItemHeight = 12
         Me.cmb_ITEM_CATEGORY1.Location = New System.Drawing.Point(160, 64)
         Me.cmb_ITEM_CATEGORY1.Name = "cmb_ITEM_CATEGORY1"
         Me.cmb_ITEM_CATEGORY1.RightToLeft = System.Windows.Forms.RightToLeft.No

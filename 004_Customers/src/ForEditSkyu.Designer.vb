@@ -168,7 +168,6 @@ Partial Class ForEditSkyu
         Me.cmb_SHIHARAI.BackColor = System.Drawing.Color.White
         Me.cmb_SHIHARAI.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_SHIHARAI.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_SHIHARAI.ItemHeight = 12
         Me.cmb_SHIHARAI.Location = New System.Drawing.Point(440, 72)
         Me.cmb_SHIHARAI.Name = "cmb_SHIHARAI"
         Me.cmb_SHIHARAI.Size = New System.Drawing.Size(128, 20)
@@ -242,7 +241,6 @@ Partial Class ForEditSkyu
         Me.cmb_EMPLOYEE.BackColor = System.Drawing.Color.White
         Me.cmb_EMPLOYEE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_EMPLOYEE.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_EMPLOYEE.ItemHeight = 12
         Me.cmb_EMPLOYEE.Location = New System.Drawing.Point(104, 128)
         Me.cmb_EMPLOYEE.Name = "cmb_EMPLOYEE"
         Me.cmb_EMPLOYEE.Size = New System.Drawing.Size(128, 20)

@@ -60,7 +60,6 @@ Partial Class ForEditVisit
         '
         Me.cmb_V_MOTIVE.BackColor = System.Drawing.Color.White
         Me.cmb_V_MOTIVE.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_V_MOTIVE.ItemHeight = 12
         Me.cmb_V_MOTIVE.Location = New System.Drawing.Point(88, 24)
         Me.cmb_V_MOTIVE.Name = "cmb_V_MOTIVE"
         Me.cmb_V_MOTIVE.Size = New System.Drawing.Size(112, 20)
@@ -98,7 +97,6 @@ Partial Class ForEditVisit
         '
         Me.cmb_employee_vist.BackColor = System.Drawing.Color.White
         Me.cmb_employee_vist.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmb_employee_vist.ItemHeight = 12
         Me.cmb_employee_vist.Location = New System.Drawing.Point(88, 64)
         Me.cmb_employee_vist.Name = "cmb_employee_vist"
         Me.cmb_employee_vist.Size = New System.Drawing.Size(112, 20)

@@ -196,7 +196,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_STATUS.BackColor = System.Drawing.Color.White
         Me.cmb_C_STATUS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_STATUS.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_STATUS.ItemHeight = 12
         Me.cmb_C_STATUS.Location = New System.Drawing.Point(456, 72)
         Me.cmb_C_STATUS.Name = "cmb_C_STATUS"
         Me.cmb_C_STATUS.Size = New System.Drawing.Size(140, 20)
@@ -216,7 +215,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_KUBUN1.BackColor = System.Drawing.Color.White
         Me.cmb_C_KUBUN1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_KUBUN1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_KUBUN1.ItemHeight = 12
         Me.cmb_C_KUBUN1.Location = New System.Drawing.Point(104, 98)
         Me.cmb_C_KUBUN1.Name = "cmb_C_KUBUN1"
         Me.cmb_C_KUBUN1.Size = New System.Drawing.Size(140, 20)
@@ -236,7 +234,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_KUBUN2.BackColor = System.Drawing.Color.White
         Me.cmb_C_KUBUN2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_KUBUN2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_KUBUN2.ItemHeight = 12
         Me.cmb_C_KUBUN2.Location = New System.Drawing.Point(304, 98)
         Me.cmb_C_KUBUN2.Name = "cmb_C_KUBUN2"
         Me.cmb_C_KUBUN2.Size = New System.Drawing.Size(140, 20)
@@ -256,7 +253,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_KUBUN3.BackColor = System.Drawing.Color.White
         Me.cmb_C_KUBUN3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_KUBUN3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_KUBUN3.ItemHeight = 12
         Me.cmb_C_KUBUN3.Location = New System.Drawing.Point(504, 98)
         Me.cmb_C_KUBUN3.Name = "cmb_C_KUBUN3"
         Me.cmb_C_KUBUN3.Size = New System.Drawing.Size(140, 20)
@@ -276,7 +272,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_BUNRUI1.BackColor = System.Drawing.Color.White
         Me.cmb_C_BUNRUI1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_BUNRUI1.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_BUNRUI1.ItemHeight = 12
         Me.cmb_C_BUNRUI1.Location = New System.Drawing.Point(104, 124)
         Me.cmb_C_BUNRUI1.Name = "cmb_C_BUNRUI1"
         Me.cmb_C_BUNRUI1.Size = New System.Drawing.Size(140, 20)
@@ -296,7 +291,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_BUNRUI2.BackColor = System.Drawing.Color.White
         Me.cmb_C_BUNRUI2.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_BUNRUI2.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_BUNRUI2.ItemHeight = 12
         Me.cmb_C_BUNRUI2.Location = New System.Drawing.Point(304, 124)
         Me.cmb_C_BUNRUI2.Name = "cmb_C_BUNRUI2"
         Me.cmb_C_BUNRUI2.Size = New System.Drawing.Size(140, 20)
@@ -316,7 +310,6 @@ Partial Class ForGetCustomersList
         Me.cmb_C_BUNRUI3.BackColor = System.Drawing.Color.White
         Me.cmb_C_BUNRUI3.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_C_BUNRUI3.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_C_BUNRUI3.ItemHeight = 12
         Me.cmb_C_BUNRUI3.Location = New System.Drawing.Point(504, 124)
         Me.cmb_C_BUNRUI3.Name = "cmb_C_BUNRUI3"
         Me.cmb_C_BUNRUI3.Size = New System.Drawing.Size(140, 20)
@@ -374,7 +367,6 @@ Partial Class ForGetCustomersList
         Me.cmb_filter.BackColor = System.Drawing.Color.White
         Me.cmb_filter.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_filter.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_filter.ItemHeight = 12
         Me.cmb_filter.Location = New System.Drawing.Point(80, 198)
         Me.cmb_filter.Name = "cmb_filter"
         Me.cmb_filter.Size = New System.Drawing.Size(220, 20)

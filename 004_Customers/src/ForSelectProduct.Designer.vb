@@ -265,7 +265,6 @@ Partial Class ForSelectProduct
         Me.cmb_TANI.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_TANI.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_TANI.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_TANI.ItemHeight = 12
         Me.cmb_TANI.Location = New System.Drawing.Point(104, 136)
         Me.cmb_TANI.Name = "cmb_TANI"
         Me.cmb_TANI.RightToLeft = System.Windows.Forms.RightToLeft.No

@@ -155,7 +155,6 @@ Partial Class ForSendEmail
         Me.cmb_event.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmb_event.Font = New System.Drawing.Font("MS Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.cmb_event.ImeMode = System.Windows.Forms.ImeMode.Disable
-        Me.cmb_event.ItemHeight = 12
         Me.cmb_event.Location = New System.Drawing.Point(88, 64)
         Me.cmb_event.Name = "cmb_event"
         Me.cmb_event.RightToLeft = System.Windows.Forms.RightToLeft.No

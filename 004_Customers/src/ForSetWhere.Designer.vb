@@ -142,7 +142,6 @@ Partial Class ForSetWhere
         'cmb_FILTER_NAME
         '
         Me.cmb_FILTER_NAME.Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.cmb_FILTER_NAME.ItemHeight = 12
         Me.cmb_FILTER_NAME.Location = New System.Drawing.Point(88, 40)
         Me.cmb_FILTER_NAME.MaxLength = 200
         Me.cmb_FILTER_NAME.Name = "cmb_FILTER_NAME"
