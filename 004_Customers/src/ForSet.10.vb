@@ -397,6 +397,7 @@ Partial Public Class ForSet
             db = New SqlProduct
             ' The set is cleared first so that reloading does not append to the rows already in
             ' it.
+            dg_product.DataSource = Nothing ' Unbound before the refill: Mono's grid locks its current cell when its rows change under it.
             mdst_product.Clear()
             db.GetItems("select * from V_PRODUCT3 order by ITEM_NO desc ", mdst_product, "table", New OleDbParameter() {})
             GataGridFresh_Product(mdst_product)
@@ -544,9 +545,6 @@ Partial Public Class ForSet
         dv.AllowEdit = False
         dv.AllowNew = False
 
-        ' Mono's DataGrid draws no rows for a reloaded view bound again as the same object, so the
-        ' grid is unbound first.
-        dg_product.DataSource = Nothing
         dg_product.DataSource = dv
         AdjustColWidth(dg_product, "table", New Integer() { _
                                                       CInt(Enum_product.product_no), _

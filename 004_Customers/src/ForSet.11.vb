@@ -592,6 +592,7 @@ Partial Public Class ForSet
             td = New TaxInfo
             mdb = New SqlTax
 
+            dg_tax.DataSource = Nothing ' Unbound before the refill: Mono's grid locks its current cell when its rows change under it.
             mdst_tax.Clear()
             ClearTaxControls()
 
@@ -636,7 +637,6 @@ Partial Public Class ForSet
         dv.AllowEdit = False
         dv.AllowNew = False
         '作ったビューにデータグリッドテーブルスタイル適用
-        dg_tax.DataSource = Nothing
         dg_tax.DataSource = dv
 
         '幅の一括設定

@@ -424,6 +424,7 @@ Partial Public Class ForSet
             nItemsDao = New SqlBasic()
             ' The dataset is cleared first so a refresh replaces the rows instead of adding to
             ' them.
+            dg_ip.DataSource = Nothing ' Unbound before the refill: Mono's grid locks its current cell when its rows change under it.
             mdst_ip.Clear()
             nItemsDao.GetItems("select * from M_IP order by email desc  ", mdst_ip, "table")
             GataGridFresh_IP(mdst_ip)
@@ -458,7 +459,6 @@ Partial Public Class ForSet
         v.AllowDelete = False
         v.AllowEdit = False
         v.AllowNew = False
-        dg_ip.DataSource = Nothing
         dg_ip.DataSource = v
         Dim r
         'ヘッダー

@@ -265,6 +265,7 @@ Partial Public Class ForSet
             pSqlCtrl = New SqlEmployee
             pInfo = New EmployeeInfo
 
+            dg_employee.DataSource = Nothing ' Unbound before the refill: Mono's grid locks its current cell when its rows change under it.
             mdst_employee.Clear()
 
             pSqlCtrl.GetItems("select * from V_EMPLOYEE2 order by EMP_ID desc  ", mdst_employee, "table", New OleDbParameter() {})
@@ -311,7 +312,6 @@ Partial Public Class ForSet
         dv.AllowDelete = False
         dv.AllowEdit = False
         dv.AllowNew = False
-        dg_employee.DataSource = Nothing
         dg_employee.DataSource = dv
 
         '取得カラムのみ設定

@@ -135,6 +135,7 @@ Partial Public Class ForSet
             Call Module1.Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_EVENT_NOTICE, Connection, "23", "", True, -1)
 
             ' Clear first, so a reload replaces the list instead of appending to it.
+            Me.dg_dmevent.DataSource = Nothing ' Unbound before the refill: Mono's grid locks its current cell when its rows change under it.
             mdst_dmevent.Clear()
 
             ' The EVENT_DATE_YMD alias feeds the date-formatted grid column. EVENT_ID desc puts
@@ -185,7 +186,6 @@ Partial Public Class ForSet
         dView.AllowDelete = False
         dView.AllowEdit = False
         dView.AllowNew = False
-        Me.dg_dmevent.DataSource = Nothing
         Me.dg_dmevent.DataSource = dView
         Dim col_width As Integer() = {0, 1, 2, 3}
         Module1.AdjustColWidth(Me.dg_dmevent, "table", col_width, False)

@@ -284,9 +284,8 @@ Module Module1
             .MappingName = strmapname
             .HeaderText = strheadtext
             .NullText = ""
-            ' The grids only list rows. Under Mono a click on a cell would open its editing box,
-            ' which then takes the double-click that opens the row's dialog.
-            .TextBox.Enabled = False
+            ' The grids only list rows: the cell's editing box stays hidden (see HideEditBox).
+            AddHandler .TextBox.VisibleChanged, AddressOf HideEditBox
             .Alignment = HorizontalAlignment.Left
             If .MappingName.IndexOf("_dtm") > 0 Then
                 .Format = String.Format("yyyy-MM-dd")
@@ -298,6 +297,16 @@ Module Module1
         End With
         dgts.PreferredColumnWidth = dgtcs.TextBox.Width
         dgts.GridColumnStyles.Add(dgtcs)
+    End Sub
+
+    ''' <summary>
+    ''' Hides a list grid's cell editing box as soon as the grid shows it, so that every click and
+    ''' double-click on a row reaches the grid. Under Mono a shown box takes the second click of a
+    ''' double-click, and a disabled one hands its clicks to the grid as clicks on the column headers,
+    ''' which sort the rows.
+    ''' </summary>
+    Private Sub HideEditBox(ByVal sender As Object, ByVal e As EventArgs)
+        If CType(sender, Control).Visible Then CType(sender, Control).Visible = False
     End Sub
 
     ''' <summary>
@@ -317,6 +326,13 @@ Module Module1
 
         'ReadOnlyのはずすとColumnStyleのプロパティ変更できない
         pctlDataGrid.ReadOnly = True
+        ' Every column's editing box, those of the columns built by hand too, stays hidden.
+        For Each ctl As Control In pctlDataGrid.Controls
+            If TypeOf ctl Is DataGridTextBox Then
+                RemoveHandler ctl.VisibleChanged, AddressOf HideEditBox
+                AddHandler ctl.VisibleChanged, AddressOf HideEditBox
+            End If
+        Next
         With pctlDataGrid
             For Each intCol In paryColNo
 

@@ -83,6 +83,20 @@ Public Module TestDb
         m.Invoke(ctl, New Object() {If(e, EventArgs.Empty)})
     End Sub
 
+    ''' <summary>Clicks, or double-clicks, the middle of a grid cell as a user's mouse does: the mouse
+    ''' events go to the control under the pointer, the grid or a box that the grid shows there.</summary>
+    Public Sub ClickCell(ByVal dg As DataGrid, ByVal row As Integer, ByVal col As Integer, Optional ByVal twice As Boolean = False)
+        Dim r As Rectangle = dg.GetCellBounds(row, col)
+        Dim p As New Point(r.X + r.Width \ 2, r.Y + r.Height \ 2)
+        For n As Integer = 1 To If(twice, 2, 1)
+            Dim target As Control = If(dg.GetChildAtPoint(p, GetChildAtPointSkip.Invisible), dg)
+            Dim e As New MouseEventArgs(MouseButtons.Left, n, p.X - If(target Is dg, 0, target.Left), p.Y - If(target Is dg, 0, target.Top), 0)
+            Fire(target, "MouseDown", e)
+            Fire(target, If(n = 1, "Click", "DoubleClick"))
+            Fire(target, "MouseUp", e)
+        Next
+    End Sub
+
     ''' <summary>Closes the next message box with OK and keeps its caption.</summary>
     Public Sub AnswerOK(ByVal captions As List(Of String))
         OnNextDialog(Sub(box)
