@@ -97,10 +97,10 @@ Partial Public Class ForAnaly
         '▲▲▲2007.03.20 追加
     End Sub
     Private Sub ClearControl()
-        cmb_ITEM_CATEGORY1.SelectedIndex = -1
-        cmb_ITEM_CATEGORY2.SelectedIndex = -1
-        cmb_ITEM_CATEGORY3.SelectedIndex = -1
-        cmb_employee_visit.SelectedIndex = -1
+        ClearComb(cmb_ITEM_CATEGORY1)
+        ClearComb(cmb_ITEM_CATEGORY2)
+        ClearComb(cmb_ITEM_CATEGORY3)
+        ClearComb(cmb_employee_visit)
         cmb_employee_skyu.SelectedIndex = -1
         cmb_employee_call.SelectedIndex = -1
         cmb_CALL_VAL.SelectedIndex = -1

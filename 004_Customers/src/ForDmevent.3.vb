@@ -283,8 +283,8 @@ Partial Public Class ForDmevent
         ' same container.
         Me.rdb_have.Checked = True
         Me.rdb_no.Checked = False
-        Me.cmb_event.SelectedIndex = -1
-        Me.cmb_employee_action.SelectedIndex = -1
+        ClearComb(Me.cmb_event)
+        ClearComb(Me.cmb_employee_action)
         Me.txt_MEMO_ACTION.Text = ""
     End Sub
 

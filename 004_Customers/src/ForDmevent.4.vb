@@ -153,7 +153,7 @@ Partial Public Class ForDmevent
         dtp_CALL_DATE.Value = Now
         cmb_CALL_VAL.SelectedIndex = -1
         cmb_RECV.SelectedIndex = -1
-        cmb_employee_call.SelectedIndex = -1
+        ClearComb(cmb_employee_call)
         txt_MEMO_CALL.Text = ""
         cmb_SOLUTE.SelectedIndex = -1
         ' Unchecking the box makes the next saved record take the 1900 sentinel date again.
@@ -288,7 +288,7 @@ Partial Public Class ForDmevent
         dtp_B_DATE.Value = Now
         txt_B_NAME.Text = ""
         cmb_B_JUCHU.SelectedIndex = -1
-        cmb_employee_business.SelectedIndex = -1
+        ClearComb(cmb_employee_business)
         txt_MEMO_BUSINESS.Text = ""
     End Sub
 
@@ -394,7 +394,7 @@ Partial Public Class ForDmevent
     Private Sub ClearVistControls()
         cmb_V_MOTIVE.SelectedIndex = -1
         dtp_vist_DATE.Value = Now
-        cmb_employee_vist.SelectedIndex = -1
+        ClearComb(cmb_employee_vist)
         txt_MEMO_VIST.Text = ""
     End Sub
 

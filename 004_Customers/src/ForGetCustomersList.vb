@@ -151,13 +151,13 @@ Partial Public Class ForGetCustomersList
         txt_C_ADDR.Text = ""
         txt_C_PHONE.Text = ""
         txt_C_EMAIL.Text = ""
-        cmb_C_STATUS.SelectedIndex = -1
-        cmb_C_KUBUN1.SelectedIndex = -1
-        cmb_C_KUBUN2.SelectedIndex = -1
-        cmb_C_KUBUN3.SelectedIndex = -1
-        cmb_C_BUNRUI1.SelectedIndex = -1
-        cmb_C_BUNRUI2.SelectedIndex = -1
-        cmb_C_BUNRUI3.SelectedIndex = -1
+        ClearComb(cmb_C_STATUS)
+        ClearComb(cmb_C_KUBUN1)
+        ClearComb(cmb_C_KUBUN2)
+        ClearComb(cmb_C_KUBUN3)
+        ClearComb(cmb_C_BUNRUI1)
+        ClearComb(cmb_C_BUNRUI2)
+        ClearComb(cmb_C_BUNRUI3)
         cb_C_REGDATE.Checked = False
         dtp_REGDATE_S.Value = Now
         dtp_REGDATE_E.Value = Now
@@ -323,7 +323,7 @@ Partial Public Class ForGetCustomersList
     'クリアボタン
     Private Sub btn_clear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_clear.Click
         RemoveHandler cmb_filter.SelectedIndexChanged, AddressOf cmb_filter_SelectedIndexChanged
-        cmb_filter.SelectedIndex = -1
+        ClearComb(cmb_filter)
         AddHandler cmb_filter.SelectedIndexChanged, AddressOf cmb_filter_SelectedIndexChanged
         mfilter = Nothing
         ClearControls()

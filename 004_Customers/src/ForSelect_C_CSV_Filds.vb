@@ -539,9 +539,10 @@ Public Class ForSelect_C_CSV_Filds
             mdst.Tables(0).Clear()
             ' フィールド値追加
             Call AddFildValues()
-            ' Clearing the combo here does not load a layout, because the handler exits at once on
-            ' index -1.
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ' The handler is detached, so that clearing the combo loads no layout.
+            RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+            ClearComb(cmb_C_OUT_NAME)
+            AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
             ' Copy keeps ORDER_ID 0 to 25 from the fixed list, so all fields arrive in their
@@ -658,7 +659,7 @@ Public Class ForSelect_C_CSV_Filds
             ' are cleared. The handler is detached so that clearing the selection does not reload
             ' a layout from the database.
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -683,7 +684,7 @@ Public Class ForSelect_C_CSV_Filds
         If lb_select_filds.SelectedIndex = 0 Then Exit Sub
         Try
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -713,7 +714,7 @@ Public Class ForSelect_C_CSV_Filds
             Me.mdst.Tables(0).Clear()
             'cmbの設置
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -1257,7 +1258,7 @@ Public Class ForSelect_C_CSV_Filds
             Me.mdst.Tables(0).Clear()
             'cmbの設置
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""

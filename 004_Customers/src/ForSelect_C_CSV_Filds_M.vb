@@ -372,7 +372,9 @@ Public Class ForSelect_C_CSV_Filds_M
             mdst_select.Tables(0).Clear()
             mdst.Tables(0).Clear()
             AddFildValues()
-            Me.cmb_C_OUT_NAME.SelectedIndex = -1
+            RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
+            ClearComb(Me.cmb_C_OUT_NAME)
+            AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
             Me.cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
             ' Copy takes the schema, the key and all 14 rows with ORDER_ID 1..14. mdst_select
@@ -462,7 +464,7 @@ Public Class ForSelect_C_CSV_Filds_M
             ' A reordered list no longer matches the saved preset, so the preset name and memo are
             ' cleared.
             RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
-            Me.cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(Me.cmb_C_OUT_NAME)
             AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
             Me.cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -477,7 +479,7 @@ Public Class ForSelect_C_CSV_Filds_M
         If Me.lb_select_filds.SelectedIndex = -1 Then Exit Sub
         Try
             RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
-            Me.cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(Me.cmb_C_OUT_NAME)
             AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
             Me.cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -493,7 +495,9 @@ Public Class ForSelect_C_CSV_Filds_M
         Try
             mdst_select.Tables(0).Clear()
             mdst.Tables(0).Clear()
-            Me.cmb_C_OUT_NAME.SelectedIndex = -1
+            RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
+            ClearComb(Me.cmb_C_OUT_NAME)
+            AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
             Me.cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
             AddFildValues()
@@ -700,7 +704,9 @@ Public Class ForSelect_C_CSV_Filds_M
         Try
             mdst_select.Tables(0).Clear()
             mdst.Tables(0).Clear()
-            Me.cmb_C_OUT_NAME.SelectedIndex = -1
+            RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
+            ClearComb(Me.cmb_C_OUT_NAME)
+            AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf Me.cmb_C_OUT_NAME_SelectedIndexChanged
             Me.cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
             AddFildValues()

@@ -345,7 +345,9 @@ Public Class ForSelect_C_CSV_Filds_product
             mdst.Tables(0).Clear()
             AddFildValues()
 
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+            ClearComb(cmb_C_OUT_NAME)
+            AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
 
@@ -440,7 +442,7 @@ Public Class ForSelect_C_CSV_Filds_product
             ' The combo is cleared because the edited order no longer matches any saved layout.
             ' The handler is detached so that clearing does not trigger a reload.
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -461,7 +463,7 @@ Public Class ForSelect_C_CSV_Filds_product
         Try
 
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -481,7 +483,7 @@ Public Class ForSelect_C_CSV_Filds_product
             mdst.Tables(0).Clear()
 
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""
@@ -905,7 +907,7 @@ Public Class ForSelect_C_CSV_Filds_product
             mdst.Tables(0).Clear()
 
             RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
-            cmb_C_OUT_NAME.SelectedIndex = -1
+            ClearComb(cmb_C_OUT_NAME)
             AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
             cmb_C_OUT_NAME.Text = ""
             txt_C_OUT_MENO.Text = ""

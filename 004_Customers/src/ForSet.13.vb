@@ -450,7 +450,7 @@ Partial Public Class ForSet
     ''' into new-record mode.
     ''' </summary>
     Private Sub btn_clearexcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_clearexcel.Click
-        Me.cmb_excelname.SelectedIndex = -1
+        ClearComb(Me.cmb_excelname)
         Me.cmb_excelname.Text = ""
         Me.rb_mits.Checked = True
         Me.dg_excel.DataSource = Nothing

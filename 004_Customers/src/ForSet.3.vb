@@ -416,8 +416,8 @@ Partial Public Class ForSet
         txt_PASSWORD.Text = ""
         txt_PASSWORD2.Text = ""
 
-        cmb_BELONG.SelectedIndex = -1
-        cmb_STATUS.SelectedIndex = -1
+        ClearComb(cmb_BELONG)
+        ClearComb(cmb_STATUS)
 
         cmb_BELONG.Text = ""
         cmb_STATUS.Text = ""

@@ -284,7 +284,7 @@ Partial Public Class ForSet
     Private Sub ClearDmeventControls()
         lab_EVENT_ID.Text = ""
         txt_EVENT_NAME.Text = ""
-        cmb_EVENT_NOTICE.SelectedIndex = -1
+        ClearComb(cmb_EVENT_NOTICE)
         dtp_EVENT_DATE.Value = Now
         txt_MEMO.Text = ""
         txt_EVENT_NAME.Focus()

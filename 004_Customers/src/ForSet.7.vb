@@ -435,7 +435,7 @@ Partial Public Class ForSet
     Private Sub ClearPrintText()
 
         ' Clear Button
-        cmb_PRINT_NAME.SelectedIndex = -1
+        ClearComb(cmb_PRINT_NAME)
         cmb_PRINT_NAME.Text = ""
         txt_TATE_COUNT.Text = ""
         txt_YOKO_COUNT.Text = ""

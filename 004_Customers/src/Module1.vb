@@ -250,6 +250,14 @@ Module Module1
             .ValueMember = "EMP_ID"
         End With
     End Sub
+    ''' <summary>
+    ''' Leaves a combo with no choice. Under Mono a single -1 on a bound combo whose chosen row is not
+    ''' the first lands on the first row (its list's position cannot be -1); the second -1 blanks it.
+    ''' </summary>
+    Public Sub ClearComb(ByVal pctlComb As ComboBox)
+        pctlComb.SelectedIndex = -1
+        pctlComb.SelectedIndex = -1
+    End Sub
     Public Function IsValidEmail(ByVal strIn As String) As Boolean
         ' Return true if strIn is in valid e-mail format. 
         Return Regex.IsMatch(strIn, _

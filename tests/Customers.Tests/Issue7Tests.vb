@@ -73,6 +73,25 @@ Public Class Issue7Tests
         frm.Dispose()
     End Sub
 
+    ' Issue 19: クリア leaves the condition combos blank, so that 抽出 lists every customer.
+    <Fact>
+    Public Sub Issue19_ClearedConditionsListEveryCustomer()
+        TestDb.Fresh()
+        AddKubun()
+        AddCustomer("山田商店", 1, "03-1111-1111")
+        AddCustomer("山田電気", 2, "03-3333-3333")
+        AddCustomer("佐藤工業", 1, "03-2222-2222")
+        Dim frm = NewList(False)
+        SelectKubun1(frm, "個人")
+        Fire(frm.btn_search, "Click")
+        Assert.Equal(1, Listed(frm).Count)
+        Fire(frm.btn_clear, "Click")
+        Assert.Equal(-1, frm.cmb_C_KUBUN1.SelectedIndex)
+        Fire(frm.btn_search, "Click")
+        Assert.Equal(3, Listed(frm).Count)
+        frm.Dispose()
+    End Sub
+
     <Fact>
     Public Sub Issue7_ExtractionThatFindsNobodyHandsNothingToTheWizard()
         TestDb.Fresh()
