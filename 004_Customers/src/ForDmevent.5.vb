@@ -290,11 +290,7 @@ Partial Public Class ForDmevent
             '//印刷ドキュメントを指定
             pdia.Document = pdoc
 
-            ' Mono's preview has a ToolBar whose print button prints nothing; its first button
-            ' prints the document here. (The .NET preview has a ToolStrip and prints by itself.)
-            For Each ctl As Control In pdia.Controls
-                If TypeOf ctl Is ToolBar Then AddHandler CType(ctl, ToolBar).ButtonClick, AddressOf pdia_ButtonClick
-            Next
+            JoinPreviewPrint(pdia)
 
             pdia.ShowDialog()
 
@@ -306,43 +302,6 @@ Partial Public Class ForDmevent
             pdia = Nothing
         End Try
 
-    End Sub
-
-    ''' <summary>印刷するページの画像（プレビューと同じもの）と次に印刷するページ</summary>
-    Private mpages() As PreviewPageInfo
-    Private mpage As Integer
-
-    ''' <summary>
-    ''' The preview's print button (Mono): the pages are drawn as the preview draws them and printed as
-    ''' images on the default printer (Mono's printer drawing loses text drawn into a rectangle).
-    ''' </summary>
-    Private Sub pdia_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
-        If CType(sender, ToolBar).Buttons.IndexOf(e.Button) <> 0 Then Exit Sub
-        Dim pc As New PreviewPrintController
-        Dim prn As New PrintDocument
-        Try
-            pdoc.PrintController = pc
-            pdoc.Print()
-            mpages = pc.GetPreviewPageInfo()
-            mpage = 0
-            prn.DefaultPageSettings.PaperSize = pdoc.DefaultPageSettings.PaperSize
-            prn.DefaultPageSettings.Margins = New Margins(0, 0, 0, 0)
-            prn.PrintController = New StandardPrintController
-            AddHandler prn.PrintPage, AddressOf prn_PrintPage
-            prn.Print()
-        Catch ex As Exception
-            MsgBox(ex.Message, 48, "エラー")
-        Finally
-            prn.Dispose()
-        End Try
-    End Sub
-
-    Private Sub prn_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
-        With mpages(mpage)
-            e.Graphics.DrawImage(.Image, 0, 0, .PhysicalSize.Width, .PhysicalSize.Height)
-        End With
-        mpage = mpage + 1
-        e.HasMorePages = mpage < mpages.Length
     End Sub
 
     ''' <summary>

@@ -250,6 +250,54 @@ Module Module1
             .ValueMember = "EMP_ID"
         End With
     End Sub
+
+    ''' <summary>
+    ''' Mono's preview has a ToolBar whose print button prints nothing; its first button prints the
+    ''' dialog's document here. (The .NET preview has a ToolStrip and prints by itself.)
+    ''' </summary>
+    Public Sub JoinPreviewPrint(ByVal pdia As PrintPreviewDialog)
+        For Each ctl As Control In pdia.Controls
+            If TypeOf ctl Is ToolBar Then AddHandler CType(ctl, ToolBar).ButtonClick, AddressOf pdia_ButtonClick
+        Next
+    End Sub
+
+    ''' <summary>印刷するページの画像（プレビューと同じもの）と次に印刷するページ</summary>
+    Private mpages() As PreviewPageInfo
+    Private mpage As Integer
+
+    ''' <summary>
+    ''' The preview's print button (Mono): the pages are drawn as the preview draws them and printed as
+    ''' images on the default printer (Mono's printer drawing loses text drawn into a rectangle).
+    ''' </summary>
+    Private Sub pdia_ButtonClick(ByVal sender As Object, ByVal e As ToolBarButtonClickEventArgs)
+        If CType(sender, ToolBar).Buttons.IndexOf(e.Button) <> 0 Then Exit Sub
+        Dim pdoc As PrintDocument = CType(CType(sender, ToolBar).Parent, PrintPreviewDialog).Document
+        Dim pc As New PreviewPrintController
+        Dim prn As New PrintDocument
+        Try
+            pdoc.PrintController = pc
+            pdoc.Print()
+            mpages = pc.GetPreviewPageInfo()
+            mpage = 0
+            prn.DefaultPageSettings.PaperSize = pdoc.DefaultPageSettings.PaperSize
+            prn.DefaultPageSettings.Margins = New Margins(0, 0, 0, 0)
+            prn.PrintController = New StandardPrintController
+            AddHandler prn.PrintPage, AddressOf prn_PrintPage
+            prn.Print()
+        Catch ex As Exception
+            MsgBox(ex.Message, 48, "エラー")
+        Finally
+            prn.Dispose()
+        End Try
+    End Sub
+
+    Private Sub prn_PrintPage(ByVal sender As Object, ByVal e As PrintPageEventArgs)
+        With mpages(mpage)
+            e.Graphics.DrawImage(.Image, 0, 0, .PhysicalSize.Width, .PhysicalSize.Height)
+        End With
+        mpage = mpage + 1
+        e.HasMorePages = mpage < mpages.Length
+    End Sub
     Public Function IsValidEmail(ByVal strIn As String) As Boolean
         ' Return true if strIn is in valid e-mail format. 
         Return Regex.IsMatch(strIn, _
