@@ -159,6 +159,7 @@ Partial Public Class ForSet
             ' ShowDialog renders the preview through pdoc_PrintPage. The dialog is disposed in
             ' Finally.
             f.Document = pdoc
+            JoinPreviewPrint(f)
             f.WindowState = FormWindowState.Maximized ' プレビュー画面を最大化
             f.ShowDialog()
         Catch ex As Exception
