@@ -181,7 +181,8 @@ Partial Public Class ForMain
         Try
             ' Any failure to launch the browser is shown as a warning and is not passed up to the
             ' caller.
-            System.Diagnostics.Process.Start("http://www.vendor.example")
+            ' Hands the address to the desktop's opener (Mono's shell-execute of an address fails).
+            System.Diagnostics.Process.Start("xdg-open", "http://www.vendor.example")
         Catch ex As Exception
             ' 48 is MsgBoxStyle.Exclamation.
             MsgBox(ex.Message, 48, "基本情報")

@@ -86,23 +86,8 @@ Public Class Issue15Tests
     <Fact>
     Public Sub ReadChoiceHandsTheReadmeToXdgOpen()
         Dim folder As String = TestDb.Fresh()
-        Dim opened As String = Path.Combine(folder, "opened.txt")
-        Dim bin As String = Path.Combine(folder, "bin")
-        Directory.CreateDirectory(bin)
-        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
-        Dim pathBefore As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", bin & ":" & pathBefore)
-        Try
-            Assert.Null(AfterInstall(Install(folder), "rd_1", Nothing, Nothing))
-        Finally
-            Environment.SetEnvironmentVariable("PATH", pathBefore)
-        End Try
-        For i As Integer = 1 To 50
-            If File.Exists(opened) Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.Equal(folder & "/readme.txt", File.ReadAllText(opened).Trim())
+        Dim opened As String = TestDb.XdgOpened(folder, Sub() Assert.Null(AfterInstall(Install(folder), "rd_1", Nothing, Nothing)))
+        Assert.Equal(folder & "/readme.txt", opened)
     End Sub
 
 End Class

@@ -105,4 +105,26 @@ Public Module TestDb
                      End Sub)
     End Sub
 
+    ''' <summary>Runs act with a stand-in xdg-open first on the PATH, and returns the arguments that
+    ''' it was given (Nothing when it was not run within 5 s).</summary>
+    Public Function XdgOpened(ByVal folder As String, ByVal act As Action) As String
+        Dim opened As String = Path.Combine(folder, "opened.txt")
+        Dim bin As String = Path.Combine(folder, "bin")
+        Directory.CreateDirectory(bin)
+        File.WriteAllText(Path.Combine(bin, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$@"" > '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(bin, "xdg-open")).WaitForExit()
+        Dim pathBefore As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & ":" & pathBefore)
+        Try
+            act()
+        Finally
+            Environment.SetEnvironmentVariable("PATH", pathBefore)
+        End Try
+        For i As Integer = 1 To 50
+            If File.Exists(opened) Then Return File.ReadAllText(opened).Trim()
+            Threading.Thread.Sleep(100)
+        Next
+        Return Nothing
+    End Function
+
 End Module
