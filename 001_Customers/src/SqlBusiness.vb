@@ -43,6 +43,7 @@ Public Class SqlBusiness
         '1. Get the DataReader Object Through the SQLHelper class 
         Dim para1 As New OleDbParameter("LOG_ID", OleDbType.Decimal) With {.Value = logid}
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
+        Try
 
         '2. Use Load Method to hydrate object 
         If dr.HasRows Then
@@ -64,13 +65,15 @@ Public Class SqlBusiness
 
                 .ProB_JUCHU = dr.GetValue(6)
                 .ProEMPLOYEE = dr.GetValue(7)
-                .ProUPDATE = CType(IIf((Not dr.IsDBNull(8)), dr.GetDateTime(8), "1900-01-01"), Date)
+                .ProUPDATE = If(dr.IsDBNull(8), New Date(1900, 1, 1), dr.GetDateTime(8))
 
             End With
         End If
 
+        Finally
         '3. Close the DataReader object and return your object. 
         If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+        End Try
         GetItemByKey = businesslogitem
     End Function
 
