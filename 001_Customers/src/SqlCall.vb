@@ -44,6 +44,7 @@ Public Class SqlCall
         '1. Get the DataReader Object Through the SQLHelper class 
         Dim para1 As New OleDbParameter("LOG_ID", OleDbType.Decimal) With {.Value = logid}
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
+        Try
 
         '2. Use Load Method to hydrate object 
         If dr.HasRows Then
@@ -55,7 +56,7 @@ Public Class SqlCall
                 .ProLOG_ID = dr.GetValue(0)
                 .ProC_ID = dr.GetValue(1)
                 .ProCALL_KUBUN = dr.GetValue(2)
-                .ProCALL_DATE = CType(IIf((Not dr.IsDBNull(3)), dr.GetDateTime(3), "1900-01-01"), Date)
+                .ProCALL_DATE = If(Not dr.IsDBNull(3), dr.GetDateTime(3), New Date(1900, 1, 1))
                 .ProCALL_VAL = dr.GetValue(4)
                 .ProRECV = dr.GetValue(5)
                 .ProEMPLOYEE = dr.GetValue(6)
@@ -63,13 +64,15 @@ Public Class SqlCall
                 ' surrounding spaces trimmed.
                 If dr.IsDBNull(7) Then .ProMEMO = "" Else .ProMEMO = dr.GetString(7).Trim
                 .ProSOLUTE = CType(IIf((Not dr.IsDBNull(8)), dr.GetValue(8), -1), Decimal)
-                .ProSOL_DATE = CType(IIf((Not dr.IsDBNull(9)), dr.GetDateTime(9), "1900-01-01"), Date)
-                .ProUPDATE = CType(IIf((Not dr.IsDBNull(10)), dr.GetDateTime(10), "1900-01-01"), Date)
+                .ProSOL_DATE = If(Not dr.IsDBNull(9), dr.GetDateTime(9), New Date(1900, 1, 1))
+                .ProUPDATE = If(Not dr.IsDBNull(10), dr.GetDateTime(10), New Date(1900, 1, 1))
             End With
         End If
 
+        Finally
         '3. Close the DataReader object and return your object. 
         If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+        End Try
         GetItemByKey = callitem
     End Function
 
@@ -161,9 +164,9 @@ Public Class SqlCall
 
             With pBar1
                 .Minimum = 0
-                ' Maximum is the last row index because the bar starts at 0 and steps once per
-                ' inserted row.
-                .Maximum = dst.Tables(0).Rows.Count - 1
+                ' Maximum is the last row index, or 0 for an empty table, because the bar starts at
+                ' 0 and steps once per inserted row.
+                .Maximum = Math.Max(0, dst.Tables(0).Rows.Count - 1)
                 .Value = 0
                 .Step = 1
                 .Visible = True
