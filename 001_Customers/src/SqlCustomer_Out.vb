@@ -37,8 +37,8 @@ Public Class SqlCustomer_Out
 				Else
 					c_out_fildname = reader.GetString(0).Trim
 				End If
-			reader.Close()
 		End If
+		reader.Close()
 
 		' A new parameter is needed because an OleDbParameter already added to one command's
 		' collection cannot be added to another.
@@ -99,7 +99,7 @@ Public Class SqlCustomer_Out
 			Return True
 
 		Catch ex As Exception
-			trans.Rollback()
+			If Not trans Is Nothing Then trans.Rollback()
 			InsertItem = False
 
 			Throw ex
@@ -135,6 +135,7 @@ Public Class SqlCustomer_Out
 		dv.Sort = "ORDER_ID asc"
 
 		cmd.Transaction = trans
+		Try
 		With cmd
 			param = New OleDbParameter("C_OUT_NO", OleDbType.Decimal)
 			.Parameters.Add(param)
@@ -152,11 +153,13 @@ Public Class SqlCustomer_Out
 			Next
 		End With
 
+		Finally
 		If Not cmd Is Nothing Then
 			cmd.Dispose()
 		End If
 
 		cmd = Nothing
+		End Try
 	End Function
 
 	''' <summary>
