@@ -29,6 +29,7 @@ Public Class SqlDmevent
         reader = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, parammm)
         ' Only the first matching row is read. The ordinals 0 to 4 depend on the column order
         ' that select * returns: EVENT_ID, EVENT_NAME, EVENT_NOTICE, EVENT_DATE, MEMOS.
+        Try
         If (reader.HasRows) Then
             reader.Read()
             With dmeventitem
@@ -36,13 +37,15 @@ Public Class SqlDmevent
                 .ProEVENT_NAME = reader.GetString(1).Trim
                 .ProEVENT_NOTICE = reader.GetValue(2)
                 .ProEVENT_DATE = reader.GetDateTime(3)
-                .ProMEMO = IIf(Not reader.IsDBNull(4), reader.GetString(4), "")
+                .ProMEMO = If(Not reader.IsDBNull(4), reader.GetString(4), "")
             End With
         End If
 
+        Finally
         If Not reader Is Nothing Then
             reader.Dispose()
         End If
+        End Try
 
         Return dmeventitem
     End Function
@@ -147,7 +150,7 @@ Public Class SqlDmevent
             trans.Commit()
             Return True
         Catch ex As Exception
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
             UpdateItem = False
             Throw ex
         Finally
