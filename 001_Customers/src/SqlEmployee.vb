@@ -50,6 +50,7 @@ Public Class SqlEmployee
          ProConString, CommandType.Text, _
          CON_GET_ITEM, prarm)
 
+        Try
         If reader.HasRows Then
             '読み込みを一度に実行:
             reader.Read()
@@ -71,13 +72,15 @@ Public Class SqlEmployee
                 End If
                 .proAUTHORITY = reader.GetString(6).Trim
                 .proPASSWORD = reader.GetString(7).Trim
-                .proC_UPDATE = IIf(Not reader.IsDBNull(8), reader.GetDateTime(8), "1900-01-01")
+                .proC_UPDATE = If(Not reader.IsDBNull(8), reader.GetDateTime(8), CDate("1900-01-01"))
 
             End With
         End If
+        Finally
         If (Not (reader) Is Nothing) Then
             CType(reader, System.IDisposable).Dispose()
         End If
+        End Try
 
         Return returnValue
     End Function
@@ -193,7 +196,7 @@ Public Class SqlEmployee
             Return True
         Catch ex As Exception
             'オブジェクトを更新:
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             UpdateItem = False
             Throw ex
         Finally
