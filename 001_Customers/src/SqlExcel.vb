@@ -40,6 +40,7 @@ Public Class SqlExcel
 
 
         reader = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, prarm)
+        Try
         If reader.HasRows Then
             '読み込みを一度に実行
             reader.Read()
@@ -51,8 +52,10 @@ Public Class SqlExcel
                 .ProUPDATE = reader.GetDateTime(3)
                 .ProFILE_NAME = reader.GetString(4).Trim
             End With
-            reader.Close()
         End If
+        Finally
+            reader.Close()
+        End Try
 
         prarm = New OleDbParameter("EXECL_NO", OleDbType.Decimal)
         prarm.Value = excel_no
@@ -115,7 +118,9 @@ Public Class SqlExcel
             trans.Commit()
             Return True
         Catch ex As Exception
-            trans.Rollback()
+            If (Not (trans) Is Nothing) Then
+                trans.Rollback()
+            End If
             InsertItem = False
             Throw ex
         Finally
@@ -153,6 +158,7 @@ Public Class SqlExcel
 
         End With
 
+        Try
         For i = 0 To excelitem.ProEXECLITEMS.Count - 1
 
             commandp.Parameters(0).Value = excelitem.ProEXECL_NO
@@ -164,10 +170,12 @@ Public Class SqlExcel
 
         Next
 
+        Finally
         If (Not (commandp) Is Nothing) Then
             commandp.Dispose()
         End If
         commandp = Nothing
+        End Try
 
     End Function
 
@@ -175,6 +183,7 @@ Public Class SqlExcel
     Public Function UpdateItem(ByVal excelitem As ExcelInfo) As Boolean
         Dim connection As OleDbConnection = Nothing
         Dim trans As OleDbTransaction = Nothing
+        Dim commandt As OleDbCommand = Nothing
         If (excelitem Is Nothing) Then
             Throw New ArgumentNullException("excelitem")
         End If
@@ -191,7 +200,7 @@ Public Class SqlExcel
             trans = connection.BeginTransaction()
 
             '第一のレコードを更新:
-            Dim commandt As New OleDbCommand(CON_UPDATA_EXCEL, connection)
+            commandt = New OleDbCommand(CON_UPDATA_EXCEL, connection)
             Dim param As OleDbParameter
 
             commandt.Transaction = trans
@@ -230,7 +239,9 @@ Public Class SqlExcel
             trans.Commit()
             Return True
         Catch ex As Exception
-            trans.Rollback()
+            If (Not (trans) Is Nothing) Then
+                trans.Rollback()
+            End If
             UpdateItem = False
             Throw ex
         Finally
@@ -238,6 +249,10 @@ Public Class SqlExcel
                 connection.Dispose()
             End If
             connection = Nothing
+            If (Not (commandt) Is Nothing) Then
+                commandt.Dispose()
+            End If
+            commandt = Nothing
         End Try
     End Function
 
