@@ -68,6 +68,7 @@ Public Class SqlMitsumori
         ' are filled and the object keeps its defaults.
         Dim sdr As OleDb.OleDbDataReader = Nothing
         Dim ret As New Mitsumori_H_Info
+        Try
 
 
         With ret
@@ -127,16 +128,18 @@ Public Class SqlMitsumori
                     ' NULL
                     .ProBIKOU = ""
                 End If
-                .ProC_UPDATE = IIf(Not sdr.IsDBNull(12), sdr.GetDateTime(12), "1900-01-01")
+                .ProC_UPDATE = If(Not sdr.IsDBNull(12), sdr.GetDateTime(12), CDate("1900-01-01"))
                 .ProSUM_TOTAL_TAXIN = sdr.GetValue(13)
                 .ProEMPLOYEE = sdr.GetValue(14)
             End If
         End With
-        ' The reader is released only after all fields have been copied. The object returned holds
+        Finally
+        ' The reader is released once the fields have been copied or a read has failed. The object returned holds
         ' no reference to it.
         If sdr IsNot Nothing Then
             sdr.Dispose()
         End If
+        End Try
         Return ret
 
     End Function
@@ -149,6 +152,7 @@ Public Class SqlMitsumori
         ' M_NO and DISP_NO.
         Dim sdr As OleDb.OleDbDataReader = Nothing
         Dim ret As New mits_skyu_M_Info
+        Try
 
 
         With ret
@@ -196,15 +200,22 @@ Public Class SqlMitsumori
                 .ProSURYOU = sdr.GetValue(10)
                 .ProTANI = sdr.GetString(11)
                 .ProKAKE = sdr.GetValue(12)
+                If Not sdr.IsDBNull(13) Then
+                    .ProTOTAL = sdr.GetValue(13)
+                Else
+                    .ProTOTAL = 0
+                End If
                 ' Ordinal 14 is C_UPDATE only while the table's columns stay in the order of
                 ' CON_INSERT_TITEM_M.
-                .ProC_UPDATE = IIf(Not sdr.IsDBNull(14), sdr.GetDateTime(14), "1900-01-01")
+                .ProC_UPDATE = If(Not sdr.IsDBNull(14), sdr.GetDateTime(14), CDate("1900-01-01"))
 
             End If
         End With
+        Finally
         If sdr IsNot Nothing Then
             sdr.Dispose()
         End If
+        End Try
         Return ret
     End Function
 
@@ -307,7 +318,7 @@ Public Class SqlMitsumori
             Return True
 
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             InsertItem = False
             Throw ex
         Finally
@@ -373,6 +384,7 @@ Public Class SqlMitsumori
         aCommand.Parameters.Add(param1)
 
         Dim row As Integer
+        Try
         With dst_mits_m.Tables(0)
             ' DISP_NO is the row index, so the lines of a new quotation are numbered 0, 1, 2 and
             ' on in table order. For example, three rows give DISP_NO 0, 1 and 2.
@@ -398,12 +410,14 @@ Public Class SqlMitsumori
                 aCommand.ExecuteNonQuery()
             Next
         End With
-        ' The command is disposed only after the last row. The shared connection stays open for
-        ' the commit in InsertItem.
+        Finally
+        ' The command is disposed after the last row or a failed one. The shared connection stays
+        ' open for the commit or rollback in InsertItem.
         If Not aCommand Is Nothing Then
             aCommand.Dispose()
         End If
         aCommand = Nothing
+        End Try
 
 
     End Function
@@ -572,7 +586,7 @@ Public Class SqlMitsumori
             Return True
 
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             UpdateItem_H = False
             Throw ex
         Finally
@@ -671,7 +685,7 @@ Public Class SqlMitsumori
             Return True
 
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             UpdateItem_M = False
             Throw ex
         Finally
@@ -776,7 +790,7 @@ Public Class SqlMitsumori
             Return True
 
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             AddItem_M = False
             Throw ex
 
