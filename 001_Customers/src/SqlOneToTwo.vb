@@ -237,7 +237,7 @@ Public Class SqlOneToTwo
                         cmdParams(18).Value = .Item("C_DELDATE")
                     End If
                     If IsDBNull(.Item("C_SUPPORT_MAN")) Then
-                        cmdParams(19).Value = "1900-01-01 12:00:00"
+                        cmdParams(19).Value = DBNull.Value
                     Else
                         cmdParams(19).Value = .Item("C_SUPPORT_MAN")
                     End If
@@ -875,6 +875,8 @@ Public Class SqlOneToTwo
             InsertItem_Customer_Out = False
             Throw ex
         Finally
+            If Not cmd Is Nothing Then cmd.Dispose()
+            cmd = Nothing
             cmdParams = Nothing
         End Try
 
@@ -1194,6 +1196,7 @@ Public Class SqlOneToTwo
             cmd.Connection = trans.Connection
             cmd.Transaction = trans
             cmd.ExecuteNonQuery()
+            cmd.Dispose()
             cmd = New OleDbCommand("delete from M_LABEL_M where LABEL_NO>2 ")
             cmd.Connection = trans.Connection
             cmd.Transaction = trans
