@@ -25,6 +25,7 @@ Public Class SqlPref
         pm = New OleDbParameter("postal_code", OleDbType.LongVarChar)
         pm.Value = postal_code
 
+        Try
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
         If dr.HasRows Then
             dr.Read()
@@ -54,14 +55,16 @@ Public Class SqlPref
                 Else
                     .ProADDR_KANA3 = ""
                 End If
-                .ProUPDATE = IIf(Not dr.IsDBNull(7), dr.GetDateTime(7), "1900-01-01")
+                .ProUPDATE = If(Not dr.IsDBNull(7), dr.GetDateTime(7), CDate("1900-01-01"))
             End With
        End If
 
 
+        Finally
         If Not dr Is Nothing Then
             dr.Dispose()
         End If
+        End Try
 
         Return prefItem
        
@@ -78,7 +81,7 @@ Public Class SqlPref
         Dim cmd_del As New OleDbCommand(CON_DELETE, cnn)
         Dim param As OleDbParameter
         Dim i As Decimal
-        Dim trn As OleDbTransaction
+        Dim trn As OleDbTransaction = Nothing
 
         Try
             If cnn.State <> ConnectionState.Open Then
@@ -114,9 +117,9 @@ Public Class SqlPref
 
 
             pBar1.Minimum = 0
-            ' The Maximum is one less than the row count, and PerformStep stops at Maximum. For
-            ' example, 3 rows give Maximum 2, and the bar reads 1, 2, 2.
-            pBar1.Maximum = dst.pref.Rows.Count - 1
+            ' The Maximum is one less than the row count but at least 0, and PerformStep stops at
+            ' Maximum. For example, 3 rows give Maximum 2, and the bar reads 1, 2, 2.
+            pBar1.Maximum = Math.Max(dst.pref.Rows.Count - 1, 0)
             pBar1.Value = 0
             pBar1.Step = 1
 
@@ -141,7 +144,9 @@ Public Class SqlPref
             trn.Commit()
             Return True
         Catch ex As Exception
-            trn.Rollback()
+            If Not trn Is Nothing Then
+                trn.Rollback()
+            End If
             InsertItem = False
             Throw ex
         Finally
