@@ -101,6 +101,7 @@ Public Class SqlPrintSet
 
         '情報を取得する
         dtr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
+        Try
         ' Only the first matching row is read. With no match, the caller gets a new PrintSetInfo
         ' with its defaults rather than Nothing.
         If dtr.HasRows Then
@@ -132,14 +133,16 @@ Public Class SqlPrintSet
                 .ProPOSY_INCH = dtr.GetValue(21)                                            'Y座標inch
                 .ProTATE_COUNT = dtr.GetValue(22)                                           '縦の数
                 .ProYOKO_COUNT = dtr.GetValue(23)                                           '横の数
-                .ProUPDATE = IIf(Not dtr.IsDBNull(24), dtr.GetDateTime(24), "1900-01-01")   '更新日
+                If Not dtr.IsDBNull(24) Then .ProUPDATE = dtr.GetDateTime(24) Else .ProUPDATE = "1900-01-01" '更新日
             End With
         End If
 
+        Finally
         ' The reader is released here so the connection that SqlHelper opened for it is not held.
         If Not dtr Is Nothing Then
             dtr.Dispose()
         End If
+        End Try
 
         Return rtn
     End Function
@@ -166,7 +169,7 @@ Public Class SqlPrintSet
             trn.Commit()
             Return True
         Catch ex As Exception
-            trn.Rollback()
+            If Not trn Is Nothing Then trn.Rollback()
             ' The exception is rethrown after this assignment, so a failure reaches the caller as
             ' an exception and never as a False result.
             InsertItem = False
@@ -207,7 +210,7 @@ Public Class SqlPrintSet
 
             Return True
         Catch ex As Exception
-            tx.Rollback()
+            If Not tx Is Nothing Then tx.Rollback()
             UpdateItem = False
             Throw ex
         Finally
@@ -448,7 +451,7 @@ Public Class SqlPrintSet
 
             Return True
         Catch ex As Exception
-            trn.Rollback()                             '一括中止
+            If Not trn Is Nothing Then trn.Rollback() '一括中止
 
             InsertItem_M = False
             Throw ex
