@@ -33,6 +33,7 @@ Public Class SqlProduct
         Dim param As OleDbParameter
         param = New OleDbParameter("id", OleDbType.VarChar, 32)
         param.Value = id
+        Try
         dre = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, param)
         If dre.HasRows = True Then
             dre.Read()
@@ -64,12 +65,18 @@ Public Class SqlProduct
                 .ProKAKE = CDec(dre.GetValue(10))
                 .ProFRACTIONS = CDec(dre.GetValue(11))
                 .ProTAXUSE = CDec(dre.GetValue(12))
-                .ProUPDATE = CDate(IIf(Not dre.IsDBNull(13), dre.GetDateTime(13), "1900-01-01"))
+                If Not dre.IsDBNull(13) Then
+                    .ProUPDATE = dre.GetDateTime(13)
+                Else
+                    .ProUPDATE = CDate("1900-01-01")
+                End If
             End With
         End If
+        Finally
         If Not dre Is Nothing Then
             dre.Dispose()
         End If
+        End Try
         Return info
     End Function
 
@@ -167,7 +174,9 @@ Public Class SqlProduct
             tran.Commit()
             InsertItem = True
         Catch ex As Exception
-            tran.Rollback()
+            If Not tran Is Nothing Then
+                tran.Rollback()
+            End If
             InsertItem = False
             Throw (ex)
         Finally
@@ -249,7 +258,9 @@ Public Class SqlProduct
             tran.Commit()
             UpdateItem = True
         Catch ex As Exception
-            tran.Rollback()
+            If Not tran Is Nothing Then
+                tran.Rollback()
+            End If
             UpdateItem = False
             Throw (ex)
         Finally
@@ -325,8 +336,7 @@ Public Class SqlProduct
                     bln = True
                     If IsDBNull(.Rows(i).Item(0)) Then
                         bln = True
-                    End If
-                    If .Rows(i).Item(0) = "*" Then
+                    ElseIf .Rows(i).Item(0) = "*" Then
                         bln = True
                     Else
                         bln = False
@@ -339,7 +349,7 @@ Public Class SqlProduct
                         ' Cell j feeds insert parameter j; cell 0 is the "*" marker, and parameter
                         ' 0 is overwritten by the generated number below.
                         For j = 1 To addcmd.Parameters.Count - 1
-                            If .Rows(i).Item(j) <> "" Then
+                            If Not IsDBNull(.Rows(i).Item(j)) AndAlso .Rows(i).Item(j) <> "" Then
                                 addcmd.Parameters(j).Value = _
                                    (.Rows(i).Item(j))
 
@@ -374,7 +384,7 @@ Public Class SqlProduct
                         ' Cell j+1 feeds update parameter j, leaving the last parameter for the
                         ' key.
                         For j = 0 To upcmdcid.Parameters.Count - 2
-                            If .Rows(i).Item(j + 1) <> "" Then
+                            If Not IsDBNull(.Rows(i).Item(j + 1)) AndAlso .Rows(i).Item(j + 1) <> "" Then
                                 upcmdcid.Parameters(j).Value = _
                                    (.Rows(i).Item(j + 1))
 
@@ -473,8 +483,14 @@ Public Class SqlProduct
             tran.Commit()
 
         Catch ex As Exception
-            tran.Rollback()
+            If Not tran Is Nothing Then
+                tran.Rollback()
+            End If
             Throw (ex)
+        Finally
+            If Not cnn Is Nothing Then
+                cnn.Dispose()
+            End If
         End Try
     End Function
 
