@@ -36,6 +36,7 @@ Public Class SqlProperty
 
         ' With no matching row a fresh PropertyInfo is returned, never Nothing; only the first row
         ' is read.
+        Try
         If drData.HasRows = True Then
             drData.Read()
             With rslt
@@ -46,13 +47,15 @@ Public Class SqlProperty
                 .ProSORT_NO = CDec(drData.GetValue(3))
                 .ProP_VAL = CType(drData.GetString(4).Trim, String)
                 .ProDISP_FLG = CType(drData.GetValue(5), Boolean)
-                .ProUPDATE = CType(IIf(drData.IsDBNull(6) = False, drData.GetDateTime(6), "1900-01-01"), Date)
+                .ProUPDATE = If(drData.IsDBNull(6) = False, drData.GetDateTime(6), CDate("1900-01-01"))
             End With
         End If
 
+        Finally
         If Not drData Is Nothing Then
             drData.Dispose()
         End If
+        End Try
 
         Return rslt
 
