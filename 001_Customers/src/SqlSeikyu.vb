@@ -67,6 +67,7 @@ Public Class SqlSeikyu
 
         reader = SqlHelper.ExecuteReader(ProConString, _
                                             CommandType.Text, CON_GET_ITEM_H, param)
+        Try
         ' Only the first matching row is read. When none matches, an empty Seikyu_H_Info is
         ' returned rather than Nothing.
         If reader.HasRows Then
@@ -118,9 +119,11 @@ Public Class SqlSeikyu
                 .ProSUM_TOTAL_TAXIN = reader.GetValue(13)
             End With
         End If
+        Finally
         If Not reader Is Nothing Then
             reader.Dispose()
         End If
+        End Try
         Return hitem
     End Function
 
@@ -138,6 +141,7 @@ Public Class SqlSeikyu
 
         reader = SqlHelper.ExecuteReader(ProConString, _
                                             CommandType.Text, CON_GET_ITEM_M, param, param1)
+        Try
         ' Only the first matching row is read. When none matches, an empty mits_skyu_M_Info is
         ' returned rather than Nothing.
         If reader.HasRows Then
@@ -174,6 +178,11 @@ Public Class SqlSeikyu
                 .ProSURYOU = reader.GetValue(10)
                 .ProTANI = reader.GetString(11)
                 .ProKAKE = reader.GetValue(12)
+                If reader.IsDBNull(13) = False Then
+                    .ProTOTAL = reader.GetValue(13)
+                Else
+                    .ProTOTAL = 0
+                End If
                 ' Index 14 is taken as C_UPDATE, the fifteenth column, matching its place in the
                 ' insert column list.
                 If reader.IsDBNull(14) = False Then
@@ -183,9 +192,11 @@ Public Class SqlSeikyu
                 End If
             End With
         End If
+        Finally
         If Not reader Is Nothing Then
             reader.Dispose()
         End If
+        End Try
         Return hitem
     End Function
 
@@ -299,7 +310,7 @@ Public Class SqlSeikyu
 
             '失敗の場合
         Catch ex As Exception
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
             InsertItem = False
             Throw ex
         Finally
@@ -377,6 +388,7 @@ Public Class SqlSeikyu
         ' Only the first table of the DataSet is read; any other tables are ignored.
         dt = dst_skyu_m.Tables(0)
 
+        Try
         For i = 0 To dt.Rows.Count - 1
             ' The same fifteen parameter objects are reused for every row, so each value is
             ' overwritten here before that row's ExecuteNonQuery.
@@ -399,10 +411,12 @@ Public Class SqlSeikyu
             cmd.Parameters(14).Value = dt.Rows(i)("c_update")
             cmd.ExecuteNonQuery()
         Next
+        Finally
         If Not cmd Is Nothing Then
             cmd.Dispose()
         End If
         cmd = Nothing
+        End Try
     End Function
 
 #End Region
@@ -585,7 +599,7 @@ Public Class SqlSeikyu
             Return (True)
         Catch ex As Exception
             '失敗の場合
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
             UpdateItem_H = False
             Throw ex
         Finally
@@ -686,7 +700,7 @@ Public Class SqlSeikyu
             Return (True)
         Catch ex As Exception
             '失敗の場合
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
             UpdateItem_M = False
             Throw ex
         Finally
@@ -790,7 +804,7 @@ Public Class SqlSeikyu
             Return (True)
         Catch ex As Exception
             '失敗の場合
-            trans.Rollback()
+            If Not trans Is Nothing Then trans.Rollback()
             AddItem_M = False
             Throw ex
         Finally
