@@ -25,6 +25,7 @@ Public Class SqlVisit
         pm = New OleDbParameter("LOG_ID", OleDbType.Decimal)
         pm.Value = logid
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
+        Try
         If dr.HasRows Then
             vis_item = New VisitlogInfo
             dr.Read()
@@ -40,12 +41,14 @@ Public Class SqlVisit
                     .ProV_MEMO = dr.GetString(4).Trim
                 End If
                 .ProEMPLOYEE = CDec(dr.GetValue(5))
-                .ProUPDATE = IIf(Not dr.IsDBNull(6), dr.GetDateTime(6), "1900-01-01")
+                .ProUPDATE = If(Not dr.IsDBNull(6), dr.GetDateTime(6), CDate("1900-01-01"))
             End With
         End If
+        Finally
         If Not dr Is Nothing Then
             dr.Dispose()
         End If
+        End Try
         Return vis_item
     End Function
 
