@@ -16,6 +16,7 @@ Partial Public Class ForAnaly
             If Init_Comb(pCnt) = False Then
                 Exit Function
             Else
+                Db.Dispose()
                 Db = New SqlBasic
                 Dim dt As New DataSet
                 ' Employees with STATUS 2 are left out. All three combos bind to the same
@@ -258,10 +259,10 @@ Partial Public Class ForAnaly
                     iThanFive += 1
                     objInfo = New AnalyInfo
                     strSQL = queryString
-                    ' Each day point counts calls after midnight and up to 23:59:59 of that day.
+                    ' Each day point counts calls from midnight up to 23:59:59 of that day.
                     ' The date is joined into the SQL as text, so its format comes from the
                     ' current culture.
-                    strSQL = strSQL & "and CALL_DATE>#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.Date & " 23:59:59#"
+                    strSQL = strSQL & "and CALL_DATE>=#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.Date & " 23:59:59#"
                     cmd.CommandText = strSQL
                     objInfo.ProValue = Db.GetFirstColFirstRowValuedou(cmd)
                     ' MaxValue is shared across both series, so this year and last year are drawn
@@ -278,7 +279,7 @@ Partial Public Class ForAnaly
                     For i = 0 To iThanFive - 1
                         objInfo = New AnalyInfo
                         strSQL = queryString
-                        strSQL = strSQL & "and CALL_DATE>#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.Date & " 23:59:59#"
+                        strSQL = strSQL & "and CALL_DATE>=#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.Date & " 23:59:59#"
                         cmd.CommandText = strSQL
                         objInfo.ProValue = Db.GetFirstColFirstRowValuedou(cmd)
                         If objInfo.ProValue > MaxValue Then MaxValue = objInfo.ProValue
@@ -292,16 +293,16 @@ Partial Public Class ForAnaly
             End If
             If rb_week.Checked Then
                 sdate1 = GetFirstDay(dtp_DATE_FROM.Value.Date)
-                sdate2 = GetLastDay(dtp_DATE_TO.Value.Date)
+                sdate2 = GetLastDay(dtp_DATE_TO.Value.Date.AddDays(1))
                 iMaxitem = 0
 
                 ' Each week point covers sdate1 through sdate1+6 days. The loop runs while the
-                ' week start is before sdate2, which comes from GetLastDay of the end date.
+                ' week start is before sdate2, which comes from GetLastDay of the day after the end date.
                 While sdate1 < sdate2
                     iMaxitem += 1
                     objInfo = New AnalyInfo
                     strSQL = queryString
-                    strSQL = strSQL & "and CALL_DATE>#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.AddDays(6) & " 23:59:59#"
+                    strSQL = strSQL & "and CALL_DATE>=#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.AddDays(6) & " 23:59:59#"
                     cmd.CommandText = strSQL
                     objInfo.ProValue = Db.GetFirstColFirstRowValuedou(cmd)
                     If objInfo.ProValue > MaxValue Then MaxValue = objInfo.ProValue
@@ -309,7 +310,9 @@ Partial Public Class ForAnaly
                     LstYouso.Add(objInfo)
                     sdate1 = sdate1.AddDays(7)
                 End While
+                Dim oldImage As System.Drawing.Image = pb_analy.Image
                 pb_analy.Image = New Bitmap(pb_analy.Width, pb_analy.Height)
+                If Not oldImage Is Nothing Then oldImage.Dispose()
                 If rb_have.Checked Then
                     ' Going back one year usually lands on a different weekday, so last year's
                     ' weeks need not start on the same weekday as this year's. The count is forced
@@ -318,7 +321,7 @@ Partial Public Class ForAnaly
                     For i = 0 To iMaxitem - 1
                         objInfo = New AnalyInfo
                         strSQL = queryString
-                        strSQL = strSQL & "and cdate(CALL_DATE)>=#" & sdate1.Date & "# and cdate(CALL_DATE)<=#" & sdate1.AddDays(6) & "#"
+                        strSQL = strSQL & "and CALL_DATE>=#" & sdate1.Date & " 00:00:00# and CALL_DATE<=#" & sdate1.AddDays(6) & " 23:59:59#"
                         cmd.CommandText = strSQL
                         objInfo.ProValue = Db.GetFirstColFirstRowValuedou(cmd)
                         If objInfo.ProValue > MaxValue Then MaxValue = objInfo.ProValue
