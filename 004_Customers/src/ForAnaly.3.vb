@@ -68,7 +68,7 @@ Partial Public Class ForAnaly
                     ' The date bounds go into the text as literals, not as ? markers, so the one
                     ' parameter collection built above fits every query in the loop. Only
                     ' CommandText changes each time.
-                    WordSql += "and V_DATE>#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.Date & " 23:59:59#"
+                    WordSql += "and V_DATE>=#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.Date & " 23:59:59#"
                     cmd.CommandText = WordSql
                     anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                     If anaInfo.ProValue > MaxValue Then
@@ -88,7 +88,7 @@ Partial Public Class ForAnaly
                     For j As Integer = 0 To i - 1
                         Dim anaInfo As New AnalyInfo
                         Dim WordSql As String = SearchSql
-                        WordSql += "and V_DATE>#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.Date & " 23:59:59#"
+                        WordSql += "and V_DATE>=#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.Date & " 23:59:59#"
                         cmd.CommandText = WordSql
                         anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                         If anaInfo.ProValue > MaxValue Then
@@ -103,11 +103,11 @@ Partial Public Class ForAnaly
             End If
             If rb_week.Checked Then
                 ' Weeks run Sunday to Saturday. ToDay is the Sunday on or before FROM, and ToDayTo
-                ' is the Sunday on or after TO. The loop stops before the week that starts on
+                ' is the first Sunday after TO. The loop stops before the week that starts on
                 ' ToDayTo. For FROM on a Wednesday and TO on the next Tuesday, this gives two
                 ' bars, for the weeks starting on the Sunday before each.
                 Dim ToDay As Date = GetFirstDay(dtp_DATE_FROM.Value.Date)
-                Dim ToDayTo As Date = GetLastDay(dtp_DATE_TO.Value.Date)
+                Dim ToDayTo As Date = GetLastDay(dtp_DATE_TO.Value.Date.AddDays(1))
                 Dim i As Integer = 0
                 While ToDay < ToDayTo
                     i += 1
@@ -115,7 +115,7 @@ Partial Public Class ForAnaly
                     Dim WordSql As String = SearchSql
                     ' ToDay is at midnight, so AddDays(6) turns into a date without a time, and
                     ' the appended time closes the Saturday.
-                    WordSql += "and V_DATE>#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
+                    WordSql += "and V_DATE>=#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
                     cmd.CommandText = WordSql
                     anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                     If anaInfo.ProValue > MaxValue Then
@@ -125,13 +125,15 @@ Partial Public Class ForAnaly
                     arr1.Add(anaInfo)
                     ToDay = ToDay.AddDays(7)
                 End While
+                Dim oldImage As System.Drawing.Image = pb_analy.Image
                 pb_analy.Image = New Bitmap(pb_analy.Width, pb_analy.Height)
+                If Not oldImage Is Nothing Then oldImage.Dispose()
                 If rb_have.Checked Then
                     ToDay = GetFirstDay(dtp_DATE_FROM.Value.Date).AddYears(-1)
                     For j As Integer = 0 To i - 1
                         Dim anaInfo As New AnalyInfo
                         Dim WordSql As String = SearchSql
-                        WordSql += "and V_DATE>#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
+                        WordSql += "and V_DATE>=#" & ToDay.Date & " 00:00:00# and V_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
                         cmd.CommandText = WordSql
                         anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                         If anaInfo.ProValue > MaxValue Then
@@ -294,7 +296,7 @@ Partial Public Class ForAnaly
                     i += 1
                     Dim anaInfo As New AnalyInfo
                     Dim WordSql As String = SearchSql
-                    WordSql += "and H.S_DATE>#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.Date & " 23:59:59#"
+                    WordSql += "and H.S_DATE>=#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.Date & " 23:59:59#"
                     cmd.CommandText = WordSql
                     anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                     If anaInfo.ProValue > MaxValue Then
@@ -310,7 +312,7 @@ Partial Public Class ForAnaly
                     For j As Integer = 0 To i - 1
                         Dim anaInfo As New AnalyInfo
                         Dim WordSql As String = SearchSql
-                        WordSql += "and H.S_DATE>#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.Date & " 23:59:59#"
+                        WordSql += "and H.S_DATE>=#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.Date & " 23:59:59#"
                         cmd.CommandText = WordSql
                         anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                         If anaInfo.ProValue > MaxValue Then
@@ -325,13 +327,13 @@ Partial Public Class ForAnaly
             End If
             If rb_week.Checked Then
                 Dim ToDay As Date = GetFirstDay(dtp_DATE_FROM.Value.Date)
-                Dim ToDayTo As Date = GetLastDay(dtp_DATE_TO.Value.Date)
+                Dim ToDayTo As Date = GetLastDay(dtp_DATE_TO.Value.Date.AddDays(1))
                 Dim i As Integer = 0
                 While ToDay < ToDayTo
                     i += 1
                     Dim anaInfo As New AnalyInfo
                     Dim WordSql As String = SearchSql
-                    WordSql += "and H.S_DATE>#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
+                    WordSql += "and H.S_DATE>=#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
                     cmd.CommandText = WordSql
                     anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                     If anaInfo.ProValue > MaxValue Then
@@ -341,7 +343,9 @@ Partial Public Class ForAnaly
                     arr1.Add(anaInfo)
                     ToDay = ToDay.AddDays(7)
                 End While
+                Dim oldImage As System.Drawing.Image = pb_analy.Image
                 pb_analy.Image = New Bitmap(pb_analy.Width, pb_analy.Height)
+                If Not oldImage Is Nothing Then oldImage.Dispose()
                 If rb_have.Checked Then
                     ' Starts at the Sunday on or before FROM, one year earlier, and steps a week
                     ' at a time for the same number of bars.
@@ -349,7 +353,7 @@ Partial Public Class ForAnaly
                     For j As Integer = 0 To i - 1
                         Dim anaInfo As New AnalyInfo
                         Dim WordSql As String = SearchSql
-                        WordSql += "and H.S_DATE>#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
+                        WordSql += "and H.S_DATE>=#" & ToDay.Date & " 00:00:00# and H.S_DATE<=#" & ToDay.AddDays(6) & " 23:59:59#"
                         cmd.CommandText = WordSql
                         anaInfo.ProValue = Sql.GetFirstColFirstRowValuedou(cmd)
                         If anaInfo.ProValue > MaxValue Then
