@@ -61,7 +61,11 @@ Partial Public Class ForAnaly
 
         End If
 
+        Dim oldImage As System.Drawing.Image = pb_analy.Image
         pb_analy.Image = New Bitmap(lab_hight + right_with + width * (items_new.Count + 1), pb_analy.Height)
+        If Not oldImage Is Nothing Then
+            oldImage.Dispose()
+        End If
         Dim g As Graphics = Graphics.FromImage(pb_analy.Image)
         Dim brushBack As Object = New SolidBrush(Color.White)
         g.FillRectangle(brushBack, New RectangleF(0, 0, pb_analy.Width, pb_analy.Height))
@@ -78,9 +82,11 @@ Partial Public Class ForAnaly
 
         Temp_Pt = New Point(pb_analy.Image.Width - lab_hight, pb_analy.Image.Height - up_with)
 
-        g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart, pointNext)
+        Dim Pen_axis As System.Drawing.Pen = New System.Drawing.Pen(System.Drawing.Color.Black, gosa_X)
 
-        g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart, Temp_Pt)
+        g.DrawLine(Pen_axis, pointStart, pointNext)
+
+        g.DrawLine(Pen_axis, pointStart, Temp_Pt)
 
 
         Pen_new_High3 = New System.Drawing.Pen(System.Drawing.Color.Red, gosa_X)
@@ -131,16 +137,16 @@ Partial Public Class ForAnaly
                 ' labCount is the baseline and is labelled 0.
                 For i = 0 To labCount
 
-                    g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
+                    g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
                     g.DrawString(String.Format("{0:#,##0}", Math.Pow(10, lab_unit - 3) * (labCount - i)), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
 
                     If flag = True Then
-                        g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
+                        g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                         g.DrawString(String.Format("{0:#,##0.#}", Math.Pow(10, lab_unit - 3) * (labCount - (i + 0.5))), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                     Else
-                        labLine = Math.Pow(10, lab_unit - 6) * (labCount - (i + 0.5))
+                        labLine = Math.Pow(10, lab_unit - 3) * (labCount - (i + 0.5))
                         If System.Text.RegularExpressions.Regex.IsMatch(labLine.ToString, "^[0-9]*[1-9][0-9]*$") Then
-                            g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
+                            g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                             g.DrawString(String.Format("{0:#,##0.#}", Math.Pow(10, lab_unit - 3) * (labCount - (i + 0.5))), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                         End If
                     End If
@@ -150,7 +156,7 @@ Partial Public Class ForAnaly
                 For i = 0 To labCount
 
 
-                    g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
+                    g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
                     g.DrawString(String.Format("{0:#,##0}", Math.Pow(10, lab_unit - 3) * ((labCount - i))), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
 
                 Next
@@ -161,11 +167,11 @@ Partial Public Class ForAnaly
 
                 For i = 0 To labCount
 
-                    g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
+                    g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
                     g.DrawString(String.Format("{0:#,##0}", getunit(max_val) * (labCount - i)), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
 
                     If flag = True Then
-                        g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
+                        g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                         g.DrawString(String.Format("{0:#,##0.#}", getunit(max_val) * ((labCount - (i + 0.5)))), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                     Else
                         ' For non-currency charts a half-step tick is drawn only when its value is
@@ -173,7 +179,7 @@ Partial Public Class ForAnaly
                         ' does (10k - 5).
                         labLine = getunit(max_val) * (labCount - (i + 0.5))
                         If System.Text.RegularExpressions.Regex.IsMatch(labLine.ToString, "^[0-9]*[1-9][0-9]*$") Then
-                            g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
+                            g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount * (i + 0.5)) + left_with, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                             g.DrawString(String.Format("{0:#,##0.#}", getunit(max_val) * (labCount - (i + 0.5))), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount * (i + 0.5)) + left_with)
                         End If
                     End If
@@ -183,7 +189,7 @@ Partial Public Class ForAnaly
                 For i = 0 To labCount
 
 
-                    g.DrawLine(New Pen(System.Drawing.Color.Black, gosa_X), pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
+                    g.DrawLine(Pen_axis, pointStart.X, CSng(All_labhight / labCount) * i + left_with, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
                     g.DrawString(String.Format("{0:#,##0}", getunit(max_val) * (labCount - i)), f, str_br, pointStart.X + 5, CSng(All_labhight / labCount) * i + left_with)
 
                 Next
@@ -349,6 +355,10 @@ Partial Public Class ForAnaly
         brush_new.Dispose()
         brush_old.Dispose()
         str_br.Dispose()
+        Pen_axis.Dispose()
+        f.Dispose()
+        lab_font.Dispose()
+        DirectCast(brushBack, IDisposable).Dispose()
         g.Dispose()
         pb_analy.Refresh()
     End Function
@@ -442,7 +452,9 @@ Partial Public Class ForAnaly
         End If
 
         If Not pb_analy.Image Is Nothing Then
+            Dim oldImage As System.Drawing.Image = pb_analy.Image
             pb_analy.Image = Nothing
+            oldImage.Dispose()
         End If
 
         ' The picture box is fitted to the panel with an 8-pixel margin. A blank bitmap is shown
