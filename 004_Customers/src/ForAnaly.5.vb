@@ -427,6 +427,7 @@ Partial Public Class ForAnaly
                 If Not cSql.WetherExist("select ITEM_NO from M_PRODUCT where ITEM_NO=? ", prmOleDbParameter) Then
                     MsgBox("該当する商品はありません。正しい商品コードを入力して下さい。", MsgBoxStyle.Information, "各種データ分析")
                     Me.txt_ITEM_NO.Focus()
+                    Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
@@ -438,7 +439,7 @@ Partial Public Class ForAnaly
             End Try
         End If
 
-        ' Enter moves on after the product lookup, whatever its result.
+        ' Enter moves on after the product lookup unless the code was not found.
         If e.KeyCode = Keys.Enter Then
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
