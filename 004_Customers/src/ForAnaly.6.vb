@@ -583,7 +583,9 @@ Partial Public Class ForAnaly
                 rb_line.Checked = True
                 ' Drops the chart from the previous visit so an old result is not shown against
                 ' new conditions.
+                Dim oldImage As System.Drawing.Image = pb_analy.Image
                 pb_analy.Image = Nothing
+                If Not oldImage Is Nothing Then oldImage.Dispose()
             Case "tp_2"
                 ' Clearing the report source blanks the viewer until a new report is run.
                 crv_100.ReportSource = Nothing
@@ -615,41 +617,40 @@ Partial Public Class ForAnaly
 
 
     ''' <summary>
-    ''' The help file is looked for in the application base directory. WinHelp receives only the
-    ''' bare file name and finds the file itself, so the check only decides whether WinHelp is
-    ''' called at all. CInt narrows the window handle, and a value outside the Int32 range throws
-    ''' OverflowException.
+    ''' The help file is looked for in the application base directory. WinHelp receives the same
+    ''' full path, so it opens the file that the check found. CInt narrows the window handle, and
+    ''' a value outside the Int32 range throws OverflowException.
     ''' </summary>
     Private Sub pb_help_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pb_help_1.Click
         Dim helpfilename As String = AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP"
         ' If the file is absent, nothing happens and no message is shown.
         If System.IO.File.Exists(helpfilename) Then
             'ヘルプを開く
-            Call WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 8)
+            Call WinHelp(CInt(Me.Handle.ToInt64), helpfilename, 1, 8)
         End If
     End Sub
 
     ''' <summary>
     ''' Same behaviour as pb_help_1_Click: the file is checked in the base directory, and WinHelp
-    ''' gets the bare name.
+    ''' gets the full path.
     ''' </summary>
     Private Sub pb_help_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pb_help_2.Click
         Dim helpfilename As String = AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP"
         If System.IO.File.Exists(helpfilename) Then
             'ヘルプを開く
-            Call WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 8)
+            Call WinHelp(CInt(Me.Handle.ToInt64), helpfilename, 1, 8)
         End If
     End Sub
 
     ''' <summary>
     ''' Same behaviour as pb_help_1_Click: the file is checked in the base directory, and WinHelp
-    ''' gets the bare name.
+    ''' gets the full path.
     ''' </summary>
     Private Sub pb_help_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pb_help_3.Click
         Dim helpfilename As String = AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP"
         If System.IO.File.Exists(helpfilename) Then
             'ヘルプを開く
-            Call WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 8)
+            Call WinHelp(CInt(Me.Handle.ToInt64), helpfilename, 1, 8)
         End If
     End Sub
 End Class
