@@ -375,8 +375,8 @@ Partial Public Class ForDmevent
 
         Dim formpen As Pen
         ' id is the index of the next customer row in mdst and persists across PrintPage calls, so
-        ' each page continues where the previous one stopped. It is reset to 0 only after the last
-        ' page, so the next preview starts again from the first customer.
+        ' each page continues where the previous one stopped. It is reset to 0 after the last
+        ' page or a failed page, so the next preview starts again from the first customer.
         Static id As Integer
         Dim Db As SqlBasic
         Dim ds As DataSet
@@ -478,6 +478,7 @@ Partial Public Class ForDmevent
                             ' LineLimit lays out only whole lines inside the rectangle, so text
                             ' that does not fit in the box height is dropped rather than clipped
                             ' mid-line.
+                            If Not sf Is Nothing Then sf.Dispose()
                             sf = New StringFormat(CType(StringFormatFlags.LineLimit, StringFormatFlags))
 
                             ' With no M_LABEL_M rows for this layout, a fixed postal code, address
@@ -530,7 +531,7 @@ Partial Public Class ForDmevent
                                 h = h + .ProLBLHEIGHT_INCH * 100 / 15
 
                                 '顧客名
-                                sHowTxt = mdst.Tables(0).Rows(id).Item("C_NAME")
+                                sHowTxt = mdst.Tables(0).Rows(id).Item("C_NAME").ToString()
                                 ' C_SHOW_NAME is appended after two spaces only when C_NAME is
                                 ' non-empty, so a blank name prints as an empty line.
                                 If Not sHowTxt = "" Then
@@ -600,6 +601,7 @@ Partial Public Class ForDmevent
 
         Catch ex As Exception
             MsgBox(ex.Message, 48, "エラー")
+            id = 0
 
         Finally
             frmRect = New RectangleF()
