@@ -120,7 +120,7 @@ Partial Public Class ForDmevent
         ' Help opens only when CUSTOMER.HLP is in the application folder; otherwise the click does
         ' nothing.
         If System.IO.File.Exists(AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") = True Then
-            WinHelp(Me.Handle.ToInt32, "CUSTOMER.HLP", 1, 6)
+            WinHelp(Me.Handle.ToInt32, AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", 1, 6)
         End If
     End Sub
 
