@@ -147,7 +147,7 @@ Public Class ForEditProduct
         Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_ITEM_CATEGORY3, pCnt, "22", "", False, product.ProITEM_CATEGORY3)
 
         ' 11/25 単位
-        Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_TANI, pCnt, "14", "", False, product.ProITEM_CATEGORY3)
+        Set_Comb("P_VAL", "INNER_NO", "M_PROPERTY", "CATEGORY_NO", "SORT_NO", Me.cmb_TANI, pCnt, "14", "", False, CDec(product.ProTANI))
 
 
         Init_Comb = True
@@ -403,6 +403,7 @@ Public Class ForEditProduct
                 Exit Try
             Catch ex As Exception
                 MsgBox(ex.Message, 48, "エラー")
+                Exit Function
             Finally
                 If Not db Is Nothing Then db.Dispose()
                 db = Nothing
