@@ -150,6 +150,7 @@ Partial Public Class ForMain
         lab_SUPPORT_MAN.Text = ""
         lab_EMP_NAME.Text = ""
         lab_DELETE.Text = ""
+        lab_delete_time.Text = ""
         lab_ACTION.Text = ""
         lab_TANTOU_ADDR.Text = ""
 
