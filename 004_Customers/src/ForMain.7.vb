@@ -343,7 +343,7 @@ Partial Public Class ForMain
             Me.lab_meg_mits.Size = New System.Drawing.Size(180, 30)
             Dim myPoint As Point
 
-            myPoint = Me.dg_skyu.Location
+            myPoint = Me.dg_mitsumori.Location
 
             myPoint.X = myPoint.X + Me.dg_mitsumori.Width / 2 - Me.lab_meg_mits.Width / 2
             myPoint.Y = myPoint.Y - 35
@@ -476,7 +476,7 @@ Partial Public Class ForMain
         ' The file is looked for in the application's base directory. If it is missing, the click
         ' does nothing and no message is shown.
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") = True Then
-            WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 1)
+            WinHelp(CInt(Me.Handle.ToInt64), System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", 1, 1)
         End If
 
     End Sub
@@ -486,7 +486,7 @@ Partial Public Class ForMain
 
         ' This check matches the one in btn_help_Click, so both help entry points behave the same.
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") = True Then
-            WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 1)
+            WinHelp(CInt(Me.Handle.ToInt64), System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", 1, 1)
         End If
 
     End Sub
