@@ -349,6 +349,8 @@ Public Class ForSelectProduct
 
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+                TXT_ITEM_ID.Focus()
+                Exit Function
             Finally
                 If sqlSh IsNot Nothing Then
                     sqlSh.Dispose()
