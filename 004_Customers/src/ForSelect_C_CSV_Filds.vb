@@ -512,12 +512,13 @@ Public Class ForSelect_C_CSV_Filds
         drNew("C_OUT_FILD_NAME") = drSoucre("C_OUT_FILD_NAME")
         drNew("C_OUT_FILD_VALUE") = drSoucre("C_OUT_FILD_VALUE")
 
-        ' Renumbers the rows already selected as 0, 1, 2… by their position in the Rows
-        ' collection, which is insertion order and not the sorted view order. The new row then
+        ' Renumbers the rows already selected as 0, 1, 2… in their current ORDER_ID order, so
+        ' the order shown in the right list is kept. The new row then
         ' takes the row count as its ORDER_ID. Example: three selected rows become 0, 1, 2 and the
         ' moved field gets 3, so it lands at the bottom of the right list.
-        For iCnt = CType(0, Decimal) To CType(mdst_select.Tables(0).Rows.Count - 1, Decimal)
-            mdst_select.Tables(0).Rows(CType(iCnt, Integer))("ORDER_ID") = iCnt
+        Dim drSorted() As DataRow = mdst_select.Tables(0).Select("", "ORDER_ID asc")
+        For iCnt = CType(0, Decimal) To CType(drSorted.Length - 1, Decimal)
+            drSorted(CType(iCnt, Integer))("ORDER_ID") = iCnt
         Next iCnt
         drNew("ORDER_ID") = mdst_select.Tables(0).Rows.Count
         ' Each field row lives in exactly one of the two tables. Removing it here before adding it
@@ -583,6 +584,10 @@ Public Class ForSelect_C_CSV_Filds
         Next intCnt
         drNew("ORDER_ID") = iMaxKey + 1
         mdst_select.Tables(0).Rows.Remove(drSoucre)
+        Dim drRest() As DataRow = mdst_select.Tables(0).Select("", "ORDER_ID asc")
+        For intCnt = CType(0, Decimal) To CType(drRest.Length - 1, Decimal)
+            drRest(CType(intCnt, Integer))("ORDER_ID") = intCnt
+        Next intCnt
         mdst.Tables(0).Rows.Add(drNew)
 
     End Sub
@@ -804,6 +809,11 @@ Public Class ForSelect_C_CSV_Filds
                     ' 規定のフィールドを入る
                     Call Move_One("C_ID")
                     Call SetFilterName()
+                    ' The handler is detached, so that clearing the combo loads no layout.
+                    RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    ClearComb(cmb_C_OUT_NAME)
+                    AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    cmb_C_OUT_NAME.Text = ""
                 End If
             Catch oExcept As Exception
                 MsgBox(oExcept.Message, MsgBoxStyle.OkOnly Or MsgBoxStyle.Exclamation, "エラー")
@@ -878,6 +888,7 @@ Public Class ForSelect_C_CSV_Filds
         Dim drow As DataRow
         Dim intCnt2 As Decimal
         Dim col As DataColumn
+        Dim strVal As String
         ' 表示件数は０場合には、何もしないため、処理を終了する
         If lb_select_filds.Items.Count < 1 Then Exit Sub
 
@@ -913,7 +924,11 @@ Public Class ForSelect_C_CSV_Filds
                     For intCnt2 = CType(0, Decimal) To CType(arFilds.Count - 1, Decimal)
                         intFild = CInt(CDec(arFilds.Item(CType(intCnt2, Integer))))
                         col = mdst_customer.Tables("table").Columns(intFild)
-                        ioStreamWrite.Write(drow(col))
+                        strVal = Convert.ToString(drow(col))
+                        If strVal.IndexOfAny(New Char() {","c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+                            strVal = """" & strVal.Replace("""", """""") & """"
+                        End If
+                        ioStreamWrite.Write(strVal)
                         If intCnt2 <> arFilds.Count - 1 Then
                             ioStreamWrite.Write(",")
                         Else
