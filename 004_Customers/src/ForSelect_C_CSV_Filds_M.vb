@@ -57,8 +57,8 @@ Public Class ForSelect_C_CSV_Filds_M
     End Property
 
     ''' <summary>
-    ''' The chosen fields in their chosen order. After an export it also holds the number column
-    ''' added by Add_No.
+    ''' The chosen fields in their chosen order. After a successful export it also holds the number
+    ''' column added by Add_No.
     ''' </summary>
     Public ReadOnly Property GetMdst_Select() As DataSet
         Get
@@ -108,8 +108,8 @@ Public Class ForSelect_C_CSV_Filds_M
     Public Function SetFrom() As Boolean
         SetFrom = False
         Try
-            ' In use mode the output button is only relabelled; btn_output_Click writes a file
-            ' only in output mode.
+            ' In use mode the output button reads "OK" and closes the form as Register;
+            ' btn_output_Click writes a file only in output mode.
             If menmFormMode = EnumFormMode.use Then
                 btn_output.Text = "OK"
                 cb_csv.Visible = False
@@ -353,12 +353,12 @@ Public Class ForSelect_C_CSV_Filds_M
         ldr_select("C_OUT_FILD_NAME") = ldr("C_OUT_FILD_NAME")
 
         ldr_select("C_OUT_FILD_VALUE") = ldr("C_OUT_FILD_VALUE")
-        ' Renumbers the selected rows 0..n-1 by their position in the table's row collection, not
-        ' by their current ORDER_ID. With three rows selected they get 0, 1 and 2, and the new row
-        ' gets 3.
-        For ltmp As Decimal = 0 To mdst_select.Tables(0).Rows.Count - 1
+        ' Renumbers the selected rows 0..n-1 in their current ORDER_ID order. With three rows
+        ' selected they get 0, 1 and 2, and the new row gets 3.
+        Dim lrows As DataRow() = mdst_select.Tables(0).Select("", "ORDER_ID asc")
+        For ltmp As Decimal = 0 To lrows.Length - 1
 
-            mdst_select.Tables(0).Rows(ltmp)("ORDER_ID") = ltmp
+            lrows(ltmp)("ORDER_ID") = ltmp
         Next
 
         ' Assigned before the row is added, so Count does not yet include it.
@@ -424,8 +424,7 @@ Public Class ForSelect_C_CSV_Filds_M
     ''' <summary>
     ''' Swaps the ORDER_ID of the selected row with its neighbour in the sorted view. flag True
     ''' moves the row down and False moves it up. Returns False at either end without changing
-    ''' anything. The swap is a step of one, so rows only trade places when adjacent ORDER_IDs
-    ''' differ by exactly 1: 3 and 4 become 4 and 3.
+    ''' anything. The two ORDER_IDs are exchanged, so 3 and 5 become 5 and 3.
     ''' </summary>
     Private Function SetOrder(ByVal index As Decimal, ByVal flag As Boolean) As Boolean
         'flagはtrueの場合下に移動、falseは上に移動
@@ -442,16 +441,18 @@ Public Class ForSelect_C_CSV_Filds_M
                 ' re-sorts on each edit and ldv(index) would then point at a different row.
                 ldr_cs = Me.mdst_select.Tables(0).Rows.Find(ldv(index)("C_OUT_FILD_VALUE"))
                 ldr = Me.mdst_select.Tables(0).Rows.Find(ldv(index - 1)("C_OUT_FILD_VALUE"))
-                ldr_cs("ORDER_ID") -= 1
-                ldr("ORDER_ID") += 1
+                Dim lorder As Object = ldr_cs("ORDER_ID")
+                ldr_cs("ORDER_ID") = ldr("ORDER_ID")
+                ldr("ORDER_ID") = lorder
                 SetOrder = True
             End If
         Else
             If index < ldv.Count - 1 Then
                 ldr_cs = Me.mdst_select.Tables(0).Rows.Find(ldv(index)("C_OUT_FILD_VALUE"))
                 ldr = Me.mdst_select.Tables(0).Rows.Find(ldv(index + 1)("C_OUT_FILD_VALUE"))
-                ldr_cs("ORDER_ID") += 1
-                ldr("ORDER_ID") -= 1
+                Dim lorder As Object = ldr_cs("ORDER_ID")
+                ldr_cs("ORDER_ID") = ldr("ORDER_ID")
+                ldr("ORDER_ID") = lorder
                 SetOrder = True
             End If
         End If
@@ -573,6 +574,11 @@ Public Class ForSelect_C_CSV_Filds_M
                     mdst_select.Tables(0).Clear()
                     AddFildValues()
                     SetFilterName()
+                    ' The handler is detached, so that clearing the combo loads no layout.
+                    RemoveHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    ClearComb(Me.cmb_C_OUT_NAME)
+                    AddHandler Me.cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    Me.cmb_C_OUT_NAME.Text = ""
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
@@ -606,6 +612,21 @@ Public Class ForSelect_C_CSV_Filds_M
         End If
 
     End Sub
+
+    Private Sub Remove_No()
+        Dim ldr As DataRow = Me.mdst_select.Tables(0).Rows.Find(IIf(menmaction = EnumAction.mits, "M_NO", "S_NO"))
+        If Not ldr Is Nothing Then
+            mdst_select.Tables(0).Rows.Remove(ldr)
+        End If
+    End Sub
+
+    Private Function CsvValue(ByVal value As Object) As String
+        Dim s As String = Convert.ToString(value)
+        If s.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & s.Replace("""", """""") & """"
+        End If
+        Return s
+    End Function
 
     Private Sub OutPutCustomer()
         Const LCOMMA As String = ","
@@ -661,7 +682,7 @@ Public Class ForSelect_C_CSV_Filds_M
 
                         col = Me.mdst_customer.Tables("table").Columns(idx_col)
                         ' A DBNull value is written as empty text.
-                        sw.Write(ldr(col))
+                        sw.Write(CsvValue(ldr(col)))
                         If i <> talbeColARR.Count - 1 Then
                             sw.Write(",")
                         Else
@@ -680,6 +701,7 @@ Public Class ForSelect_C_CSV_Filds_M
             Catch ex As DirectoryNotFoundException
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
             Catch ex As Exception
+                Remove_No()
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
             Finally
                 If Not IsNothing(sw) Then
@@ -696,6 +718,9 @@ Public Class ForSelect_C_CSV_Filds_M
     Private Sub btn_output_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_output.Click
         If menmFormMode = EnumFormMode.output Then
             OutPutCustomer()
+        Else
+            menmFormEnd = EnumFormEnd.Register
+            Me.Close()
         End If
     End Sub
 
