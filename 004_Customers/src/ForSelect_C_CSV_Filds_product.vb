@@ -329,10 +329,11 @@ Public Class ForSelect_C_CSV_Filds_product
         drL = mdst_select.Tables(0).NewRow
         drL("C_OUT_FILD_NAME") = dr("C_OUT_FILD_NAME")
         drL("C_OUT_FILD_VALUE") = dr("C_OUT_FILD_VALUE")
-        ' Existing selected rows are renumbered 0..n-1 in the table's row order, then the new row
+        ' Existing selected rows are renumbered 0..n-1 in their current ORDER_ID order, then the new row
         ' gets n. With three selected rows they become 0, 1 and 2, and the new row gets 3.
-        For idx As Decimal = 0 To mdst_select.Tables(0).Rows.Count - 1
-            mdst_select.Tables(0).Rows(idx).Item("ORDER_ID") = idx
+        Dim rowsSorted() As DataRow = mdst_select.Tables(0).Select("", "ORDER_ID asc")
+        For idx As Decimal = 0 To rowsSorted.Length - 1
+            rowsSorted(idx).Item("ORDER_ID") = idx
         Next
         drL("ORDER_ID") = mdst_select.Tables(0).Rows.Count
         mdst.Tables(0).Rows.Remove(dr)
@@ -410,10 +411,11 @@ Public Class ForSelect_C_CSV_Filds_product
             If index > 0 Then
                 Dim dr1 As DataRow = mdst_select.Tables(0).Rows.Find(dvSelect(index).Item("C_OUT_FILD_VALUE"))
                 Dim dr2 As DataRow = mdst_select.Tables(0).Rows.Find(dvSelect(index - 1).Item("C_OUT_FILD_VALUE"))
-                ' This swaps the two rows only while neighbouring ORDER_IDs differ by exactly 1.
+                ' This swaps the two rows' ORDER_IDs.
                 ' For example, rows at 2 and 3 become 3 and 2.
-                dr1("ORDER_ID") = dr1("ORDER_ID") - 1
-                dr2("ORDER_ID") = dr2("ORDER_ID") + 1
+                Dim tmpOrder As Object = dr1("ORDER_ID")
+                dr1("ORDER_ID") = dr2("ORDER_ID")
+                dr2("ORDER_ID") = tmpOrder
                 bln = True
             Else
                 bln = False
@@ -422,8 +424,9 @@ Public Class ForSelect_C_CSV_Filds_product
             If index < dvSelect.Count - 1 Then
                 Dim dr1 As DataRow = mdst_select.Tables(0).Rows.Find(dvSelect(index).Item("C_OUT_FILD_VALUE"))
                 Dim dr2 As DataRow = mdst_select.Tables(0).Rows.Find(dvSelect(index + 1).Item("C_OUT_FILD_VALUE"))
-                dr1("ORDER_ID") = dr1("ORDER_ID") + 1
-                dr2("ORDER_ID") = dr2("ORDER_ID") - 1
+                Dim tmpOrder As Object = dr1("ORDER_ID")
+                dr1("ORDER_ID") = dr2("ORDER_ID")
+                dr2("ORDER_ID") = tmpOrder
                 bln = True
             Else
                 bln = False
@@ -559,6 +562,11 @@ Public Class ForSelect_C_CSV_Filds_product
                     AddFildValues()
                     Move_One("ITEM_NO")
                     SetFilterName()
+                    ' The handler is detached, so that clearing the combo loads no layout.
+                    RemoveHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    ClearComb(cmb_C_OUT_NAME)
+                    AddHandler cmb_C_OUT_NAME.SelectedIndexChanged, AddressOf cmb_C_OUT_NAME_SelectedIndexChanged
+                    cmb_C_OUT_NAME.Text = ""
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
@@ -626,9 +634,10 @@ Public Class ForSelect_C_CSV_Filds_product
                     For Idx_List = 0 To ListIndex.Count - 1
                         Dim index As Integer = CType(ListIndex.Item(Idx_List), Decimal)
                         Dim dc As DataColumn = mdst_customer.Tables("table").Columns.Item(index)
-                        ' Values are written as their ToString text with no quoting or escaping.
+                        ' Values are written as their ToString text; a value containing a comma or
+                        ' line break is quoted with inner quotes doubled.
                         ' DBNull writes an empty cell.
-                        MyFile.Write(dr_Customer.Item(dc))
+                        MyFile.Write(CsvField(dr_Customer.Item(dc)))
                         If Idx_List <> ListIndex.Count - 1 Then
                             MyFile.Write(",")
                         Else
@@ -652,6 +661,14 @@ Public Class ForSelect_C_CSV_Filds_product
             End Try
         End If
     End Sub
+
+    Private Function CsvField(ByVal value As Object) As String
+        Dim s As String = Convert.ToString(value)
+        If s.IndexOfAny(New Char() {","c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            s = """" & s.Replace("""", """""") & """"
+        End If
+        Return s
+    End Function
 
     Private Sub btn_output_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_output.Click
         If menmFormMode = EnumFormMode.output Then
