@@ -203,9 +203,8 @@ Public Class ForSendEmail
             End If
 
         Catch ex As Exception
-            ' An error here only shows a message; sending still continues with whatever date
-            ' columns were filled.
-            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+            ' An error here is passed on to the caller, which shows it and stops the send.
+            Throw
         Finally
             ' The dates were already copied into the mdst rows, so this lookup DataSet is no
             ' longer needed.
@@ -644,7 +643,7 @@ Public Class ForSendEmail
     Private Sub pb_help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pb_help.Click
         ' Help opens only when CUSTOMER.HLP exists in the application folder.
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") Then
-            WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 16)
+            WinHelp(CInt(Me.Handle.ToInt64), System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", 1, 16)
         End If
     End Sub
 End Class
