@@ -592,6 +592,7 @@ Partial Public Class ForSet
                 Exit Sub
             End If
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
 #End Region
