@@ -129,6 +129,7 @@ Partial Public Class ForSet
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+                Return result
             Finally
                 If obj Is Nothing = False Then obj.Dispose()
                 obj = Nothing
@@ -219,8 +220,8 @@ Partial Public Class ForSet
             txt_filename.Text = ""
             cmb_excelname.DataSource = Nothing
             ' Assigning DataSource or SelectedIndex raises SelectedIndexChanged, which would load
-            ' a template. The handler is detached while rebinding and reattached only after the
-            ' selection is cleared.
+            ' a template. The handler is detached while rebinding and reattached after the
+            ' selection is cleared, or by the Finally if loading fails.
             RemoveHandler cmb_excelname.SelectedIndexChanged, AddressOf cmb_excelname_SelectedIndexChanged
             ' DISTINCT collapses repeated number/name pairs so each template is listed once.
             obj.GetItems("select DISTINCT EXECL_NO,EXECL_NAME from M_EXECL", ds, "table", New OleDb.OleDbParameter() {})
@@ -239,6 +240,8 @@ Partial Public Class ForSet
             obj = Nothing
             If ds Is Nothing = False Then ds.Dispose()
             ds = Nothing
+            RemoveHandler cmb_excelname.SelectedIndexChanged, AddressOf cmb_excelname_SelectedIndexChanged
+            AddHandler cmb_excelname.SelectedIndexChanged, AddressOf cmb_excelname_SelectedIndexChanged
         End Try
     End Sub
 
