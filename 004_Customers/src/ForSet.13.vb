@@ -53,7 +53,15 @@ Partial Public Class ForSet
                 Exit Sub
             End If
 
-            Dim m_Path As String
+            Dim m_Path As String = System.Configuration.ConfigurationSettings.AppSettings("ExcelFolder")
+            ' The stored file is copied aside first so that it can be put back if the update fails.
+            Dim m_Backup As String = ""
+            Dim m_Updated As Boolean = False
+            If m_file_name <> "" AndAlso File.Exists(m_Path & "\" & m_file_name) Then
+                m_Backup = Path.GetTempFileName()
+                File.Copy(m_Path & "\" & m_file_name, m_Backup, True)
+            End If
+            Try
             ' When a new workbook was read, the old file is deleted and the new one is copied
             ' under the entered name, overwriting any file already there.
             If File.Exists(mfilename) Then
@@ -73,9 +81,19 @@ Partial Public Class ForSet
                     End If
                 End If
             End If
-            ' The template folder has already been changed at this point. If UpdateItem returns
-            ' False, the files and the record disagree.
-            If SE.UpdateItem(EII) = True Then
+            m_Updated = SE.UpdateItem(EII)
+            Finally
+                If Not m_Updated AndAlso m_Backup <> "" Then
+                    If m_file_name <> txt_filename.Text.Trim AndAlso File.Exists(m_Path & "\" & txt_filename.Text.Trim) Then
+                        File.Delete(m_Path & "\" & txt_filename.Text.Trim)
+                    End If
+                    File.Copy(m_Backup, m_Path & "\" & m_file_name, True)
+                End If
+                If m_Backup <> "" Then File.Delete(m_Backup)
+            End Try
+            ' The template folder keeps its changes only when UpdateItem succeeded; otherwise the
+            ' Finally above has put the stored file back.
+            If m_Updated = True Then
                 MsgBox("見積書・請求書のフォーマットを修正しました。", MsgBoxStyle.Information, "見積書・請求書のフォーマット")
                 ' mfilename is cleared so that a later save does not copy the same workbook again.
                 mfilename = ""
@@ -269,6 +287,8 @@ Partial Public Class ForSet
                 ExcelPATH = workSheet.Name
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Exclamation, "エラー")
+                mfilename = ""
+                Exit Sub
             Finally
                 Me.Cursor = System.Windows.Forms.Cursors.Default
                 Me.Cursor = System.Windows.Forms.Cursors.Default
