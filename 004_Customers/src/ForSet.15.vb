@@ -123,7 +123,7 @@ Partial Public Class ForSet
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory + "CUSTOMER.HLP") Then
 
             helpfilewindow = Me.Handle.ToInt64
-            WinHelp(helpfilewindow, "CUSTOMER.HLP", 1, 7)
+            WinHelp(helpfilewindow, System.AppDomain.CurrentDomain.BaseDirectory + "CUSTOMER.HLP", 1, 7)
         End If
     End Sub
 
