@@ -77,6 +77,7 @@ Partial Public Class ForSet
                         .GetLOCATION_INCH(CType(tate, Decimal), CType(yoko, Decimal), LIEFT_INC, TOP_INC)
 
                         '文字列の出力を行うクラスの設定
+                        If sf IsNot Nothing Then sf.Dispose()
                         sf = New StringFormat(StringFormatFlags.LineLimit)
 
                         '設定からフィールドを取得
@@ -312,9 +313,13 @@ Partial Public Class ForSet
                 reader.Close()
             End If
             If mdst_customer Is Nothing Then Exit Sub
-            ' No table exists when the file was empty or the limit stopped reading before the
-            ' first line.
-            If mdst_customer.Tables.Count = 0 Then Exit Sub
+            ' An empty file, or the limit stopping before the first line, resets the data set so
+            ' that the previous file's rows are dropped.
+            If firt_read = False Then mdst_customer.Reset()
+            If mdst_customer.Tables.Count = 0 Then
+                Me.dg_customer.DataSource = Nothing
+                Exit Sub
+            End If
             SetDataGridStyles_Customer(mdst_customer.Tables(0).Columns.Count)
             GataGridFresh_Customer(mdst_customer)
 
