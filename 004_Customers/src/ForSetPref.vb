@@ -337,7 +337,6 @@ Public Class ForSetPref
 
         Try
 
-            menmFormEnd = EnumFormEnd.Register
             '住所を返す。
             Dim dv As DataView = lb_address1.DataSource '選択された行のデータ取得
             maddr = dv.Item(lb_address1.SelectedIndex).Item("ADDR1")
@@ -355,6 +354,7 @@ Public Class ForSetPref
             ' followed by a kana reading yields "1234567". A value shorter than seven characters
             ' throws, and the catch shows the message.
             mpostal_code = Postal_Code.Trim.Substring(0, 7)
+            menmFormEnd = EnumFormEnd.Register
             ' Hides instead of closing so the caller can still read GetAddr, GetPostal_Code and
             ' FormState.
             Me.Hide()
