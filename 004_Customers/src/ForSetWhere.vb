@@ -70,6 +70,7 @@ Partial Public Class ForSetWhere
         Dim conditionItem As FilteritmesInfo
         Dim bl As Boolean = False
         Dim WhereScript As String = ""
+        Dim shownTypeNames As New System.Collections.Generic.List(Of String)
         conditionItem = New FilteritmesInfo
 
         Try
@@ -91,7 +92,8 @@ Partial Public Class ForSetWhere
                 conditionItem = mfilter.ProFilterItems.Item(CType(IntCount, Integer))
 
                 'Where句種別 毎に見出し作成
-                If WhereScript.IndexOf(conditionItem.ProFilter_TypeName) = -1 Then
+                If Not shownTypeNames.Contains(conditionItem.ProFilter_TypeName) Then
+                    shownTypeNames.Add(conditionItem.ProFilter_TypeName)
                     'Where句種類の２番目以降の時は改行
                     If WhereScript <> "" Then WhereScript = WhereScript & vbCrLf
 
@@ -279,7 +281,17 @@ Partial Public Class ForSetWhere
             Exit Sub
         End If
         ' SelectedValue holds FILTER_NO because ValueMember is set in SetFilterName.
-        mfilter = GetFilterItem(CDec(cmb_FILTER_NAME.SelectedValue))
+        Dim loadedFilter As FilterInfo = GetFilterItem(CDec(cmb_FILTER_NAME.SelectedValue))
+        If loadedFilter Is Nothing Then
+            ' The name of the filter still loaded is shown again, so that a save or delete acts on
+            ' the filter on screen.
+            RemoveHandler cmb_FILTER_NAME.SelectedIndexChanged, AddressOf cmb_FILTER_NAME_SelectedIndexChanged
+            cmb_FILTER_NAME.SelectedIndex = -1
+            cmb_FILTER_NAME.Text = mfilter.ProFilter_Name
+            AddHandler cmb_FILTER_NAME.SelectedIndexChanged, AddressOf cmb_FILTER_NAME_SelectedIndexChanged
+            Exit Sub
+        End If
+        mfilter = loadedFilter
         SetControl()
     End Sub
     '取消しボタンClick
@@ -370,7 +382,7 @@ Partial Public Class ForSetWhere
 		End If
 
 		'ヘルプファイルの表示
-		Module1.WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", CShort(HELP_CONTEXT), 15)
+		Module1.WinHelp(CInt(Me.Handle.ToInt64), System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", CShort(HELP_CONTEXT), 15)
 
 	End Sub
 End Class
