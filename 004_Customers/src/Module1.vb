@@ -430,6 +430,7 @@ Module Module1
                 sngMaxWidth = 0.0
             Next
         End With
+        objGraph.Dispose()
 
     End Sub
     '漢字ソートする第一文字の読みを$にする
@@ -493,7 +494,9 @@ Module Module1
             For Each row In dst.Tables(mapname).Rows
                 int = 0
                 For Each drcol In dst.Tables(mapname).Columns
-                    writer.Write(row(drcol))
+                    Dim strVal As String = row(drcol).ToString()
+                    If strVal.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then strVal = """" & strVal.Replace("""", """""") & """"
+                    writer.Write(strVal)
 
                     If int <> intall Then
                         writer.Write(",")
@@ -623,8 +626,8 @@ Module Module1
                 Case "1"
                     '切り上げ
                     int_getfraction1 = Fix(db * (10))
-                    If (int_getfraction1 Mod (10)) = 0 Then
-                        db = Fix(db) / (poitleft)
+                    If CDec(db) = Fix(CDec(db)) Then
+                        db = Fix(CDec(db)) / (poitleft)
                     Else
                         db = (Fix(db) + 1) / (poitleft)
                     End If
