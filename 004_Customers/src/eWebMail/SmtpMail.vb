@@ -65,8 +65,8 @@ Namespace eWebMail
             Dim address0 As String() = MailTo.Split(","c)
 
             For Each address In address0
-                If address <> "" Then
-                    MailToArr.Add(address)
+                If address.Trim() <> "" Then
+                    MailToArr.Add(address.Trim())
                 End If
             Next
             If MailToArr.Count = 0 Then
@@ -102,6 +102,8 @@ Namespace eWebMail
             End Try
 
             Dim ns As NetworkStream = tcpSmtp.GetStream
+
+            Try
 
             Try
                 ' The server greeting must carry a code listed in RghCodeHT. A read failure
@@ -151,7 +153,11 @@ Namespace eWebMail
             End If
 
             ' The message is terminated by a line holding only a dot, CRLF.CRLF.
-            strsend = strMail & vbCrLf & "." & vbCrLf
+            strsend = strMail.Replace(vbCrLf & ".", vbCrLf & "..")
+            If strsend.StartsWith(".") Then
+                strsend = "." & strsend
+            End If
+            strsend = strsend & vbCrLf & "." & vbCrLf
             If Not Dialog(strsend, ns) Then
                 Return False
             End If
@@ -160,9 +166,11 @@ Namespace eWebMail
             If Not SendCommand(strsend, ns) Then
                 Return False
             End If
-            ns.Close()
-            tcpSmtp.Close()
             Return True
+            Finally
+                ns.Close()
+                tcpSmtp.Close()
+            End Try
         End Function 'Send
 
         '向一组地址发送 EMail
@@ -191,6 +199,13 @@ Namespace eWebMail
                 Return False
             End If
             Return value.IndexOfAny(New Char() {ControlChars.Cr, ControlChars.Lf}) >= 0
+        End Function
+
+        '判断应答块是否以最后一行结束
+        Private Shared Function IsFinalReply(ByVal rs As String) As Boolean
+            Dim text As String = rs.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+            Dim lastLine As String = text.Substring(text.LastIndexOf(ControlChars.Lf) + 1)
+            Return lastLine.Length = 3 OrElse (lastLine.Length >= 4 AndAlso lastLine.Chars(3) = " "c)
         End Function
 
         '向NetworkStream发送单挑命令
@@ -261,8 +276,9 @@ Namespace eWebMail
             Dim Code As String
             If SendCommand(temp1, ns) Then
                 Dim count As Integer = 0
-                ' Reads EHLO reply chunks until one contains "AUTH". Any chunk whose code is not a
-                ' success code aborts the login.
+                Dim hasAuth As Boolean = False
+                ' Reads EHLO reply chunks until the final line, and one of them must contain "AUTH".
+                ' Any chunk whose code is not a success code aborts the login.
                 While True
                     If ns.DataAvailable Then
                         Dim rs As String = RecvResponse(ns)
@@ -272,6 +288,12 @@ Namespace eWebMail
                             Code = rs.Substring(0, 3)
                             If (Not (RghCodeHT(Code) Is Nothing)) Then
                                 If Not (rs.IndexOf("AUTH") = -1) Then
+                                    hasAuth = True
+                                End If
+                                If IsFinalReply(rs) Then
+                                    If Not hasAuth Then
+                                        Return False
+                                    End If
                                     Exit While
                                 End If
                             Else
