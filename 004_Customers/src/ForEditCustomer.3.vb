@@ -617,7 +617,7 @@ Partial Public Class ForEditCustomer
 
     Private Sub Pb_help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Pb_help.Click
         If System.IO.File.Exists(System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP") = True Then
-            WinHelp(CInt(Me.Handle.ToInt64), "CUSTOMER.HLP", 1, 1)
+            WinHelp(CInt(Me.Handle.ToInt64), System.AppDomain.CurrentDomain.BaseDirectory & "CUSTOMER.HLP", 1, 1)
         End If
     End Sub
 
