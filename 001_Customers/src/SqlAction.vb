@@ -32,6 +32,7 @@ Public Class SqlAction : Inherits SqlBasic
         para0.Value = logid
         Dim action As ActionInfo = Nothing
         sqldr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para0)
+        Try
         If sqldr.HasRows Then
             action = New ActionInfo
             Dim field As Integer = 0
@@ -62,7 +63,9 @@ Public Class SqlAction : Inherits SqlBasic
                 End If
             End With
         End If
+        Finally
         If sqldr IsNot Nothing Then sqldr.Dispose()
+        End Try
         Return action
     End Function
 
