@@ -31,6 +31,7 @@ Public Class SqlFiles : Inherits SqlBasic
         para0.Value = fileid
         Dim fileitem As FileInfo = Nothing
         sqldr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para0)
+        Try
         If sqldr.HasRows Then
             fileitem = New FileInfo
             sqldr.Read()
@@ -49,7 +50,9 @@ Public Class SqlFiles : Inherits SqlBasic
                 If sqldr.IsDBNull(10) Then .ProC_UPDATE = CDate("1900-01-01") Else .ProC_UPDATE = sqldr.GetDateTime(10)
             End With
         End If
+        Finally
         If sqldr IsNot Nothing Then sqldr.Dispose()
+        End Try
         Return fileitem
     End Function
 
