@@ -88,6 +88,7 @@ Public Class SqlCustomer : Inherits SqlBasic
         reader = SqlHelper.ExecuteReader(SqlBasic.ProConString, CommandType.Text, CON_GET_ITEM _
                                          , New OleDbParameter() {paramkey})
 
+        Try
         If reader.HasRows Then
             '業体情報が存在する場合
             Dim aItem As New CustmoerInfo
@@ -172,6 +173,9 @@ Public Class SqlCustomer : Inherits SqlBasic
             '取得レコードがない場合
             Return Nothing
         End If
+        Finally
+            If Not reader Is Nothing Then reader.Dispose()
+        End Try
     End Function
     Public Function GetItemByKey2(ByVal logid As Decimal) As CustmoerInfo
         Dim reader As OleDbDataReader = Nothing
@@ -379,7 +383,7 @@ Public Class SqlCustomer : Inherits SqlBasic
             transaction.Commit()
             Return True
         Catch ex As Exception
-            transaction.Rollback()
+            If Not transaction Is Nothing Then transaction.Rollback()
             UpdateItem = False
             Throw ex
         Finally
