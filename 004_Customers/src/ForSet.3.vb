@@ -252,6 +252,8 @@ Partial Public Class ForSet
                 dst.Dispose()
             End If
             dst = Nothing
+            RemoveHandler cmb_CATEGORY.SelectedIndexChanged, AddressOf cmb_CATEGORY_SelectedIndexChanged
+            AddHandler cmb_CATEGORY.SelectedIndexChanged, AddressOf cmb_CATEGORY_SelectedIndexChanged
         End Try
 
 
