@@ -382,9 +382,7 @@ Partial Public Class ForSet
             ' The list starts with nothing chosen. A layout is loaded into the fields only when
             ' the user picks one.
             cmb_PRINT_NAME.SelectedIndex = -1
-            ' This runs only when loading and binding succeed. If either throws, the Catch skips
-            ' it, and the combo keeps no SelectedIndexChanged handler from here until a later load
-            ' succeeds.
+            ' If loading or binding throws, the Finally attaches the handler again.
             AddHandler cmb_PRINT_NAME.SelectedIndexChanged, AddressOf cmb_PRINT_NAME_SelectedIndexChanged
 
         Catch ex As Exception
@@ -399,6 +397,8 @@ Partial Public Class ForSet
                 ds.Dispose()
             End If
             ds = Nothing
+            RemoveHandler cmb_PRINT_NAME.SelectedIndexChanged, AddressOf cmb_PRINT_NAME_SelectedIndexChanged
+            AddHandler cmb_PRINT_NAME.SelectedIndexChanged, AddressOf cmb_PRINT_NAME_SelectedIndexChanged
         End Try
     End Sub
 
