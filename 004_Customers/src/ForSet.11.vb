@@ -100,7 +100,11 @@ Partial Public Class ForSet
             Loop Until strLine Is Nothing
 
             If mdst_product_input Is Nothing Then Return
-            If mdst_product_input.Tables.Count = 0 Then Return
+            If blnFist = False Then mdst_product_input.Reset()
+            If mdst_product_input.Tables.Count = 0 Then
+                dg_product_input.DataSource = Nothing
+                Return
+            End If
 
             ' The reader is closed here and again in Finally; a second Close on a StreamReader has
             ' no effect.
