@@ -103,4 +103,40 @@ Public Class Issue13Tests
         Assert.Null(TestDb.Scalar("select C_NAME from M_CUSTOMER where C_ID=7"))
     End Sub
 
+    <Fact>
+    Public Sub MigratedCustomerWithoutSupportPersonOpensItsCall()
+        Dim folder As String = TestDb.Fresh()
+        Module1.Bln_Registrat = True
+        Dim f As ForSet = OpenSet(folder)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "old.mdb"))
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(
+                "insert into M_CUSTOMER values(8,1,1,1,99,99,99,0,'加藤商店','かとうしょうてん',NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,'2005-04-02 00:00:00',NULL,NULL,0,0,'2005-04-02 00:00:00',2);" &
+                "insert into T_CALL values(8,1,'2005-06-01 10:00:00',1,1,1,'折り返し待ち',NULL,NULL,NULL);", con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        For Each category As String In New String() {"顧客データ", "履歴データ"}
+            Assert.Equal(" データ移行機能", Migrate(f, category))
+        Next
+        f.Dispose()
+        Dim m As New ForMain
+        Assert.True(m.SetForm())
+        m.Show()
+        m.tbc_first.SelectedIndex = 2
+        TestDb.Fire(m.tbc_first, "Click")
+        Assert.Equal("加藤商店", m.lab_name.Text)
+        Assert.Equal("", m.lab_SUPPORT_MAN.Text)
+        m.tbc_second.SelectedTab = m.tp_call
+        Dim opened As String = Nothing
+        TestDb.OnNextDialog(Sub(d)
+                                Dim edit As ForEditCall = TryCast(d, ForEditCall)
+                                opened = If(edit Is Nothing, d.Text, edit.txt_MEMO_CALL.Text)
+                                d.Close()
+                            End Sub)
+        TestDb.ClickCell(m.dg_call, 0, 1, True)
+        m.Dispose()
+        Assert.Equal("折り返し待ち", opened)
+    End Sub
+
 End Class
