@@ -69,6 +69,32 @@ Public Class Issue14Tests
         a.Dispose()
     End Sub
 
+    <Theory>
+    <InlineData(0), InlineData(1), InlineData(2)>
+    Public Sub WeekChart_EndingOnASunday_CountsThatWeekFromMidnight(ByVal measure As Integer)
+        TestDb.Fresh()
+        Dim db As New SqlBasic
+        Dim stamps() As String = {"2024/05/06 10:00:00", "2024/05/06 10:00:00", "2024/06/09 00:00:00"}
+        For i As Integer = 0 To 2
+            db.execute("insert into T_CALL(C_ID,CALL_DATE,CALL_VAL,EMPLOYEE) values(1,#" & stamps(i) & "#,1,1)")
+            db.execute("insert into T_VISITLOG(C_ID,V_MOTIVE,V_DATE,EMPLOYEE) values(1,1,#" & stamps(i) & "#,1)")
+            db.execute("insert into T_SEIKYU_H(S_NO,C_ID,S_DATE,SUM_TOTAL,TAX,SUM_TOTAL_TAXIN,EMPLOYEE,SATES) values(" & i + 1 & ",1,#" & stamps(i) & "#,1000,50,1050,1,0)")
+        Next
+        Dim a As ForAnaly = OpenAnaly()
+        a.cmb_y.SelectedIndex = measure  ' 請求額, 問い合わせ回数, 来訪回数
+        a.dtp_DATE_FROM.Value = #5/6/2024#
+        a.dtp_DATE_TO.Value = #6/9/2024#  ' a Sunday
+        a.rb_c.Checked = True
+        a.rb_week.Checked = True
+        a.btn_ok.PerformClick()
+
+        ' Expected: the six weeks from Sunday 5/5 to Sunday 6/9, the last one half the first.
+        Dim h() As Double = BarHeights(CType(a.pb_analy.Image, Bitmap), 6)
+        Assert.Equal({True, False, False, False, False, True}, Array.ConvertAll(h, Function(x) x > 0))
+        Assert.InRange(h(5) / h(0), 0.48, 0.52)
+        a.Dispose()
+    End Sub
+
     <Fact>
     Public Sub SaveChart_WritesJpeg()
         Dim folder As String = TestDb.Fresh()

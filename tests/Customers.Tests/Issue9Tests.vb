@@ -113,6 +113,17 @@ Public Class Issue9Tests
     End Sub
 
     <Fact>
+    Public Sub RoundUpLooksBeyondTheFirstDecimal()
+        TestDb.Fresh()
+        Dim f As ForSet = OpenSet()
+        f.rb_fraction1.Checked = True
+        TestDb.Fire(f.rb_fraction1, "Click")
+        Assert.Equal(81.0, Module1.GetDataAfterFraction(80.08))
+        Assert.Equal(0.07, Module1.GetDataAfterFraction(70 / 1000, 10000))
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub HintsSwitchedOnAreOnAtTheNextLogin()
         TestDb.Fresh()
         Dim f As ForSet = OpenSet()
