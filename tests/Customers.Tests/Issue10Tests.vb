@@ -162,6 +162,61 @@ Public Class Issue10Tests
         f.Dispose()
     End Sub
 
+    <Fact>
+    Public Sub ShortProductLinesAreImportedWithDefaults()
+        Dim folder As String = TestDb.Fresh()
+        Dim db As New SqlProduct
+        db.InsertItem(New ProductInfo With {.ProITEM_NAME = "ノート", .ProTEIKA = 300, .ProUPDATE = Now})
+        Dim csv As String = Path.Combine(folder, "short.csv")
+        File.WriteAllText(csv, "*,ペン,150" & vbCrLf & "*,定規" & vbCrLf & "1000,大学ノート" & vbCrLf, SJis)
+        Dim f As ForSet = OpenSet()
+        f.txt_product_path.Text = csv
+        TestDb.Fire(f.btn_read_product, "Click")
+        TestDb.OnNextDialog(Sub(d)
+                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
+                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
+                                MoveField(c.lb_filds_list, c.btn_move_one, "TEIKA")
+                                c.btn_output.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.btn_fildset_product, "Click")
+        Dim captions As New List(Of String)
+        AnswerOK(captions)
+        TestDb.Fire(f.btn_product_input, "Click")
+        Assert.Equal({"商品情報"}, captions.ToArray())
+        Assert.Equal("ペン", ProductName("1001"))
+        Assert.Equal(150, CInt(TestDb.Scalar("select TEIKA from M_PRODUCT where ITEM_NO='1001'")))
+        Assert.Equal("定規", ProductName("1002"))
+        Assert.Equal("大学ノート", ProductName("1000"))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ExportKeepsFieldOrderSetWithTheArrows()
+        Dim folder As String = TestDb.Fresh()
+        Dim db As New SqlProduct
+        db.InsertItem(New ProductInfo With {.ProITEM_NAME = "ノート", .ProUPDATE = Now})
+        Dim f As ForSet = OpenSet()
+        Dim csv As String = Path.Combine(folder, "order.csv")
+        TestDb.OnNextDialog(Sub(d)
+                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
+                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
+                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_CATEGORY1")
+                                c.lb_select_filds.SelectedValue = "ITEM_CATEGORY1"
+                                c.btn_asc.PerformClick()
+                                MoveField(c.lb_filds_list, c.btn_move_one, "TEIKA")
+                                c.cb_csv.Checked = True
+                                TestDb.OnNextDialog(Sub(save)
+                                                        save.Controls.OfType(Of ComboBox)().First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.Text = "").Text = csv
+                                                        TestDb.OnNextDialog(Sub(m) m.Close())
+                                                        ClickButton(save, "Save")
+                                                    End Sub)
+                                c.btn_output.PerformClick()
+                            End Sub)
+        TestDb.Fire(f.btn_outproduct, "Click")
+        Assert.Equal("商品No,商品カテゴリー大,商品名,定価", File.ReadAllLines(csv, SJis)(0))
+        f.Dispose()
+    End Sub
+
     ''' <summary>The names the main window lists under one kana tab.</summary>
     Private Shared Function UnderTab(ByVal m As ForMain, ByVal tab As Integer) As List(Of String)
         m.tbc_first.SelectedIndex = tab
