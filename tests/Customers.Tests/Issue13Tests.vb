@@ -139,4 +139,37 @@ Public Class Issue13Tests
         Assert.Equal("折り返し待ち", opened)
     End Sub
 
+    <Fact>
+    Public Sub MigratedEmployeeOpensInTheEmployeeTab()
+        Dim folder As String = TestDb.Fresh()
+        Module1.Bln_Registrat = True
+        Dim f As ForSet = OpenSet(folder)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "old.mdb"))
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand("update M_EMPLOYEE set BELONG=1 where EMP_ID=5", con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Assert.Equal(" データ移行機能", Migrate(f, "マスタデータ"))
+        f.Dispose()
+        Dim boxes As New List(Of String)
+        Dim answer As Action(Of Form) = Nothing
+        answer = Sub(b)
+                     boxes.Add(b.Text)
+                     b.Close()
+                     TestDb.OnNextDialog(answer)
+                 End Sub
+        TestDb.OnNextDialog(answer)
+        f = New ForSet
+        Assert.True(f.SetForm())
+        f.Show()
+        ' rows: 佐藤 (5), 管理者 (1)
+        TestDb.ClickCell(f.dg_employee, 1, 2)
+        Assert.Equal("管理者", f.txt_EMP_NAME.Text)
+        TestDb.ClickCell(f.dg_employee, 0, 2)
+        Assert.Equal("佐藤", f.txt_EMP_NAME.Text)
+        f.Dispose()
+        Assert.Empty(boxes)
+    End Sub
+
 End Class
