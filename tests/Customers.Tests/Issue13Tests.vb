@@ -103,4 +103,73 @@ Public Class Issue13Tests
         Assert.Null(TestDb.Scalar("select C_NAME from M_CUSTOMER where C_ID=7"))
     End Sub
 
+    <Fact>
+    Public Sub MigratedCustomerWithoutSupportPersonOpensItsCall()
+        Dim folder As String = TestDb.Fresh()
+        Module1.Bln_Registrat = True
+        Dim f As ForSet = OpenSet(folder)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "old.mdb"))
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand(
+                "insert into M_CUSTOMER values(8,1,1,1,99,99,99,0,'加藤商店','かとうしょうてん',NULL,NULL,NULL,NULL,NULL,NULL,NULL,NULL,'2005-04-02 00:00:00',NULL,NULL,0,0,'2005-04-02 00:00:00',2);" &
+                "insert into T_CALL values(8,1,'2005-06-01 10:00:00',1,1,1,'折り返し待ち',NULL,NULL,NULL);", con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        For Each category As String In New String() {"顧客データ", "履歴データ"}
+            Assert.Equal(" データ移行機能", Migrate(f, category))
+        Next
+        f.Dispose()
+        Dim m As New ForMain
+        Assert.True(m.SetForm())
+        m.Show()
+        m.tbc_first.SelectedIndex = 2
+        TestDb.Fire(m.tbc_first, "Click")
+        Assert.Equal("加藤商店", m.lab_name.Text)
+        Assert.Equal("", m.lab_SUPPORT_MAN.Text)
+        m.tbc_second.SelectedTab = m.tp_call
+        Dim opened As String = Nothing
+        TestDb.OnNextDialog(Sub(d)
+                                Dim edit As ForEditCall = TryCast(d, ForEditCall)
+                                opened = If(edit Is Nothing, d.Text, edit.txt_MEMO_CALL.Text)
+                                d.Close()
+                            End Sub)
+        TestDb.ClickCell(m.dg_call, 0, 1, True)
+        m.Dispose()
+        Assert.Equal("折り返し待ち", opened)
+    End Sub
+
+    <Fact>
+    Public Sub MigratedEmployeeOpensInTheEmployeeTab()
+        Dim folder As String = TestDb.Fresh()
+        Module1.Bln_Registrat = True
+        Dim f As ForSet = OpenSet(folder)
+        Using con As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(folder, "old.mdb"))
+            con.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand("update M_EMPLOYEE set BELONG=1 where EMP_ID=5", con)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Assert.Equal(" データ移行機能", Migrate(f, "マスタデータ"))
+        f.Dispose()
+        Dim boxes As New List(Of String)
+        Dim answer As Action(Of Form) = Nothing
+        answer = Sub(b)
+                     boxes.Add(b.Text)
+                     b.Close()
+                     TestDb.OnNextDialog(answer)
+                 End Sub
+        TestDb.OnNextDialog(answer)
+        f = New ForSet
+        Assert.True(f.SetForm())
+        f.Show()
+        ' rows: 佐藤 (5), 管理者 (1)
+        TestDb.ClickCell(f.dg_employee, 1, 2)
+        Assert.Equal("管理者", f.txt_EMP_NAME.Text)
+        TestDb.ClickCell(f.dg_employee, 0, 2)
+        Assert.Equal("佐藤", f.txt_EMP_NAME.Text)
+        f.Dispose()
+        Assert.Empty(boxes)
+    End Sub
+
 End Class
