@@ -33,38 +33,38 @@ Public Class SqlAction : Inherits SqlBasic
         Dim action As ActionInfo = Nothing
         sqldr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para0)
         Try
-        If sqldr.HasRows Then
-            action = New ActionInfo
-            Dim field As Integer = 0
-            sqldr.Read()
+            If sqldr.HasRows Then
+                action = New ActionInfo
+                Dim field As Integer = 0
+                sqldr.Read()
 
-            ' GetValue indexes follow the column order of CON_GET_ITEM, so the select list and
-            ' this sequence must change together.
-            With action
-                .ProLOG_ID = sqldr.GetValue(field) : field += 1
-                .ProC_ID = sqldr.GetValue(field) : field += 1
-                .ProSALES_ACT = sqldr.GetValue(field) : field += 1
-                .ProEVNET_ID = sqldr.GetValue(field) : field += 1
-                .ProACT_DATE = sqldr.GetDateTime(field) : field += 1
-                .ProRESPONSE = sqldr.GetValue(field) : field += 1
-                .ProEMPLOYEE = sqldr.GetValue(field) : field += 1
-                ' A null MEMOS becomes an empty string, and stored memos are trimmed.
-                If sqldr.IsDBNull(field) Then
-                    .ProMEMO = ""
-                Else
-                    .ProMEMO = sqldr.GetString(field).Trim
-                End If
-                field += 1
-                If Not sqldr.IsDBNull(field) Then
-                    .ProUPDATE = sqldr.GetDateTime(field)
-                Else
-                    ' A null C_UPDATE is reported as 1900-01-01 so callers always get a date.
-                    .ProUPDATE = CDate("1900-01-01")
-                End If
-            End With
-        End If
+                ' GetValue indexes follow the column order of CON_GET_ITEM, so the select list and
+                ' this sequence must change together.
+                With action
+                    .ProLOG_ID = sqldr.GetValue(field) : field += 1
+                    .ProC_ID = sqldr.GetValue(field) : field += 1
+                    .ProSALES_ACT = sqldr.GetValue(field) : field += 1
+                    .ProEVNET_ID = sqldr.GetValue(field) : field += 1
+                    .ProACT_DATE = sqldr.GetDateTime(field) : field += 1
+                    .ProRESPONSE = sqldr.GetValue(field) : field += 1
+                    .ProEMPLOYEE = sqldr.GetValue(field) : field += 1
+                    ' A null MEMOS becomes an empty string, and stored memos are trimmed.
+                    If sqldr.IsDBNull(field) Then
+                        .ProMEMO = ""
+                    Else
+                        .ProMEMO = sqldr.GetString(field).Trim
+                    End If
+                    field += 1
+                    If Not sqldr.IsDBNull(field) Then
+                        .ProUPDATE = sqldr.GetDateTime(field)
+                    Else
+                        ' A null C_UPDATE is reported as 1900-01-01 so callers always get a date.
+                        .ProUPDATE = CDate("1900-01-01")
+                    End If
+                End With
+            End If
         Finally
-        If sqldr IsNot Nothing Then sqldr.Dispose()
+            If sqldr IsNot Nothing Then sqldr.Dispose()
         End Try
         Return action
     End Function

@@ -45,34 +45,34 @@ Public Class SqlBusiness
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
         Try
 
-        '2. Use Load Method to hydrate object 
-        If dr.HasRows Then
-            businesslogitem = New BusinesslogInfo
+            '2. Use Load Method to hydrate object 
+            If dr.HasRows Then
+                businesslogitem = New BusinesslogInfo
 
-            ' HasRows does not move the reader, so Read must come before the column reads.
-            dr.Read()
-            With businesslogitem
-                .ProLOG_ID = dr.GetValue(0)
-                .ProC_ID = dr.GetValue(1)
-                .ProB_STATUS = dr.GetValue(2)
-                ' B_DATE and B_NAME are read with no null check, so these two columns are assumed
-                ' to be filled in every row.
-                .ProB_DATE = dr.GetDateTime(3)
-                .ProB_NAME = dr.GetString(4).Trim
-                ' A null B_MEMO becomes an empty string, and stored text is trimmed.
-                If dr.IsDBNull(5) Then .ProMEMO = "" Else .ProMEMO = dr.GetString(5).Trim
+                ' HasRows does not move the reader, so Read must come before the column reads.
+                dr.Read()
+                With businesslogitem
+                    .ProLOG_ID = dr.GetValue(0)
+                    .ProC_ID = dr.GetValue(1)
+                    .ProB_STATUS = dr.GetValue(2)
+                    ' B_DATE and B_NAME are read with no null check, so these two columns are assumed
+                    ' to be filled in every row.
+                    .ProB_DATE = dr.GetDateTime(3)
+                    .ProB_NAME = dr.GetString(4).Trim
+                    ' A null B_MEMO becomes an empty string, and stored text is trimmed.
+                    If dr.IsDBNull(5) Then .ProMEMO = "" Else .ProMEMO = dr.GetString(5).Trim
 
 
-                .ProB_JUCHU = dr.GetValue(6)
-                .ProEMPLOYEE = dr.GetValue(7)
-                .ProUPDATE = If(dr.IsDBNull(8), New Date(1900, 1, 1), dr.GetDateTime(8))
+                    .ProB_JUCHU = dr.GetValue(6)
+                    .ProEMPLOYEE = dr.GetValue(7)
+                    .ProUPDATE = If(dr.IsDBNull(8), New Date(1900, 1, 1), dr.GetDateTime(8))
 
-            End With
-        End If
+                End With
+            End If
 
         Finally
-        '3. Close the DataReader object and return your object. 
-        If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+            '3. Close the DataReader object and return your object. 
+            If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
         End Try
         GetItemByKey = businesslogitem
     End Function

@@ -46,32 +46,32 @@ Public Class SqlCall
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
         Try
 
-        '2. Use Load Method to hydrate object 
-        If dr.HasRows Then
-            callitem = New CallInfo
+            '2. Use Load Method to hydrate object 
+            If dr.HasRows Then
+                callitem = New CallInfo
 
-            ' HasRows does not move the reader, so Read is still needed before any GetValue call.
-            dr.Read()
-            With callitem
-                .ProLOG_ID = dr.GetValue(0)
-                .ProC_ID = dr.GetValue(1)
-                .ProCALL_KUBUN = dr.GetValue(2)
-                .ProCALL_DATE = If(Not dr.IsDBNull(3), dr.GetDateTime(3), New Date(1900, 1, 1))
-                .ProCALL_VAL = dr.GetValue(4)
-                .ProRECV = dr.GetValue(5)
-                .ProEMPLOYEE = dr.GetValue(6)
-                ' A null MEMOS becomes an empty string, and stored text comes back with
-                ' surrounding spaces trimmed.
-                If dr.IsDBNull(7) Then .ProMEMO = "" Else .ProMEMO = dr.GetString(7).Trim
-                .ProSOLUTE = CType(IIf((Not dr.IsDBNull(8)), dr.GetValue(8), -1), Decimal)
-                .ProSOL_DATE = If(Not dr.IsDBNull(9), dr.GetDateTime(9), New Date(1900, 1, 1))
-                .ProUPDATE = If(Not dr.IsDBNull(10), dr.GetDateTime(10), New Date(1900, 1, 1))
-            End With
-        End If
+                ' HasRows does not move the reader, so Read is still needed before any GetValue call.
+                dr.Read()
+                With callitem
+                    .ProLOG_ID = dr.GetValue(0)
+                    .ProC_ID = dr.GetValue(1)
+                    .ProCALL_KUBUN = dr.GetValue(2)
+                    .ProCALL_DATE = If(Not dr.IsDBNull(3), dr.GetDateTime(3), New Date(1900, 1, 1))
+                    .ProCALL_VAL = dr.GetValue(4)
+                    .ProRECV = dr.GetValue(5)
+                    .ProEMPLOYEE = dr.GetValue(6)
+                    ' A null MEMOS becomes an empty string, and stored text comes back with
+                    ' surrounding spaces trimmed.
+                    If dr.IsDBNull(7) Then .ProMEMO = "" Else .ProMEMO = dr.GetString(7).Trim
+                    .ProSOLUTE = CType(IIf((Not dr.IsDBNull(8)), dr.GetValue(8), -1), Decimal)
+                    .ProSOL_DATE = If(Not dr.IsDBNull(9), dr.GetDateTime(9), New Date(1900, 1, 1))
+                    .ProUPDATE = If(Not dr.IsDBNull(10), dr.GetDateTime(10), New Date(1900, 1, 1))
+                End With
+            End If
 
         Finally
-        '3. Close the DataReader object and return your object. 
-        If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+            '3. Close the DataReader object and return your object. 
+            If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
         End Try
         GetItemByKey = callitem
     End Function

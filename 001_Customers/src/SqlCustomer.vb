@@ -89,92 +89,92 @@ Public Class SqlCustomer : Inherits SqlBasic
                                          , New OleDbParameter() {paramkey})
 
         Try
-        If reader.HasRows Then
-            '業体情報が存在する場合
-            Dim aItem As New CustmoerInfo
-            reader.Read()
-            With aItem
-                ' Ordinals follow the column order of M_CUSTOMER because the query is select *;
-                ' adding or reordering table columns shifts every index below.
-                .ProC_ID = CDec(reader.GetValue(0))
-                .ProC_KUBUN1 = CDec(reader.GetValue(1))
-                .ProC_KUBUN2 = CDec(reader.GetValue(2))
-                .ProC_KUBUN3 = CDec(reader.GetValue(3))
-                .ProC_BUNRUI1 = CDec(reader.GetValue(4))
-                .ProC_BUNRUI2 = CDec(reader.GetValue(5))
-                .ProC_BUNRUI3 = CDec(reader.GetValue(6))
-                .ProC_STATUS = CDec(reader.GetValue(7))
-                ' C_NAME and the numeric columns before it are read without a null check, so a
-                ' null there throws. The nullable text columns that follow become empty strings.
-                .ProC_NAME = reader.GetString(8).Trim
-                If reader.IsDBNull(9) Then
-                    .ProC_NAME_KANA = ""
-                Else
-                    .ProC_NAME_KANA = reader.GetString(9).Trim
-                End If
+            If reader.HasRows Then
+                '業体情報が存在する場合
+                Dim aItem As New CustmoerInfo
+                reader.Read()
+                With aItem
+                    ' Ordinals follow the column order of M_CUSTOMER because the query is select *;
+                    ' adding or reordering table columns shifts every index below.
+                    .ProC_ID = CDec(reader.GetValue(0))
+                    .ProC_KUBUN1 = CDec(reader.GetValue(1))
+                    .ProC_KUBUN2 = CDec(reader.GetValue(2))
+                    .ProC_KUBUN3 = CDec(reader.GetValue(3))
+                    .ProC_BUNRUI1 = CDec(reader.GetValue(4))
+                    .ProC_BUNRUI2 = CDec(reader.GetValue(5))
+                    .ProC_BUNRUI3 = CDec(reader.GetValue(6))
+                    .ProC_STATUS = CDec(reader.GetValue(7))
+                    ' C_NAME and the numeric columns before it are read without a null check, so a
+                    ' null there throws. The nullable text columns that follow become empty strings.
+                    .ProC_NAME = reader.GetString(8).Trim
+                    If reader.IsDBNull(9) Then
+                        .ProC_NAME_KANA = ""
+                    Else
+                        .ProC_NAME_KANA = reader.GetString(9).Trim
+                    End If
 
-                If reader.IsDBNull(10) Then
-                    .ProC_POSTAL_CODE = ""
-                Else
-                    .ProC_POSTAL_CODE = reader.GetString(10).Trim
-                End If
+                    If reader.IsDBNull(10) Then
+                        .ProC_POSTAL_CODE = ""
+                    Else
+                        .ProC_POSTAL_CODE = reader.GetString(10).Trim
+                    End If
 
-                If reader.IsDBNull(11) Then
-                    .ProC_ADDR = ""
-                Else
-                    .ProC_ADDR = reader.GetString(11).Trim
-                End If
-                If reader.IsDBNull(12) Then
-                    .ProC_ADDR_KANA = ""
-                Else
-                    .ProC_ADDR_KANA = reader.GetString(12).Trim
-                End If
+                    If reader.IsDBNull(11) Then
+                        .ProC_ADDR = ""
+                    Else
+                        .ProC_ADDR = reader.GetString(11).Trim
+                    End If
+                    If reader.IsDBNull(12) Then
+                        .ProC_ADDR_KANA = ""
+                    Else
+                        .ProC_ADDR_KANA = reader.GetString(12).Trim
+                    End If
 
-                If reader.IsDBNull(13) Then
-                    .ProC_PHONE = ""
-                Else
-                    .ProC_PHONE = reader.GetString(13).Trim
-                End If
-                If reader.IsDBNull(14) Then
-                    .ProC_FAX = ""
-                Else
-                    .ProC_FAX = reader.GetString(14).Trim
-                End If
-                If reader.IsDBNull(15) Then
-                    .ProC_EMAIL = ""
-                Else
-                    .ProC_EMAIL = reader.GetString(15).Trim
-                End If
-                If reader.IsDBNull(16) Then
-                    .ProC_TANTOU = ""
-                Else
-                    .ProC_TANTOU = reader.GetString(16).Trim
-                End If
-                If reader.IsDBNull(17) Then
-                    .ProC_TANTOU_ADDR = ""
-                Else
-                    .ProC_TANTOU_ADDR = reader.GetString(17).Trim
-                End If
+                    If reader.IsDBNull(13) Then
+                        .ProC_PHONE = ""
+                    Else
+                        .ProC_PHONE = reader.GetString(13).Trim
+                    End If
+                    If reader.IsDBNull(14) Then
+                        .ProC_FAX = ""
+                    Else
+                        .ProC_FAX = reader.GetString(14).Trim
+                    End If
+                    If reader.IsDBNull(15) Then
+                        .ProC_EMAIL = ""
+                    Else
+                        .ProC_EMAIL = reader.GetString(15).Trim
+                    End If
+                    If reader.IsDBNull(16) Then
+                        .ProC_TANTOU = ""
+                    Else
+                        .ProC_TANTOU = reader.GetString(16).Trim
+                    End If
+                    If reader.IsDBNull(17) Then
+                        .ProC_TANTOU_ADDR = ""
+                    Else
+                        .ProC_TANTOU_ADDR = reader.GetString(17).Trim
+                    End If
 
-                .ProC_REGDATE = If(Not reader.IsDBNull(18), reader.GetDateTime(18), "1900-01-01 12:00:00")
-                .ProC_DELDATE = If(Not reader.IsDBNull(19), reader.GetDateTime(19), "1900-01-01 12:00:00")
+                    .ProC_REGDATE = If(Not reader.IsDBNull(18), reader.GetDateTime(18), "1900-01-01 12:00:00")
+                    .ProC_DELDATE = If(Not reader.IsDBNull(19), reader.GetDateTime(19), "1900-01-01 12:00:00")
 
-                .ProC_SUPPORT_MAN = IIf(Not reader.IsDBNull(20), reader.GetValue(20), -1)
-                .ProC_DELETE = IIf(Not reader.IsDBNull(21), reader.GetValue(21), -1)
+                    .ProC_SUPPORT_MAN = IIf(Not reader.IsDBNull(20), reader.GetValue(20), -1)
+                    .ProC_DELETE = IIf(Not reader.IsDBNull(21), reader.GetValue(21), -1)
 
-                .ProC_ACTION = IIf(Not reader.IsDBNull(22), reader.GetValue(22), -1)
-                .ProC_SHOW = IIf(Not reader.IsDBNull(23), reader.GetValue(23), -1)
-                .ProC_CANEMAIL = CDec(reader.GetValue(24))
-                .ProC_UPDATE = If(Not reader.IsDBNull(25), reader.GetDateTime(25), "1900-01-01 12:00:00")
+                    .ProC_ACTION = IIf(Not reader.IsDBNull(22), reader.GetValue(22), -1)
+                    .ProC_SHOW = IIf(Not reader.IsDBNull(23), reader.GetValue(23), -1)
+                    .ProC_CANEMAIL = CDec(reader.GetValue(24))
+                    .ProC_UPDATE = If(Not reader.IsDBNull(25), reader.GetDateTime(25), "1900-01-01 12:00:00")
 
-            End With
-            Return aItem
-        Else
-            '取得レコードがない場合
-            Return Nothing
-        End If
+                End With
+                Return aItem
+            Else
+                '取得レコードがない場合
+                Return Nothing
+            End If
         Finally
-            If Not reader Is Nothing Then reader.Dispose()
+                If Not reader Is Nothing Then reader.Dispose()
         End Try
     End Function
     Public Function GetItemByKey2(ByVal logid As Decimal) As CustmoerInfo

@@ -136,29 +136,29 @@ Public Class SqlCustomer_Out
 
 		cmd.Transaction = trans
 		Try
-		With cmd
-			param = New OleDbParameter("C_OUT_NO", OleDbType.Decimal)
-			.Parameters.Add(param)
-			param = New OleDbParameter("C_OUT_FILD_VALUE", OleDbType.LongVarChar)
-			.Parameters.Add(param)
-			param = New OleDbParameter("C_OUT_FILD_NAME", OleDbType.LongVarChar)
-			.Parameters.Add(param)
-			' The three parameters are created once, and only their values change for each
-			' row.
-			For i = 0 To dv.Count - 1
-				.Parameters(0).Value = id
-				.Parameters(1).Value = dv.Item(i).Item("C_OUT_FILD_VALUE")
-				.Parameters(2).Value = dv.Item(i).Item("C_OUT_FILD_NAME")
-				cmd.ExecuteNonQuery()
-			Next
-		End With
+			With cmd
+				param = New OleDbParameter("C_OUT_NO", OleDbType.Decimal)
+				.Parameters.Add(param)
+				param = New OleDbParameter("C_OUT_FILD_VALUE", OleDbType.LongVarChar)
+				.Parameters.Add(param)
+				param = New OleDbParameter("C_OUT_FILD_NAME", OleDbType.LongVarChar)
+				.Parameters.Add(param)
+				' The three parameters are created once, and only their values change for each
+				' row.
+				For i = 0 To dv.Count - 1
+					.Parameters(0).Value = id
+					.Parameters(1).Value = dv.Item(i).Item("C_OUT_FILD_VALUE")
+					.Parameters(2).Value = dv.Item(i).Item("C_OUT_FILD_NAME")
+					cmd.ExecuteNonQuery()
+				Next
+			End With
 
 		Finally
-		If Not cmd Is Nothing Then
-			cmd.Dispose()
-		End If
+			If Not cmd Is Nothing Then
+				cmd.Dispose()
+			End If
 
-		cmd = Nothing
+			cmd = Nothing
 		End Try
 	End Function
 

@@ -30,21 +30,21 @@ Public Class SqlDmevent
         ' Only the first matching row is read. The ordinals 0 to 4 depend on the column order
         ' that select * returns: EVENT_ID, EVENT_NAME, EVENT_NOTICE, EVENT_DATE, MEMOS.
         Try
-        If (reader.HasRows) Then
-            reader.Read()
-            With dmeventitem
-                .ProEVENT_ID = reader.GetValue(0)
-                .ProEVENT_NAME = reader.GetString(1).Trim
-                .ProEVENT_NOTICE = reader.GetValue(2)
-                .ProEVENT_DATE = reader.GetDateTime(3)
-                .ProMEMO = If(Not reader.IsDBNull(4), reader.GetString(4), "")
-            End With
-        End If
+            If (reader.HasRows) Then
+                reader.Read()
+                With dmeventitem
+                    .ProEVENT_ID = reader.GetValue(0)
+                    .ProEVENT_NAME = reader.GetString(1).Trim
+                    .ProEVENT_NOTICE = reader.GetValue(2)
+                    .ProEVENT_DATE = reader.GetDateTime(3)
+                    .ProMEMO = If(Not reader.IsDBNull(4), reader.GetString(4), "")
+                End With
+            End If
 
         Finally
-        If Not reader Is Nothing Then
-            reader.Dispose()
-        End If
+            If Not reader Is Nothing Then
+                reader.Dispose()
+            End If
         End Try
 
         Return dmeventitem

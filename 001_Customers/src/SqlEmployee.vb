@@ -51,35 +51,35 @@ Public Class SqlEmployee
          CON_GET_ITEM, prarm)
 
         Try
-        If reader.HasRows Then
-            '読み込みを一度に実行:
-            reader.Read()
-            'パラメータに入れる:
-            With returnValue
-                .proEMP_ID = CType(reader.GetValue(0), Decimal)
-                .proBELONG = CType(reader.GetValue(1), Decimal)
-                .proEMP_NAME = reader.GetString(2).Trim
-                .proSTATUS = CType(reader.GetValue(3), Decimal)
-                If Not reader.IsDBNull(4) Then
-                    .proE_MAIL = reader.GetString(4).Trim
-                Else
-                    .proE_MAIL = ""
-                End If
-                If Not reader.IsDBNull(5) Then
-                    .proTEL = reader.GetString(5).Trim
-                Else
-                    .proTEL = ""
-                End If
-                .proAUTHORITY = reader.GetString(6).Trim
-                .proPASSWORD = reader.GetString(7).Trim
-                .proC_UPDATE = If(Not reader.IsDBNull(8), reader.GetDateTime(8), CDate("1900-01-01"))
+            If reader.HasRows Then
+                '読み込みを一度に実行:
+                reader.Read()
+                'パラメータに入れる:
+                With returnValue
+                    .proEMP_ID = CType(reader.GetValue(0), Decimal)
+                    .proBELONG = CType(reader.GetValue(1), Decimal)
+                    .proEMP_NAME = reader.GetString(2).Trim
+                    .proSTATUS = CType(reader.GetValue(3), Decimal)
+                    If Not reader.IsDBNull(4) Then
+                        .proE_MAIL = reader.GetString(4).Trim
+                    Else
+                        .proE_MAIL = ""
+                    End If
+                    If Not reader.IsDBNull(5) Then
+                        .proTEL = reader.GetString(5).Trim
+                    Else
+                        .proTEL = ""
+                    End If
+                    .proAUTHORITY = reader.GetString(6).Trim
+                    .proPASSWORD = reader.GetString(7).Trim
+                    .proC_UPDATE = If(Not reader.IsDBNull(8), reader.GetDateTime(8), CDate("1900-01-01"))
 
-            End With
-        End If
+                End With
+            End If
         Finally
-        If (Not (reader) Is Nothing) Then
-            CType(reader, System.IDisposable).Dispose()
-        End If
+            If (Not (reader) Is Nothing) Then
+                CType(reader, System.IDisposable).Dispose()
+            End If
         End Try
 
         Return returnValue

@@ -41,20 +41,20 @@ Public Class SqlExcel
 
         reader = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, prarm)
         Try
-        If reader.HasRows Then
-            '読み込みを一度に実行
-            reader.Read()
-            'パラメータに入れる:
-            With returnValue
-                .ProEXECL_NO = CType(reader.GetValue(0), Decimal)
-                .ProEXECL_NAME = reader.GetString(1).Trim
-                .ProBS = CType(reader.GetValue(2), Decimal)
-                .ProUPDATE = reader.GetDateTime(3)
-                .ProFILE_NAME = reader.GetString(4).Trim
-            End With
-        End If
+            If reader.HasRows Then
+                '読み込みを一度に実行
+                reader.Read()
+                'パラメータに入れる:
+                With returnValue
+                    .ProEXECL_NO = CType(reader.GetValue(0), Decimal)
+                    .ProEXECL_NAME = reader.GetString(1).Trim
+                    .ProBS = CType(reader.GetValue(2), Decimal)
+                    .ProUPDATE = reader.GetDateTime(3)
+                    .ProFILE_NAME = reader.GetString(4).Trim
+                End With
+            End If
         Finally
-            reader.Close()
+                reader.Close()
         End Try
 
         prarm = New OleDbParameter("EXECL_NO", OleDbType.Decimal)
@@ -159,22 +159,22 @@ Public Class SqlExcel
         End With
 
         Try
-        For i = 0 To excelitem.ProEXECLITEMS.Count - 1
+            For i = 0 To excelitem.ProEXECLITEMS.Count - 1
 
-            commandp.Parameters(0).Value = excelitem.ProEXECL_NO
-            commandp.Parameters(1).Value = excelitem.ProEXECLITEMS(i)("DISPLAYNAME")
-            commandp.Parameters(2).Value = excelitem.ProEXECLITEMS(i)("LOOKNAME")
-            commandp.Parameters(3).Value = excelitem.ProEXECLITEMS(i)("COLVALUES")
-            commandp.Parameters(4).Value = excelitem.ProEXECLITEMS(i)("ROWVALUES")
-            commandp.ExecuteNonQuery()
+                commandp.Parameters(0).Value = excelitem.ProEXECL_NO
+                commandp.Parameters(1).Value = excelitem.ProEXECLITEMS(i)("DISPLAYNAME")
+                commandp.Parameters(2).Value = excelitem.ProEXECLITEMS(i)("LOOKNAME")
+                commandp.Parameters(3).Value = excelitem.ProEXECLITEMS(i)("COLVALUES")
+                commandp.Parameters(4).Value = excelitem.ProEXECLITEMS(i)("ROWVALUES")
+                commandp.ExecuteNonQuery()
 
-        Next
+            Next
 
         Finally
-        If (Not (commandp) Is Nothing) Then
-            commandp.Dispose()
-        End If
-        commandp = Nothing
+            If (Not (commandp) Is Nothing) Then
+                commandp.Dispose()
+            End If
+            commandp = Nothing
         End Try
 
     End Function

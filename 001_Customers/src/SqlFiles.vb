@@ -32,26 +32,26 @@ Public Class SqlFiles : Inherits SqlBasic
         Dim fileitem As FileInfo = Nothing
         sqldr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para0)
         Try
-        If sqldr.HasRows Then
-            fileitem = New FileInfo
-            sqldr.Read()
-            ' The indexes follow the column order of CON_GET_ITEM.
-            With fileitem
-                .ProFILE_ID = CDec(sqldr.GetValue(0))
-                .ProC_ID = CDec(sqldr.GetValue(1))
-                .ProFILE_NAME = sqldr.GetString(2)
-                If sqldr.IsDBNull(3) Then .ProPATH = "" Else .ProPATH = sqldr.GetString(3)
-                .ProSZIE = CDbl(sqldr.GetValue(4))
-                If sqldr.IsDBNull(5) Then .ProTYPE = "" Else .ProTYPE = sqldr.GetString(5)
-                .ProMODIFIED = sqldr.GetDateTime(6)
-                If sqldr.IsDBNull(7) Then .ProEMPLOYEE = 0 Else .ProEMPLOYEE = CDec(sqldr.GetValue(7))
-                If sqldr.IsDBNull(8) Then .ProBIKOU = "" Else .ProBIKOU = sqldr.GetString(8)
-                If sqldr.IsDBNull(9) Then .ProB_COPY = 0 Else .ProB_COPY = CDec(sqldr.GetValue(9))
-                If sqldr.IsDBNull(10) Then .ProC_UPDATE = CDate("1900-01-01") Else .ProC_UPDATE = sqldr.GetDateTime(10)
-            End With
-        End If
+            If sqldr.HasRows Then
+                fileitem = New FileInfo
+                sqldr.Read()
+                ' The indexes follow the column order of CON_GET_ITEM.
+                With fileitem
+                    .ProFILE_ID = CDec(sqldr.GetValue(0))
+                    .ProC_ID = CDec(sqldr.GetValue(1))
+                    .ProFILE_NAME = sqldr.GetString(2)
+                    If sqldr.IsDBNull(3) Then .ProPATH = "" Else .ProPATH = sqldr.GetString(3)
+                    .ProSZIE = CDbl(sqldr.GetValue(4))
+                    If sqldr.IsDBNull(5) Then .ProTYPE = "" Else .ProTYPE = sqldr.GetString(5)
+                    .ProMODIFIED = sqldr.GetDateTime(6)
+                    If sqldr.IsDBNull(7) Then .ProEMPLOYEE = 0 Else .ProEMPLOYEE = CDec(sqldr.GetValue(7))
+                    If sqldr.IsDBNull(8) Then .ProBIKOU = "" Else .ProBIKOU = sqldr.GetString(8)
+                    If sqldr.IsDBNull(9) Then .ProB_COPY = 0 Else .ProB_COPY = CDec(sqldr.GetValue(9))
+                    If sqldr.IsDBNull(10) Then .ProC_UPDATE = CDate("1900-01-01") Else .ProC_UPDATE = sqldr.GetDateTime(10)
+                End With
+            End If
         Finally
-        If sqldr IsNot Nothing Then sqldr.Dispose()
+            If sqldr IsNot Nothing Then sqldr.Dispose()
         End Try
         Return fileitem
     End Function

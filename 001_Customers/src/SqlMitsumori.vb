@@ -71,74 +71,74 @@ Public Class SqlMitsumori
         Try
 
 
-        With ret
-            ' OleDbパラメータオブジェクトを生成
-            Dim param1 As OleDbParameter = New OleDbParameter("id", OleDbType.Double)
-            param1.Value = id
-            sdr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM_H, param1)
-            ' Only the first row is read. M_NO is used here as the single-row key.
-            If sdr.HasRows Then
-                sdr.Read()
+            With ret
+                ' OleDbパラメータオブジェクトを生成
+                Dim param1 As OleDbParameter = New OleDbParameter("id", OleDbType.Double)
+                param1.Value = id
+                sdr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM_H, param1)
+                ' Only the first row is read. M_NO is used here as the single-row key.
+                If sdr.HasRows Then
+                    sdr.Read()
 
-                .ProM_NO = sdr.GetValue(0)
-                .ProC_ID = sdr.GetValue(1)
-                .ProM_NAME = sdr.GetValue(2)
-                If Not sdr.IsDBNull(3) Then
-                    .ProNOUHIN = sdr.GetString(3)
-                Else
-                    ' A NULL delivery text is returned as an empty string rather than Nothing.
-                    .ProNOUHIN = ""
-                End If
-                If Not sdr.IsDBNull(4) Then
-                    .ProNOUHIN_DATE = sdr.GetDateTime(4)
+                    .ProM_NO = sdr.GetValue(0)
+                    .ProC_ID = sdr.GetValue(1)
+                    .ProM_NAME = sdr.GetValue(2)
+                    If Not sdr.IsDBNull(3) Then
+                        .ProNOUHIN = sdr.GetString(3)
+                    Else
+                        ' A NULL delivery text is returned as an empty string rather than Nothing.
+                        .ProNOUHIN = ""
+                    End If
+                    If Not sdr.IsDBNull(4) Then
+                        .ProNOUHIN_DATE = sdr.GetDateTime(4)
 
-                Else
-                    ' A NULL delivery date comes back as 1900-01-01, so callers see that date for
-                    ' a quotation with no delivery date.
-                    .ProNOUHIN_DATE = "1900-01-01"
-                End If
-                If Not sdr.IsDBNull(5) Then
-                    .ProSHIHARAI = sdr.GetValue(5)
+                    Else
+                        ' A NULL delivery date comes back as 1900-01-01, so callers see that date for
+                        ' a quotation with no delivery date.
+                        .ProNOUHIN_DATE = "1900-01-01"
+                    End If
+                    If Not sdr.IsDBNull(5) Then
+                        .ProSHIHARAI = sdr.GetValue(5)
 
-                Else
-                    ' NULL
-                    .ProSHIHARAI = 0
-                End If
-                .ProM_CREDATE = sdr.GetValue(6)
-                If Not sdr.IsDBNull(7) Then
-                    .ProM_YUKOUDATE = sdr.GetDateTime(7)
+                    Else
+                        ' NULL
+                        .ProSHIHARAI = 0
+                    End If
+                    .ProM_CREDATE = sdr.GetValue(6)
+                    If Not sdr.IsDBNull(7) Then
+                        .ProM_YUKOUDATE = sdr.GetDateTime(7)
 
-                Else
-                    ' NULL
-                    .ProM_YUKOUDATE = "1900-01-01"
-                End If
+                    Else
+                        ' NULL
+                        .ProM_YUKOUDATE = "1900-01-01"
+                    End If
 
-                .ProSUM_TOTAL = sdr.GetValue(8)
-                .ProTAX = sdr.GetValue(9)
-                If Not sdr.IsDBNull(10) Then
-                    .ProTAX_VAL = sdr.GetValue(10)
-                Else
-                    ' NULL
-                    .ProTAX_VAL = 0
-                End If
+                    .ProSUM_TOTAL = sdr.GetValue(8)
+                    .ProTAX = sdr.GetValue(9)
+                    If Not sdr.IsDBNull(10) Then
+                        .ProTAX_VAL = sdr.GetValue(10)
+                    Else
+                        ' NULL
+                        .ProTAX_VAL = 0
+                    End If
 
-                If Not sdr.IsDBNull(11) Then
-                    .ProBIKOU = sdr.GetValue(11)
-                Else
-                    ' NULL
-                    .ProBIKOU = ""
+                    If Not sdr.IsDBNull(11) Then
+                        .ProBIKOU = sdr.GetValue(11)
+                    Else
+                        ' NULL
+                        .ProBIKOU = ""
+                    End If
+                    .ProC_UPDATE = If(Not sdr.IsDBNull(12), sdr.GetDateTime(12), CDate("1900-01-01"))
+                    .ProSUM_TOTAL_TAXIN = sdr.GetValue(13)
+                    .ProEMPLOYEE = sdr.GetValue(14)
                 End If
-                .ProC_UPDATE = If(Not sdr.IsDBNull(12), sdr.GetDateTime(12), CDate("1900-01-01"))
-                .ProSUM_TOTAL_TAXIN = sdr.GetValue(13)
-                .ProEMPLOYEE = sdr.GetValue(14)
-            End If
-        End With
+            End With
         Finally
-        ' The reader is released once the fields have been copied or a read has failed. The object returned holds
-        ' no reference to it.
-        If sdr IsNot Nothing Then
-            sdr.Dispose()
-        End If
+            ' The reader is released once the fields have been copied or a read has failed. The object returned holds
+            ' no reference to it.
+            If sdr IsNot Nothing Then
+                sdr.Dispose()
+            End If
         End Try
         Return ret
 
@@ -155,66 +155,66 @@ Public Class SqlMitsumori
         Try
 
 
-        With ret
-            ' OleDbパラメータオブジェクトを生成
-            Dim param1 As OleDbParameter = New OleDbParameter("id", OleDbType.Decimal)
-            param1.Value = id
-            Dim param2 As OleDbParameter = New OleDbParameter("disno", OleDbType.Decimal)
-            param2.Value = disno
-            sdr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM_M, param1, param2)
-            If sdr.HasRows Then
-                sdr.Read()
+            With ret
+                ' OleDbパラメータオブジェクトを生成
+                Dim param1 As OleDbParameter = New OleDbParameter("id", OleDbType.Decimal)
+                param1.Value = id
+                Dim param2 As OleDbParameter = New OleDbParameter("disno", OleDbType.Decimal)
+                param2.Value = disno
+                sdr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM_M, param1, param2)
+                If sdr.HasRows Then
+                    sdr.Read()
 
-                .ProNO = sdr.GetValue(0)
-                .ProDISP_NO = sdr.GetValue(1)
-                If Not sdr.IsDBNull(2) Then
+                    .ProNO = sdr.GetValue(0)
+                    .ProDISP_NO = sdr.GetValue(1)
+                    If Not sdr.IsDBNull(2) Then
 
-                    .ProITEM_ID = sdr.GetValue(2)
-                Else
-                    ' A NULL ITEM_ID becomes an empty string, so free-text lines with no item code
-                    ' still load.
-                    .ProITEM_ID = ""
-                End If
-                .ProITEM_NAME = sdr.GetString(3)
-                If Not sdr.IsDBNull(4) Then
-                    .ProMEMO1 = sdr.GetString(4)
-                Else
-                    .ProMEMO1 = ""
-                End If
-                If Not sdr.IsDBNull(5) Then
-                    .ProMEMO2 = sdr.GetString(5)
-                Else
-                    .ProMEMO2 = ""
-                End If
+                        .ProITEM_ID = sdr.GetValue(2)
+                    Else
+                        ' A NULL ITEM_ID becomes an empty string, so free-text lines with no item code
+                        ' still load.
+                        .ProITEM_ID = ""
+                    End If
+                    .ProITEM_NAME = sdr.GetString(3)
+                    If Not sdr.IsDBNull(4) Then
+                        .ProMEMO1 = sdr.GetString(4)
+                    Else
+                        .ProMEMO1 = ""
+                    End If
+                    If Not sdr.IsDBNull(5) Then
+                        .ProMEMO2 = sdr.GetString(5)
+                    Else
+                        .ProMEMO2 = ""
+                    End If
 
-                .ProSALES_KUBUN = sdr.GetValue(6)
-                If Not sdr.IsDBNull(7) Then
-                    .ProGENKA = sdr.GetValue(7)
+                    .ProSALES_KUBUN = sdr.GetValue(6)
+                    If Not sdr.IsDBNull(7) Then
+                        .ProGENKA = sdr.GetValue(7)
 
-                Else
-                    ' NULL
-                    .ProGENKA = 0
-                End If
-                .ProTEIKA = sdr.GetValue(8)
-                .ProBAIKA = sdr.GetValue(9)
-                .ProSURYOU = sdr.GetValue(10)
-                .ProTANI = sdr.GetString(11)
-                .ProKAKE = sdr.GetValue(12)
-                If Not sdr.IsDBNull(13) Then
-                    .ProTOTAL = sdr.GetValue(13)
-                Else
-                    .ProTOTAL = 0
-                End If
-                ' Ordinal 14 is C_UPDATE only while the table's columns stay in the order of
-                ' CON_INSERT_TITEM_M.
-                .ProC_UPDATE = If(Not sdr.IsDBNull(14), sdr.GetDateTime(14), CDate("1900-01-01"))
+                    Else
+                        ' NULL
+                        .ProGENKA = 0
+                    End If
+                    .ProTEIKA = sdr.GetValue(8)
+                    .ProBAIKA = sdr.GetValue(9)
+                    .ProSURYOU = sdr.GetValue(10)
+                    .ProTANI = sdr.GetString(11)
+                    .ProKAKE = sdr.GetValue(12)
+                    If Not sdr.IsDBNull(13) Then
+                        .ProTOTAL = sdr.GetValue(13)
+                    Else
+                        .ProTOTAL = 0
+                    End If
+                    ' Ordinal 14 is C_UPDATE only while the table's columns stay in the order of
+                    ' CON_INSERT_TITEM_M.
+                    .ProC_UPDATE = If(Not sdr.IsDBNull(14), sdr.GetDateTime(14), CDate("1900-01-01"))
 
-            End If
-        End With
+                End If
+            End With
         Finally
-        If sdr IsNot Nothing Then
-            sdr.Dispose()
-        End If
+            If sdr IsNot Nothing Then
+                sdr.Dispose()
+            End If
         End Try
         Return ret
     End Function
@@ -385,38 +385,38 @@ Public Class SqlMitsumori
 
         Dim row As Integer
         Try
-        With dst_mits_m.Tables(0)
-            ' DISP_NO is the row index, so the lines of a new quotation are numbered 0, 1, 2 and
-            ' on in table order. For example, three rows give DISP_NO 0, 1 and 2.
-            For row = 0 To .Rows.Count - 1
-                aCommand.Parameters(0).Value = mno
-                aCommand.Parameters(1).Value = row
-                aCommand.Parameters(2).Value = .Rows(row)("ITEM_ID")
-                aCommand.Parameters(3).Value = .Rows(row)("ITEM_NAME")
-                aCommand.Parameters(4).Value = .Rows(row)("MEMO1")
-                aCommand.Parameters(5).Value = .Rows(row)("MEMO2")
-                aCommand.Parameters(6).Value = .Rows(row)("SALES_KUBUN")
-                aCommand.Parameters(7).Value = .Rows(row)("GENKA")
-                ' The price, quantity and total come from the *_num columns of the table, not from
-                ' TEIKA, BAIKA, SURYOU or TOTAL.
-                aCommand.Parameters(8).Value = .Rows(row)("TEIKA_num")
-                aCommand.Parameters(9).Value = .Rows(row)("BAIKA_num")
-                aCommand.Parameters(10).Value = .Rows(row)("SURYOU_num")
-                aCommand.Parameters(11).Value = .Rows(row)("TANI")
-                aCommand.Parameters(12).Value = .Rows(row)("KAKE")
-                aCommand.Parameters(13).Value = .Rows(row)("TOTAL_num")
-                aCommand.Parameters(14).Value = .Rows(row)("c_update")
+            With dst_mits_m.Tables(0)
+                ' DISP_NO is the row index, so the lines of a new quotation are numbered 0, 1, 2 and
+                ' on in table order. For example, three rows give DISP_NO 0, 1 and 2.
+                For row = 0 To .Rows.Count - 1
+                    aCommand.Parameters(0).Value = mno
+                    aCommand.Parameters(1).Value = row
+                    aCommand.Parameters(2).Value = .Rows(row)("ITEM_ID")
+                    aCommand.Parameters(3).Value = .Rows(row)("ITEM_NAME")
+                    aCommand.Parameters(4).Value = .Rows(row)("MEMO1")
+                    aCommand.Parameters(5).Value = .Rows(row)("MEMO2")
+                    aCommand.Parameters(6).Value = .Rows(row)("SALES_KUBUN")
+                    aCommand.Parameters(7).Value = .Rows(row)("GENKA")
+                    ' The price, quantity and total come from the *_num columns of the table, not from
+                    ' TEIKA, BAIKA, SURYOU or TOTAL.
+                    aCommand.Parameters(8).Value = .Rows(row)("TEIKA_num")
+                    aCommand.Parameters(9).Value = .Rows(row)("BAIKA_num")
+                    aCommand.Parameters(10).Value = .Rows(row)("SURYOU_num")
+                    aCommand.Parameters(11).Value = .Rows(row)("TANI")
+                    aCommand.Parameters(12).Value = .Rows(row)("KAKE")
+                    aCommand.Parameters(13).Value = .Rows(row)("TOTAL_num")
+                    aCommand.Parameters(14).Value = .Rows(row)("c_update")
 
-                aCommand.ExecuteNonQuery()
-            Next
-        End With
+                    aCommand.ExecuteNonQuery()
+                Next
+            End With
         Finally
-        ' The command is disposed after the last row or a failed one. The shared connection stays
-        ' open for the commit or rollback in InsertItem.
-        If Not aCommand Is Nothing Then
-            aCommand.Dispose()
-        End If
-        aCommand = Nothing
+            ' The command is disposed after the last row or a failed one. The shared connection stays
+            ' open for the commit or rollback in InsertItem.
+            If Not aCommand Is Nothing Then
+                aCommand.Dispose()
+            End If
+            aCommand = Nothing
         End Try
 
 

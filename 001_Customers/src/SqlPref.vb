@@ -26,44 +26,44 @@ Public Class SqlPref
         pm.Value = postal_code
 
         Try
-        dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
-        If dr.HasRows Then
-            dr.Read()
-            With prefItem
-                .ProPOSTAL_CODE = dr.GetString(0).Trim
-                .ProADDR1 = dr.GetString(1).Trim
-                ' ADDR1 and ADDR_KANA1 are read without a null check. The other address parts
-                ' become "" when null.
-                If Not dr.IsDBNull(2) Then
-                    .ProADDR2 = dr.GetString(2).Trim
-                Else
-                    .ProADDR2 = ""
-                End If
-                If Not dr.IsDBNull(3) Then
-                    .ProADDR3 = dr.GetString(3).Trim
-                Else
-                    .ProADDR3 = ""
-                End If
-                .ProADDR_KANA1 = dr.GetString(4).Trim
-                If Not dr.IsDBNull(5) Then
-                    .ProADDR_KANA2 = dr.GetString(5).Trim
-                Else
-                    .ProADDR_KANA2 = ""
-                End If
-                If Not dr.IsDBNull(6) Then
-                    .ProADDR_KANA3 = dr.GetString(6).Trim
-                Else
-                    .ProADDR_KANA3 = ""
-                End If
-                .ProUPDATE = If(Not dr.IsDBNull(7), dr.GetDateTime(7), CDate("1900-01-01"))
-            End With
-       End If
+            dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
+            If dr.HasRows Then
+                dr.Read()
+                With prefItem
+                    .ProPOSTAL_CODE = dr.GetString(0).Trim
+                    .ProADDR1 = dr.GetString(1).Trim
+                    ' ADDR1 and ADDR_KANA1 are read without a null check. The other address parts
+                    ' become "" when null.
+                    If Not dr.IsDBNull(2) Then
+                        .ProADDR2 = dr.GetString(2).Trim
+                    Else
+                        .ProADDR2 = ""
+                    End If
+                    If Not dr.IsDBNull(3) Then
+                        .ProADDR3 = dr.GetString(3).Trim
+                    Else
+                        .ProADDR3 = ""
+                    End If
+                    .ProADDR_KANA1 = dr.GetString(4).Trim
+                    If Not dr.IsDBNull(5) Then
+                        .ProADDR_KANA2 = dr.GetString(5).Trim
+                    Else
+                        .ProADDR_KANA2 = ""
+                    End If
+                    If Not dr.IsDBNull(6) Then
+                        .ProADDR_KANA3 = dr.GetString(6).Trim
+                    Else
+                        .ProADDR_KANA3 = ""
+                    End If
+                    .ProUPDATE = If(Not dr.IsDBNull(7), dr.GetDateTime(7), CDate("1900-01-01"))
+                End With
+           End If
 
 
         Finally
-        If Not dr Is Nothing Then
-            dr.Dispose()
-        End If
+            If Not dr Is Nothing Then
+                dr.Dispose()
+            End If
         End Try
 
         Return prefItem

@@ -102,46 +102,46 @@ Public Class SqlPrintSet
         '情報を取得する
         dtr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, para1)
         Try
-        ' Only the first matching row is read. With no match, the caller gets a new PrintSetInfo
-        ' with its defaults rather than Nothing.
-        If dtr.HasRows Then
-            dtr.Read()
-            With rtn
-                ' Ordinals 0 to 24 follow the column order in CON_GET_ITEM, so a change to that
-                ' select list must be mirrored here.
-                .ProLABEL_NO = dtr.GetValue(0)                                              'ラベル№
-                .ProLABEL_NAME = dtr.GetString(1)                                           'ラベル名
-                .ProUPMARGIN_MM = dtr.GetValue(2)                                           '上余白mm
-                .ProUPMARGIN_INCH = dtr.GetValue(3)                                         '上余白inch
-                .ProBTMARGIN_MM = dtr.GetValue(4)                                           '下余白mm
-                .ProBTMARGIN_INCH = dtr.GetValue(5)                                         '下余白inch
-                .ProLFMARGIN_MM = dtr.GetValue(6)                                           '左余白mm
-                .ProLFMARGIN_INCH = dtr.GetValue(7)                                         '左余白inch
-                .ProRTMARGIN_MM = dtr.GetValue(8)                                           '右余白mm
-                .ProRTMARGIN_INCH = dtr.GetValue(9)                                         '右余白inch
-                .ProYOKOMARGIN_MM = dtr.GetValue(10)                                        '縦余白mm
-                .ProYOKOMARGIN_INCH = dtr.GetValue(11)                                      '縦余白inch
-                .ProTATEMARGIN_MM = dtr.GetValue(12)                                        '横余白mm
-                .ProTATEMARGIN_INCH = dtr.GetValue(13)                                      '横余白inch
-                .ProLBLHEIGHT_MM = dtr.GetValue(14)                                         '縦サイズmm
-                .ProLBLHEIGHT_INCH = dtr.GetValue(15)                                       '縦サイズinch
-                .ProLBLWIDTH_MM = dtr.GetValue(16)                                          '横サイズmm
-                .ProLBLWIDTH_INCH = dtr.GetValue(17)                                        '横サイズinch
-                .ProPOSX_MM = dtr.GetValue(18)                                              'X座標mm
-                .ProPOSX_INCH = dtr.GetValue(19)                                            'X座標inch
-                .ProPOSY_MM = dtr.GetValue(20)                                              'Y座標mm
-                .ProPOSY_INCH = dtr.GetValue(21)                                            'Y座標inch
-                .ProTATE_COUNT = dtr.GetValue(22)                                           '縦の数
-                .ProYOKO_COUNT = dtr.GetValue(23)                                           '横の数
-                If Not dtr.IsDBNull(24) Then .ProUPDATE = dtr.GetDateTime(24) Else .ProUPDATE = "1900-01-01" '更新日
-            End With
-        End If
+            ' Only the first matching row is read. With no match, the caller gets a new PrintSetInfo
+            ' with its defaults rather than Nothing.
+            If dtr.HasRows Then
+                dtr.Read()
+                With rtn
+                    ' Ordinals 0 to 24 follow the column order in CON_GET_ITEM, so a change to that
+                    ' select list must be mirrored here.
+                    .ProLABEL_NO = dtr.GetValue(0)                                              'ラベル№
+                    .ProLABEL_NAME = dtr.GetString(1)                                           'ラベル名
+                    .ProUPMARGIN_MM = dtr.GetValue(2)                                           '上余白mm
+                    .ProUPMARGIN_INCH = dtr.GetValue(3)                                         '上余白inch
+                    .ProBTMARGIN_MM = dtr.GetValue(4)                                           '下余白mm
+                    .ProBTMARGIN_INCH = dtr.GetValue(5)                                         '下余白inch
+                    .ProLFMARGIN_MM = dtr.GetValue(6)                                           '左余白mm
+                    .ProLFMARGIN_INCH = dtr.GetValue(7)                                         '左余白inch
+                    .ProRTMARGIN_MM = dtr.GetValue(8)                                           '右余白mm
+                    .ProRTMARGIN_INCH = dtr.GetValue(9)                                         '右余白inch
+                    .ProYOKOMARGIN_MM = dtr.GetValue(10)                                        '縦余白mm
+                    .ProYOKOMARGIN_INCH = dtr.GetValue(11)                                      '縦余白inch
+                    .ProTATEMARGIN_MM = dtr.GetValue(12)                                        '横余白mm
+                    .ProTATEMARGIN_INCH = dtr.GetValue(13)                                      '横余白inch
+                    .ProLBLHEIGHT_MM = dtr.GetValue(14)                                         '縦サイズmm
+                    .ProLBLHEIGHT_INCH = dtr.GetValue(15)                                       '縦サイズinch
+                    .ProLBLWIDTH_MM = dtr.GetValue(16)                                          '横サイズmm
+                    .ProLBLWIDTH_INCH = dtr.GetValue(17)                                        '横サイズinch
+                    .ProPOSX_MM = dtr.GetValue(18)                                              'X座標mm
+                    .ProPOSX_INCH = dtr.GetValue(19)                                            'X座標inch
+                    .ProPOSY_MM = dtr.GetValue(20)                                              'Y座標mm
+                    .ProPOSY_INCH = dtr.GetValue(21)                                            'Y座標inch
+                    .ProTATE_COUNT = dtr.GetValue(22)                                           '縦の数
+                    .ProYOKO_COUNT = dtr.GetValue(23)                                           '横の数
+                    If Not dtr.IsDBNull(24) Then .ProUPDATE = dtr.GetDateTime(24) Else .ProUPDATE = "1900-01-01" '更新日
+                End With
+            End If
 
         Finally
-        ' The reader is released here so the connection that SqlHelper opened for it is not held.
-        If Not dtr Is Nothing Then
-            dtr.Dispose()
-        End If
+            ' The reader is released here so the connection that SqlHelper opened for it is not held.
+            If Not dtr Is Nothing Then
+                dtr.Dispose()
+            End If
         End Try
 
         Return rtn

@@ -34,48 +34,48 @@ Public Class SqlProduct
         param = New OleDbParameter("id", OleDbType.VarChar, 32)
         param.Value = id
         Try
-        dre = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, param)
-        If dre.HasRows = True Then
-            dre.Read()
-            With info
-                .ProITEM_NO = CType(dre.GetValue(0), String)
-                ' Only the three category columns are mapped to 0 when null; a null in the other
-                ' numeric columns makes the conversion throw.
-                If Not dre.IsDBNull(1) Then
-                    .ProITEM_CATEGORY1 = CDec(dre.GetValue(1))
-                Else
-                    .ProITEM_CATEGORY1 = 0
-                End If
-                If Not dre.IsDBNull(2) Then
-                    .ProITEM_CATEGORY2 = CDec(dre.GetValue(2))
-                Else
-                    .ProITEM_CATEGORY2 = 0
-                End If
-                If Not dre.IsDBNull(3) Then
-                    .ProITEM_CATEGORY3 = CDec(dre.GetValue(3))
-                Else
-                    .ProITEM_CATEGORY3 = 0
-                End If
-                .ProITEM_NAME = dre.GetString(4)
-                .ProGENKA = CDbl(dre.GetValue(5))
-                .ProTEIKA = CDbl(dre.GetValue(6))
-                .ProBAIKA = CDbl(dre.GetValue(7))
-                .ProSURYO = CDec(dre.GetValue(8))
-                .ProTANI = CDbl(dre.GetValue(9))
-                .ProKAKE = CDec(dre.GetValue(10))
-                .ProFRACTIONS = CDec(dre.GetValue(11))
-                .ProTAXUSE = CDec(dre.GetValue(12))
-                If Not dre.IsDBNull(13) Then
-                    .ProUPDATE = dre.GetDateTime(13)
-                Else
-                    .ProUPDATE = CDate("1900-01-01")
-                End If
-            End With
-        End If
+            dre = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, param)
+            If dre.HasRows = True Then
+                dre.Read()
+                With info
+                    .ProITEM_NO = CType(dre.GetValue(0), String)
+                    ' Only the three category columns are mapped to 0 when null; a null in the other
+                    ' numeric columns makes the conversion throw.
+                    If Not dre.IsDBNull(1) Then
+                        .ProITEM_CATEGORY1 = CDec(dre.GetValue(1))
+                    Else
+                        .ProITEM_CATEGORY1 = 0
+                    End If
+                    If Not dre.IsDBNull(2) Then
+                        .ProITEM_CATEGORY2 = CDec(dre.GetValue(2))
+                    Else
+                        .ProITEM_CATEGORY2 = 0
+                    End If
+                    If Not dre.IsDBNull(3) Then
+                        .ProITEM_CATEGORY3 = CDec(dre.GetValue(3))
+                    Else
+                        .ProITEM_CATEGORY3 = 0
+                    End If
+                    .ProITEM_NAME = dre.GetString(4)
+                    .ProGENKA = CDbl(dre.GetValue(5))
+                    .ProTEIKA = CDbl(dre.GetValue(6))
+                    .ProBAIKA = CDbl(dre.GetValue(7))
+                    .ProSURYO = CDec(dre.GetValue(8))
+                    .ProTANI = CDbl(dre.GetValue(9))
+                    .ProKAKE = CDec(dre.GetValue(10))
+                    .ProFRACTIONS = CDec(dre.GetValue(11))
+                    .ProTAXUSE = CDec(dre.GetValue(12))
+                    If Not dre.IsDBNull(13) Then
+                        .ProUPDATE = dre.GetDateTime(13)
+                    Else
+                        .ProUPDATE = CDate("1900-01-01")
+                    End If
+                End With
+            End If
         Finally
-        If Not dre Is Nothing Then
-            dre.Dispose()
-        End If
+            If Not dre Is Nothing Then
+                dre.Dispose()
+            End If
         End Try
         Return info
     End Function

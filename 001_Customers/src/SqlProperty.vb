@@ -37,24 +37,24 @@ Public Class SqlProperty
         ' With no matching row a fresh PropertyInfo is returned, never Nothing; only the first row
         ' is read.
         Try
-        If drData.HasRows = True Then
-            drData.Read()
-            With rslt
-                .ProCATEGORY_NO = CDec(drData.GetValue(0))
-                ' Leading and trailing blanks are removed from text columns.
-                .ProCATEGORY = CType(drData.GetString(1).Trim, String)
-                .ProINNER_NO = CDec(drData.GetValue(2))
-                .ProSORT_NO = CDec(drData.GetValue(3))
-                .ProP_VAL = CType(drData.GetString(4).Trim, String)
-                .ProDISP_FLG = CType(drData.GetValue(5), Boolean)
-                .ProUPDATE = If(drData.IsDBNull(6) = False, drData.GetDateTime(6), CDate("1900-01-01"))
-            End With
-        End If
+            If drData.HasRows = True Then
+                drData.Read()
+                With rslt
+                    .ProCATEGORY_NO = CDec(drData.GetValue(0))
+                    ' Leading and trailing blanks are removed from text columns.
+                    .ProCATEGORY = CType(drData.GetString(1).Trim, String)
+                    .ProINNER_NO = CDec(drData.GetValue(2))
+                    .ProSORT_NO = CDec(drData.GetValue(3))
+                    .ProP_VAL = CType(drData.GetString(4).Trim, String)
+                    .ProDISP_FLG = CType(drData.GetValue(5), Boolean)
+                    .ProUPDATE = If(drData.IsDBNull(6) = False, drData.GetDateTime(6), CDate("1900-01-01"))
+                End With
+            End If
 
         Finally
-        If Not drData Is Nothing Then
-            drData.Dispose()
-        End If
+            If Not drData Is Nothing Then
+                drData.Dispose()
+            End If
         End Try
 
         Return rslt

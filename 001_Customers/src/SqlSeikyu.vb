@@ -68,61 +68,61 @@ Public Class SqlSeikyu
         reader = SqlHelper.ExecuteReader(ProConString, _
                                             CommandType.Text, CON_GET_ITEM_H, param)
         Try
-        ' Only the first matching row is read. When none matches, an empty Seikyu_H_Info is
-        ' returned rather than Nothing.
-        If reader.HasRows Then
-            reader.Read()
-            With hitem
-                ' Indexes follow the column order of CON_GET_ITEM_H, which puts SUM_TOTAL_TAXIN
-                ' last at 13, unlike the insert and update statements.
-                .ProS_NO = reader.GetValue(0)
-                .ProC_ID = reader.GetValue(1)
-                .ProS_NAME = reader.GetValue(2)
-                ' S_DATE has no DBNull check, so a header row without a date throws here.
-                .ProS_DATE = reader.GetDateTime(3)
+            ' Only the first matching row is read. When none matches, an empty Seikyu_H_Info is
+            ' returned rather than Nothing.
+            If reader.HasRows Then
+                reader.Read()
+                With hitem
+                    ' Indexes follow the column order of CON_GET_ITEM_H, which puts SUM_TOTAL_TAXIN
+                    ' last at 13, unlike the insert and update statements.
+                    .ProS_NO = reader.GetValue(0)
+                    .ProC_ID = reader.GetValue(1)
+                    .ProS_NAME = reader.GetValue(2)
+                    ' S_DATE has no DBNull check, so a header row without a date throws here.
+                    .ProS_DATE = reader.GetDateTime(3)
 
-                If reader.IsDBNull(4) = False Then
-                    .ProS_SHIHARAIDATEE = reader.GetDateTime(4)
-                Else
-                    ' A missing payment date becomes 1900-01-01. If this object is passed back to
-                    ' UpdateItem_H, that date is stored as a real value.
-                    .ProS_SHIHARAIDATEE = DateTime.Parse("1900-01-01")
-                End If
-                If reader.IsDBNull(5) = False Then
-                    .ProSHIHARAI = reader.GetValue(5)
-                Else
-                    .ProSHIHARAI = 0
-                End If
+                    If reader.IsDBNull(4) = False Then
+                        .ProS_SHIHARAIDATEE = reader.GetDateTime(4)
+                    Else
+                        ' A missing payment date becomes 1900-01-01. If this object is passed back to
+                        ' UpdateItem_H, that date is stored as a real value.
+                        .ProS_SHIHARAIDATEE = DateTime.Parse("1900-01-01")
+                    End If
+                    If reader.IsDBNull(5) = False Then
+                        .ProSHIHARAI = reader.GetValue(5)
+                    Else
+                        .ProSHIHARAI = 0
+                    End If
 
-                .ProSUM_TOTAL = reader.GetValue(6)
-                .ProTAX = reader.GetValue(7)
-                If reader.IsDBNull(8) = False Then
-                    .ProTAX_VAL = reader.GetValue(8)
-                Else
-                    .ProTAX_VAL = 0
-                End If
+                    .ProSUM_TOTAL = reader.GetValue(6)
+                    .ProTAX = reader.GetValue(7)
+                    If reader.IsDBNull(8) = False Then
+                        .ProTAX_VAL = reader.GetValue(8)
+                    Else
+                        .ProTAX_VAL = 0
+                    End If
 
-                .ProEMPLOYEE = reader.GetValue(9)
-                .ProSATES = reader.GetValue(10)
-                If reader.IsDBNull(11) = False Then
-                    .ProBIKOU = reader.GetValue(11)
-                Else
-                    .ProBIKOU = ""
-                End If
+                    .ProEMPLOYEE = reader.GetValue(9)
+                    .ProSATES = reader.GetValue(10)
+                    If reader.IsDBNull(11) = False Then
+                        .ProBIKOU = reader.GetValue(11)
+                    Else
+                        .ProBIKOU = ""
+                    End If
 
-                If reader.IsDBNull(12) = False Then
-                    .ProC_UPDATE = reader.GetDateTime(12)
-                Else
-                    .ProC_UPDATE = DateTime.Parse("1900-01-01")
-                End If
+                    If reader.IsDBNull(12) = False Then
+                        .ProC_UPDATE = reader.GetDateTime(12)
+                    Else
+                        .ProC_UPDATE = DateTime.Parse("1900-01-01")
+                    End If
 
-                .ProSUM_TOTAL_TAXIN = reader.GetValue(13)
-            End With
-        End If
+                    .ProSUM_TOTAL_TAXIN = reader.GetValue(13)
+                End With
+            End If
         Finally
-        If Not reader Is Nothing Then
-            reader.Dispose()
-        End If
+            If Not reader Is Nothing Then
+                reader.Dispose()
+            End If
         End Try
         Return hitem
     End Function
@@ -142,60 +142,60 @@ Public Class SqlSeikyu
         reader = SqlHelper.ExecuteReader(ProConString, _
                                             CommandType.Text, CON_GET_ITEM_M, param, param1)
         Try
-        ' Only the first matching row is read. When none matches, an empty mits_skyu_M_Info is
-        ' returned rather than Nothing.
-        If reader.HasRows Then
-            reader.Read()
-            With hitem
-                .ProNO = reader.GetValue(0)
-                .ProDISP_NO = reader.GetValue(1)
-                If reader.IsDBNull(2) = False Then
-                    .ProITEM_ID = reader.GetValue(2)
-                Else
-                    .ProITEM_ID = ""
-                End If
-                ' ITEM_NAME and TANI are read with GetString and no DBNull check, so a null in
-                ' either column throws.
-                .ProITEM_NAME = reader.GetString(3)
-                If reader.IsDBNull(4) = False Then
-                    .ProMEMO1 = reader.GetString(4)
-                Else
-                    .ProMEMO1 = ""
-                End If
-                If reader.IsDBNull(5) = False Then
-                    .ProMEMO2 = reader.GetString(5)
-                Else
-                    .ProMEMO2 = ""
-                End If
-                .ProSALES_KUBUN = reader.GetValue(6)
-                If reader.IsDBNull(7) = False Then
-                    .ProGENKA = reader.GetValue(7)
-                Else
-                    .ProGENKA = 0
-                End If
-                .ProTEIKA = reader.GetValue(8)
-                .ProBAIKA = reader.GetValue(9)
-                .ProSURYOU = reader.GetValue(10)
-                .ProTANI = reader.GetString(11)
-                .ProKAKE = reader.GetValue(12)
-                If reader.IsDBNull(13) = False Then
-                    .ProTOTAL = reader.GetValue(13)
-                Else
-                    .ProTOTAL = 0
-                End If
-                ' Index 14 is taken as C_UPDATE, the fifteenth column, matching its place in the
-                ' insert column list.
-                If reader.IsDBNull(14) = False Then
-                    .ProC_UPDATE = reader.GetDateTime(14)
-                Else
-                    .ProC_UPDATE = DateTime.Parse("1900-01-01")
-                End If
-            End With
-        End If
+            ' Only the first matching row is read. When none matches, an empty mits_skyu_M_Info is
+            ' returned rather than Nothing.
+            If reader.HasRows Then
+                reader.Read()
+                With hitem
+                    .ProNO = reader.GetValue(0)
+                    .ProDISP_NO = reader.GetValue(1)
+                    If reader.IsDBNull(2) = False Then
+                        .ProITEM_ID = reader.GetValue(2)
+                    Else
+                        .ProITEM_ID = ""
+                    End If
+                    ' ITEM_NAME and TANI are read with GetString and no DBNull check, so a null in
+                    ' either column throws.
+                    .ProITEM_NAME = reader.GetString(3)
+                    If reader.IsDBNull(4) = False Then
+                        .ProMEMO1 = reader.GetString(4)
+                    Else
+                        .ProMEMO1 = ""
+                    End If
+                    If reader.IsDBNull(5) = False Then
+                        .ProMEMO2 = reader.GetString(5)
+                    Else
+                        .ProMEMO2 = ""
+                    End If
+                    .ProSALES_KUBUN = reader.GetValue(6)
+                    If reader.IsDBNull(7) = False Then
+                        .ProGENKA = reader.GetValue(7)
+                    Else
+                        .ProGENKA = 0
+                    End If
+                    .ProTEIKA = reader.GetValue(8)
+                    .ProBAIKA = reader.GetValue(9)
+                    .ProSURYOU = reader.GetValue(10)
+                    .ProTANI = reader.GetString(11)
+                    .ProKAKE = reader.GetValue(12)
+                    If reader.IsDBNull(13) = False Then
+                        .ProTOTAL = reader.GetValue(13)
+                    Else
+                        .ProTOTAL = 0
+                    End If
+                    ' Index 14 is taken as C_UPDATE, the fifteenth column, matching its place in the
+                    ' insert column list.
+                    If reader.IsDBNull(14) = False Then
+                        .ProC_UPDATE = reader.GetDateTime(14)
+                    Else
+                        .ProC_UPDATE = DateTime.Parse("1900-01-01")
+                    End If
+                End With
+            End If
         Finally
-        If Not reader Is Nothing Then
-            reader.Dispose()
-        End If
+            If Not reader Is Nothing Then
+                reader.Dispose()
+            End If
         End Try
         Return hitem
     End Function
@@ -389,33 +389,33 @@ Public Class SqlSeikyu
         dt = dst_skyu_m.Tables(0)
 
         Try
-        For i = 0 To dt.Rows.Count - 1
-            ' The same fifteen parameter objects are reused for every row, so each value is
-            ' overwritten here before that row's ExecuteNonQuery.
-            cmd.Parameters(0).Value = sno
-            cmd.Parameters(1).Value = i
-            ' The DataTable must carry these exact column names, including the _num variants. A
-            ' missing column throws, and InsertItem then rolls back the header as well.
-            cmd.Parameters(2).Value = dt.Rows(i)("ITEM_ID")
-            cmd.Parameters(3).Value = dt.Rows(i)("ITEM_NAME")
-            cmd.Parameters(4).Value = dt.Rows(i)("MEMO1")
-            cmd.Parameters(5).Value = dt.Rows(i)("MEMO2")
-            cmd.Parameters(6).Value = dt.Rows(i)("SALES_KUBUN")
-            cmd.Parameters(7).Value = dt.Rows(i)("GENKA")
-            cmd.Parameters(8).Value = dt.Rows(i)("TEIKA_num")
-            cmd.Parameters(9).Value = dt.Rows(i)("BAIKA_num")
-            cmd.Parameters(10).Value = dt.Rows(i)("SURYOU_num")
-            cmd.Parameters(11).Value = dt.Rows(i)("TANI")
-            cmd.Parameters(12).Value = dt.Rows(i)("KAKE")
-            cmd.Parameters(13).Value = dt.Rows(i)("TOTAL_num")
-            cmd.Parameters(14).Value = dt.Rows(i)("c_update")
-            cmd.ExecuteNonQuery()
-        Next
+            For i = 0 To dt.Rows.Count - 1
+                ' The same fifteen parameter objects are reused for every row, so each value is
+                ' overwritten here before that row's ExecuteNonQuery.
+                cmd.Parameters(0).Value = sno
+                cmd.Parameters(1).Value = i
+                ' The DataTable must carry these exact column names, including the _num variants. A
+                ' missing column throws, and InsertItem then rolls back the header as well.
+                cmd.Parameters(2).Value = dt.Rows(i)("ITEM_ID")
+                cmd.Parameters(3).Value = dt.Rows(i)("ITEM_NAME")
+                cmd.Parameters(4).Value = dt.Rows(i)("MEMO1")
+                cmd.Parameters(5).Value = dt.Rows(i)("MEMO2")
+                cmd.Parameters(6).Value = dt.Rows(i)("SALES_KUBUN")
+                cmd.Parameters(7).Value = dt.Rows(i)("GENKA")
+                cmd.Parameters(8).Value = dt.Rows(i)("TEIKA_num")
+                cmd.Parameters(9).Value = dt.Rows(i)("BAIKA_num")
+                cmd.Parameters(10).Value = dt.Rows(i)("SURYOU_num")
+                cmd.Parameters(11).Value = dt.Rows(i)("TANI")
+                cmd.Parameters(12).Value = dt.Rows(i)("KAKE")
+                cmd.Parameters(13).Value = dt.Rows(i)("TOTAL_num")
+                cmd.Parameters(14).Value = dt.Rows(i)("c_update")
+                cmd.ExecuteNonQuery()
+            Next
         Finally
-        If Not cmd Is Nothing Then
-            cmd.Dispose()
-        End If
-        cmd = Nothing
+            If Not cmd Is Nothing Then
+                cmd.Dispose()
+            End If
+            cmd = Nothing
         End Try
     End Function
 

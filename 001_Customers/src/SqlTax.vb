@@ -26,24 +26,24 @@ Public Class SqlTax
         pm = New OleDbParameter("TAX_ID", OleDbType.Decimal)
         pm.Value = taxid
         Try
-        dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
-        If dr.HasRows Then
-            tax_item = New TaxInfo
-            dr.Read()
-            With tax_item
-                .ProTAX_ID = CDec(dr.GetValue(0))
-                ' The start and end dates are read without a null check, unlike C_UPDATE.
-                .ProTAX_NAME = CStr(dr.GetValue(1))
-                .ProTAX = dr.GetValue(2)
-                .ProTAX_SDATE = dr.GetDateTime(3)
-                .ProTAX_EDATE = dr.GetDateTime(4)
-                .ProC_UPDATE = If(Not dr.IsDBNull(5), dr.GetDateTime(5), New DateTime(1900, 1, 1))
-            End With
-        End If
+            dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
+            If dr.HasRows Then
+                tax_item = New TaxInfo
+                dr.Read()
+                With tax_item
+                    .ProTAX_ID = CDec(dr.GetValue(0))
+                    ' The start and end dates are read without a null check, unlike C_UPDATE.
+                    .ProTAX_NAME = CStr(dr.GetValue(1))
+                    .ProTAX = dr.GetValue(2)
+                    .ProTAX_SDATE = dr.GetDateTime(3)
+                    .ProTAX_EDATE = dr.GetDateTime(4)
+                    .ProC_UPDATE = If(Not dr.IsDBNull(5), dr.GetDateTime(5), New DateTime(1900, 1, 1))
+                End With
+            End If
         Finally
-        If Not dr Is Nothing Then
-            dr.Dispose()
-        End If
+            If Not dr Is Nothing Then
+                dr.Dispose()
+            End If
         End Try
         Return tax_item
     End Function

@@ -26,28 +26,28 @@ Public Class SqlVisit
         pm.Value = logid
         dr = SqlHelper.ExecuteReader(ProConString, CommandType.Text, CON_GET_ITEM, pm)
         Try
-        If dr.HasRows Then
-            vis_item = New VisitlogInfo
-            dr.Read()
-            With vis_item
-                ' CDec accepts whichever numeric type the provider returns for these columns.
-                .ProLOG_ID = CDec(dr.GetValue(0))
-                .ProC_ID = CDec(dr.GetValue(1))
-                .ProV_MOTIVE = CDec(dr.GetValue(2))
-                .ProV_DATE = dr.GetDateTime(3)
-                If dr.IsDBNull(4) Then
-                    .ProV_MEMO = ""
-                Else
-                    .ProV_MEMO = dr.GetString(4).Trim
-                End If
-                .ProEMPLOYEE = CDec(dr.GetValue(5))
-                .ProUPDATE = If(Not dr.IsDBNull(6), dr.GetDateTime(6), CDate("1900-01-01"))
-            End With
-        End If
+            If dr.HasRows Then
+                vis_item = New VisitlogInfo
+                dr.Read()
+                With vis_item
+                    ' CDec accepts whichever numeric type the provider returns for these columns.
+                    .ProLOG_ID = CDec(dr.GetValue(0))
+                    .ProC_ID = CDec(dr.GetValue(1))
+                    .ProV_MOTIVE = CDec(dr.GetValue(2))
+                    .ProV_DATE = dr.GetDateTime(3)
+                    If dr.IsDBNull(4) Then
+                        .ProV_MEMO = ""
+                    Else
+                        .ProV_MEMO = dr.GetString(4).Trim
+                    End If
+                    .ProEMPLOYEE = CDec(dr.GetValue(5))
+                    .ProUPDATE = If(Not dr.IsDBNull(6), dr.GetDateTime(6), CDate("1900-01-01"))
+                End With
+            End If
         Finally
-        If Not dr Is Nothing Then
-            dr.Dispose()
-        End If
+            If Not dr Is Nothing Then
+                dr.Dispose()
+            End If
         End Try
         Return vis_item
     End Function

@@ -62,34 +62,34 @@ Partial Public Class ForSet
                 File.Copy(m_Path & "\" & m_file_name, m_Backup, True)
             End If
             Try
-            ' When a new workbook was read, the old file is deleted and the new one is copied
-            ' under the entered name, overwriting any file already there.
-            If File.Exists(mfilename) Then
-                m_Path = System.Configuration.ConfigurationSettings.AppSettings("ExcelFolder")
-                If File.Exists(m_Path & "\" & m_file_name) Then
-                    File.Delete(m_Path & "\" & m_file_name)
-                End If
-                File.Copy(mfilename, m_Path & "\" & txt_filename.Text.Trim, True)
-            Else
-                ' Without a new workbook, a changed file name renames the stored copy. The copy is
-                ' made before the delete, so a failed copy leaves the old file in place.
-                If m_file_name <> txt_filename.Text.Trim Then
+                ' When a new workbook was read, the old file is deleted and the new one is copied
+                ' under the entered name, overwriting any file already there.
+                If File.Exists(mfilename) Then
                     m_Path = System.Configuration.ConfigurationSettings.AppSettings("ExcelFolder")
                     If File.Exists(m_Path & "\" & m_file_name) Then
-                        File.Copy(m_Path & "\" & m_file_name, m_Path & "\" & txt_filename.Text.Trim, True)
                         File.Delete(m_Path & "\" & m_file_name)
                     End If
-                End If
-            End If
-            m_Updated = SE.UpdateItem(EII)
-            Finally
-                If Not m_Updated AndAlso m_Backup <> "" Then
-                    If m_file_name <> txt_filename.Text.Trim AndAlso File.Exists(m_Path & "\" & txt_filename.Text.Trim) Then
-                        File.Delete(m_Path & "\" & txt_filename.Text.Trim)
+                    File.Copy(mfilename, m_Path & "\" & txt_filename.Text.Trim, True)
+                Else
+                    ' Without a new workbook, a changed file name renames the stored copy. The copy is
+                    ' made before the delete, so a failed copy leaves the old file in place.
+                    If m_file_name <> txt_filename.Text.Trim Then
+                        m_Path = System.Configuration.ConfigurationSettings.AppSettings("ExcelFolder")
+                        If File.Exists(m_Path & "\" & m_file_name) Then
+                            File.Copy(m_Path & "\" & m_file_name, m_Path & "\" & txt_filename.Text.Trim, True)
+                            File.Delete(m_Path & "\" & m_file_name)
+                        End If
                     End If
-                    File.Copy(m_Backup, m_Path & "\" & m_file_name, True)
                 End If
-                If m_Backup <> "" Then File.Delete(m_Backup)
+                m_Updated = SE.UpdateItem(EII)
+            Finally
+                    If Not m_Updated AndAlso m_Backup <> "" Then
+                        If m_file_name <> txt_filename.Text.Trim AndAlso File.Exists(m_Path & "\" & txt_filename.Text.Trim) Then
+                            File.Delete(m_Path & "\" & txt_filename.Text.Trim)
+                        End If
+                        File.Copy(m_Backup, m_Path & "\" & m_file_name, True)
+                    End If
+                    If m_Backup <> "" Then File.Delete(m_Backup)
             End Try
             ' The template folder keeps its changes only when UpdateItem succeeded; otherwise the
             ' Finally above has put the stored file back.

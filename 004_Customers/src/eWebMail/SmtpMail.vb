@@ -105,71 +105,71 @@ Namespace eWebMail
 
             Try
 
-            Try
-                ' The server greeting must carry a code listed in RghCodeHT. A read failure
-                ' ("false") or a closed connection ("") makes Substring throw, which is caught
-                ' here and returns False.
-                Dim Code As String = RecvResponse(ns).Substring(0, 3)
-                Dim temp As Object = RghCodeHT(Code)
-                If temp Is Nothing Then
+                Try
+                    ' The server greeting must carry a code listed in RghCodeHT. A read failure
+                    ' ("false") or a closed connection ("") makes Substring throw, which is caught
+                    ' here and returns False.
+                    Dim Code As String = RecvResponse(ns).Substring(0, 3)
+                    Dim temp As Object = RghCodeHT(Code)
+                    If temp Is Nothing Then
+                        Return False
+                    End If
+                Catch e As Exception
                     Return False
-                End If
-            Catch e As Exception
-                Return False
-            End Try
-            Dim sendArr As New ArrayList
-            Dim strsend As String
+                End Try
+                Dim sendArr As New ArrayList
+                Dim strsend As String
 
-            ' Authentication sends EHLO instead of HELO because AUTH is only offered in the EHLO
-            ' reply.
-            If chkSmtp Then
-                If Not SmtpAuth(ns) Then
-                    Return False
+                ' Authentication sends EHLO instead of HELO because AUTH is only offered in the EHLO
+                ' reply.
+                If chkSmtp Then
+                    If Not SmtpAuth(ns) Then
+                        Return False
+                    End If
+                Else
+                    strsend = "HELO " & SmtpServer & vbCrLf
+                    If Not Dialog(strsend, ns) Then
+                        Return False
+                    End If
                 End If
-            Else
-                strsend = "HELO " & SmtpServer & vbCrLf
+                strsend = "MAIL FROM:<" & MailFrom & ">" & vbCrLf
                 If Not Dialog(strsend, ns) Then
                     Return False
                 End If
-            End If
-            strsend = "MAIL FROM:<" & MailFrom & ">" & vbCrLf
-            If Not Dialog(strsend, ns) Then
-                Return False
-            End If
 
-            sendArr.Clear()
-            For Each address As String In strMailTo
-                If address <> "" Then
-                    sendArr.Add("RCPT TO:<" & address & ">" & vbCrLf)
+                sendArr.Clear()
+                For Each address As String In strMailTo
+                    If address <> "" Then
+                        sendArr.Add("RCPT TO:<" & address & ">" & vbCrLf)
+                    End If
+                Next
+                If Not Dialog(sendArr, ns) Then
+                    Return False
                 End If
-            Next
-            If Not Dialog(sendArr, ns) Then
-                Return False
-            End If
 
-            strsend = "DATA" & vbCrLf
-            If Not Dialog(strsend, ns) Then
-                Return False
-            End If
+                strsend = "DATA" & vbCrLf
+                If Not Dialog(strsend, ns) Then
+                    Return False
+                End If
 
-            ' The message is terminated by a line holding only a dot, CRLF.CRLF.
-            strsend = strMail.Replace(vbCrLf & ".", vbCrLf & "..")
-            If strsend.StartsWith(".") Then
-                strsend = "." & strsend
-            End If
-            strsend = strsend & vbCrLf & "." & vbCrLf
-            If Not Dialog(strsend, ns) Then
-                Return False
-            End If
-            ' QUIT is written without waiting for the 221 reply.
-            strsend = "QUIT" & vbCrLf
-            If Not SendCommand(strsend, ns) Then
-                Return False
-            End If
-            Return True
+                ' The message is terminated by a line holding only a dot, CRLF.CRLF.
+                strsend = strMail.Replace(vbCrLf & ".", vbCrLf & "..")
+                If strsend.StartsWith(".") Then
+                    strsend = "." & strsend
+                End If
+                strsend = strsend & vbCrLf & "." & vbCrLf
+                If Not Dialog(strsend, ns) Then
+                    Return False
+                End If
+                ' QUIT is written without waiting for the 221 reply.
+                strsend = "QUIT" & vbCrLf
+                If Not SendCommand(strsend, ns) Then
+                    Return False
+                End If
+                Return True
             Finally
-                ns.Close()
-                tcpSmtp.Close()
+                    ns.Close()
+                    tcpSmtp.Close()
             End Try
         End Function 'Send
 
