@@ -1,6 +1,6 @@
 #!/usr/bin/env bash
 # Builds the program and its tests, then runs every test under Mono (forms under Xvfb).
-# Arguments are passed to the xunit console runner, e.g. tests/run.sh -method "*Issue4*".
+# Arguments are passed to the xunit console runner, e.g. tests/run.sh -method "*HistoryTests*".
 set -eo pipefail
 cd "$(dirname "$0")/.."
 dotnet build Customers.slnx -v q -nologo

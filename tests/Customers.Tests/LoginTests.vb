@@ -1,5 +1,5 @@
-' Issue 2: the start, the login and the main window's kana tabs and detail panel.
-Public Class Issue2Tests
+' The start, the login and the main window's kana tabs and detail panel.
+Public Class LoginTests
 
     ' Puts a customer in as the program stores it (name encoded, WORDTYPE from its kana).
     Friend Shared Function AddCustomer(ByVal name As String, ByVal kana As String) As Decimal

@@ -1,5 +1,5 @@
-' Issue 9: the settings window (ForSet) and the master and system settings it edits, through its own handlers.
-Public Class Issue9Tests
+' The settings window (ForSet) and the master and system settings it edits, through its own handlers.
+Public Class SettingsTests
 
     ''' <summary>Opens the settings window as the main window's settings button does.</summary>
     Private Function OpenSet() As ForSet

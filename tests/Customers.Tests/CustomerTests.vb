@@ -1,5 +1,5 @@
-' Issue 3: the main window's customer jobs and the customer dialog's address help.
-Public Class Issue3Tests
+' The main window's customer jobs and the customer dialog's address help.
+Public Class CustomerTests
 
     ' Answers a message box with its OK button.
     Private Shared ReadOnly OK As Action(Of Form) = Sub(box) box.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
@@ -61,7 +61,7 @@ Public Class Issue3Tests
     <Fact>
     Public Sub Edit_opens_filled_then_hide_and_delete_take_the_history_with_them()
         TestDb.Fresh()
-        Dim id = Issue2Tests.AddCustomer("加藤商事", "かとうしょうじ")
+        Dim id = LoginTests.AddCustomer("加藤商事", "かとうしょうじ")
         Dim m = OpenMain()
         m.txt_go.Text = "加藤"
         TestDb.Fire(m.btn_go, "Click")
@@ -90,7 +90,7 @@ Public Class Issue3Tests
     <Fact>
     Public Sub Double_click_views_the_customer_read_only()
         TestDb.Fresh()
-        Issue2Tests.AddCustomer("佐藤工業", "さとうこうぎょう")
+        LoginTests.AddCustomer("佐藤工業", "さとうこうぎょう")
         Dim m = OpenMain()
         m.tbc_first.SelectedIndex = 3
         TestDb.Fire(m.tbc_first, "Click")
@@ -168,7 +168,7 @@ Public Class Issue3Tests
     Public Sub The_trial_version_refuses_the_eleventh_customer()
         TestDb.Fresh()
         For i As Integer = 1 To 10
-            Issue2Tests.AddCustomer("顧客" & i, "あ" & i)
+            LoginTests.AddCustomer("顧客" & i, "あ" & i)
         Next
         Dim m = OpenMain()
         Dim caption As String = Nothing

@@ -1,7 +1,7 @@
-' Issue 14: the analysis window, driven through its own buttons: the charts of invoices, calls and
+' The analysis window, driven through its own buttons: the charts of invoices, calls and
 ' visits by day, week and month, the chart saved as a JPEG, and the data and parameters the ratio
 ' and sales-list reports receive.
-Public Class Issue14Tests
+Public Class AnalysisTests
 
     ''' <summary>The analysis window, loaded and shown as the main window opens it.</summary>
     Private Function OpenAnaly() As ForAnaly

@@ -1,6 +1,6 @@
-' Issue 10: the product master and the CSV imports (products, customers, postal codes) on the
+' The product master and the CSV imports (products, customers, postal codes) on the
 ' settings window, driven through ForSet's own buttons and grid.
-Public Class Issue10Tests
+Public Class ProductAndImportTests
 
     Private Shared ReadOnly SJis As System.Text.Encoding = System.Text.Encoding.GetEncoding("shift-jis")
 

@@ -1,6 +1,6 @@
-' Issue 4: the history dialogs, driven through the main window's own add buttons and grid
+' The history dialogs, driven through the main window's own add buttons and grid
 ' double-clicks (the negotiation tab stands for the four, which share one path).
-Public Class Issue4Tests
+Public Class HistoryTests
 
     ''' <summary>The main window, shown, with customer 1 current.</summary>
     Private Function OpenMain() As ForMain

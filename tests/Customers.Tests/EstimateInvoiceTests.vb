@@ -1,6 +1,6 @@
-' Issue 5: estimates and invoices, driven through the main window's own buttons and grid
+' Estimates and invoices, driven through the main window's own buttons and grid
 ' double-clicks, with their lines entered in the line editor (ForSelectProduct).
-Public Class Issue5Tests
+Public Class EstimateInvoiceTests
 
     ''' <summary>The main window, shown, with customer 1 current, and two products: A100 at 1,000
     ''' and B200 at 500.</summary>

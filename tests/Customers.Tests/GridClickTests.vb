@@ -1,5 +1,5 @@
-' Issue 18: the list grids take the row that the user clicks, also after their rows were reloaded.
-Public Class Issue18Tests
+' The list grids take the row that the user clicks, also after their rows were reloaded.
+Public Class GridClickTests
 
     <Fact>
     Public Sub DoubleClickOnAHistoryRowOpensThatEntry()

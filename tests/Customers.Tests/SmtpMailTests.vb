@@ -1,8 +1,8 @@
-' Issue 8: the program's own SMTP client, eWebMail.SmtpMail, against a listener on 127.0.0.1.
+' The program's own SMTP client, eWebMail.SmtpMail, against a listener on 127.0.0.1.
 Imports System.Text
 Imports System.Text.RegularExpressions
 
-Public Class Issue8SmtpTests
+Public Class SmtpMailTests
 
     <Fact>
     Public Sub SmtpMail_sends_one_message_to_a_local_listener()

@@ -1,7 +1,7 @@
-' Issue 11: label sheet layouts in the settings window (ForSet's print tab), the fields placed on a
+' Label sheet layouts in the settings window (ForSet's print tab), the fields placed on a
 ' label (ForPrintFildSet), and the DM wizard (ForDmevent): one history entry for many customers and
 ' their address labels.
-Public Class Issue11Tests
+Public Class LabelTests
 
     ''' <summary>A customer as the customer dialog stores it: the name and address jp2code-encoded.</summary>
     Private Shared Sub AddCustomer(ByVal name As String, ByVal addr As String)
@@ -87,7 +87,7 @@ Public Class Issue11Tests
     End Function
 
     <Fact>
-    Public Sub Issue11_LabelLayoutIsSavedAndReloadedInSettings()
+    Public Sub LabelLayoutIsSavedAndReloadedInSettings()
         TestDb.Fresh()
         Dim f As ForSet = OpenPrintTab()
         f.cmb_PRINT_NAME.Text = "はがき 2×5"
@@ -110,7 +110,7 @@ Public Class Issue11Tests
     End Sub
 
     <Fact>
-    Public Sub Issue11_LayoutWithoutNameOrWithTextMarginIsRefused()
+    Public Sub LayoutWithoutNameOrWithTextMarginIsRefused()
         TestDb.Fresh()
         Dim f As ForSet = OpenPrintTab()
         f.cmb_PRINT_NAME.SelectedIndex = 0
@@ -125,7 +125,7 @@ Public Class Issue11Tests
     End Sub
 
     <Fact>
-    Public Sub Issue11_TwoPlacedFieldsAreSavedAndReloaded()
+    Public Sub TwoPlacedFieldsAreSavedAndReloaded()
         TestDb.Fresh()
         PlaceNameAndAddress()
 
@@ -150,7 +150,7 @@ Public Class Issue11Tests
     End Sub
 
     <Fact>
-    Public Sub Issue11_WizardAddsTheActionToEachListedCustomer()
+    Public Sub WizardAddsTheActionToEachListedCustomer()
         TestDb.Fresh()
         AddCustomer("山田商店", "東京都千代田区千代田1")
         AddCustomer("佐藤工業", "大阪府大阪市北区梅田2")
@@ -178,7 +178,7 @@ Public Class Issue11Tests
     End Sub
 
     <Fact>
-    Public Sub Issue11_LabelsOfTheCustomersShowNameAndAddressAtTheLayoutPlaces()
+    Public Sub LabelsOfTheCustomersShowNameAndAddressAtTheLayoutPlaces()
         TestDb.Fresh()
         Dim names() As String = {"山田商店", "佐藤工業", "鈴木建設"}
         Dim addrs() As String = {"東京都千代田区千代田1", "大阪府大阪市北区梅田2", "東京都千代田区千代田3"}

@@ -1,8 +1,8 @@
-' Issue 12: an estimate template registered from a workbook on the settings window's template tab
+' An estimate template registered from a workbook on the settings window's template tab
 ' (Excel and Jet's Excel driver through their stand-ins).
 Imports System.IO.Compression
 
-Public Class Issue12Tests
+Public Class ExcelTemplateTests
 
     ''' <summary>Writes a one-sheet .xlsx whose cells (e.g. "B3") hold the given texts.</summary>
     Private Shared Function Workbook(ByVal folder As String, ByVal name As String, ByVal cells As Dictionary(Of String, String)) As String
@@ -73,7 +73,7 @@ Public Class Issue12Tests
     End Function
 
     <Fact>
-    Public Sub Issue12_WorkbookWithEstimateKeywordsRegistersAsEstimateTemplate()
+    Public Sub WorkbookWithEstimateKeywordsRegistersAsEstimateTemplate()
         Dim folder As String = TestDb.Fresh()
         Dim f As ForSet = OpenTemplateTab()
         Assert.Equal("見積書・請求書のフォーマット", Register(f, EstimateBook(folder, "mitsumori.xlsx"), "標準見積書"))
@@ -91,7 +91,7 @@ Public Class Issue12Tests
     End Sub
 
     <Fact>
-    Public Sub Issue12_WorkbookWithoutKeywordsIsRefused()
+    Public Sub WorkbookWithoutKeywordsIsRefused()
         Dim folder As String = TestDb.Fresh()
         Dim book As String = Workbook(folder, "plain.xlsx", New Dictionary(Of String, String) From {{"A1", "御見積書"}, {"B3", "お客様名"}})
         Dim f As ForSet = OpenTemplateTab()
@@ -105,7 +105,7 @@ Public Class Issue12Tests
     End Sub
 
     <Fact>
-    Public Sub Issue12_TrialAllowsOneEstimateTemplate()
+    Public Sub TrialAllowsOneEstimateTemplate()
         Dim folder As String = TestDb.Fresh()
         Dim f As ForSet = OpenTemplateTab()
         Assert.Equal("見積書・請求書のフォーマット", Register(f, EstimateBook(folder, "mitsumori.xlsx"), "標準見積書"))

@@ -1,5 +1,5 @@
-' Issue 20: the settings window's テスト印刷 preview prints its test sheet with the preview's print button.
-Public Class Issue20Tests
+' The settings window's テスト印刷 preview prints its test sheet with the preview's print button.
+Public Class TestPrintTests
 
     <Fact>
     Public Sub TestPrintPreviewsPrintButtonPrintsOnTheDefaultPrinter()

@@ -1,5 +1,5 @@
-' Issue 26: the logo on the main window's 基本情報 tab opens the vendor's site in the browser.
-Public Class Issue26Tests
+' The logo on the main window's 基本情報 tab opens the vendor's site in the browser.
+Public Class LogoTests
 
     <Fact>
     Public Sub LogoClickHandsTheAddressToXdgOpen()

@@ -1,5 +1,5 @@
-' Issue 13: the data migration from an old-version database (ForSet's database tab → SqlOneToTwo).
-Public Class Issue13Tests
+' The data migration from an old-version database (ForSet's database tab → SqlOneToTwo).
+Public Class MigrationTests
 
     ''' <summary>The old layout: the columns that SqlOneToTwo reads, with a few rows.</summary>
     Private Const OldLayout As String =

@@ -1,5 +1,5 @@
-' Issue 23: the system settings (J51) rewrite the program's config for a database in another folder.
-Public Class Issue23Tests
+' The system settings (J51) rewrite the program's config for a database in another folder.
+Public Class SystemSettingsTests
 
     <Fact>
     Public Sub RewrittenConfigKeepsTheInstallersBackupFolder()

@@ -1,5 +1,5 @@
-' Issue 15: the installer custom action (DBCustom) writes the program's config and offers the readme.
-Public Class Issue15Tests
+' The installer custom action (DBCustom) writes the program's config and offers the readme.
+Public Class InstallerTests
 
     ''' <summary>Runs DBCustom.Install with targetdir as installutil gives it, and returns the installer.</summary>
     Private Function Install(ByVal folder As String) As DBCustom.DBCustom
@@ -82,7 +82,7 @@ Public Class Issue15Tests
         Assert.NotNull(okImage)
     End Sub
 
-    ' Issue 22: the choice to read hands readme.txt of the target folder to the desktop's opener.
+    ' The choice to read hands readme.txt of the target folder to the desktop's opener.
     <Fact>
     Public Sub ReadChoiceHandsTheReadmeToXdgOpen()
         Dim folder As String = TestDb.Fresh()

@@ -1,5 +1,5 @@
-' Issue 6: attached files, driven through the main window's files tab.
-Public Class Issue6Tests
+' Attached files, driven through the main window's files tab.
+Public Class AttachedFileTests
 
     Private Function OpenMain() As ForMain
         Dim m As New ForMain

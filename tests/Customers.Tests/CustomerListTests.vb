@@ -1,6 +1,6 @@
-' Issue 7: the customer list (ForGetCustomersList), its saved filters (ForSetWhere, SqlFilter), the CSV
+' The customer list (ForGetCustomersList), its saved filters (ForSetWhere, SqlFilter), the CSV
 ' export of the list (ForSelect_C_CSV_Filds) and the hand-off to the DM wizard (ForDmevent).
-Public Class Issue7Tests
+Public Class CustomerListTests
 
     ''' <summary>A customer as the customer dialog stores it: the name and address jp2code-encoded.</summary>
     Private Shared Sub AddCustomer(ByVal name As String, ByVal kubun1 As Decimal, ByVal phone As String)
@@ -57,7 +57,7 @@ Public Class Issue7Tests
     End Sub
 
     <Fact>
-    Public Sub Issue7_ExtractByNameListsOnlyTheMatchingCustomer()
+    Public Sub ExtractByNameListsOnlyTheMatchingCustomer()
         TestDb.Fresh()
         AddCustomer("山田商店", 1, "03-1111-1111")
         AddCustomer("佐藤工業", 1, "03-2222-2222")
@@ -73,9 +73,9 @@ Public Class Issue7Tests
         frm.Dispose()
     End Sub
 
-    ' Issue 19: クリア leaves the condition combos blank, so that 抽出 lists every customer.
+    ' クリア leaves the condition combos blank, so that 抽出 lists every customer.
     <Fact>
-    Public Sub Issue19_ClearedConditionsListEveryCustomer()
+    Public Sub ClearedConditionsListEveryCustomer()
         TestDb.Fresh()
         AddKubun()
         AddCustomer("山田商店", 1, "03-1111-1111")
@@ -93,7 +93,7 @@ Public Class Issue7Tests
     End Sub
 
     <Fact>
-    Public Sub Issue7_ExtractionThatFindsNobodyHandsNothingToTheWizard()
+    Public Sub ExtractionThatFindsNobodyHandsNothingToTheWizard()
         TestDb.Fresh()
         AddCustomer("山田商店", 1, "03-1111-1111")
         Dim frm = NewList(True)
@@ -115,7 +115,7 @@ Public Class Issue7Tests
     End Sub
 
     <Fact>
-    Public Sub Issue7_FilterIsSavedReloadedByNameAndDeleted()
+    Public Sub FilterIsSavedReloadedByNameAndDeleted()
         TestDb.Fresh()
         AddKubun()
         AddCustomer("山田商店", 1, "03-1111-1111")
@@ -166,7 +166,7 @@ Public Class Issue7Tests
     End Sub
 
     <Fact>
-    Public Sub Issue7_ListIsExportedToCsvInTheSavedFieldOrder()
+    Public Sub ListIsExportedToCsvInTheSavedFieldOrder()
         Dim folder = TestDb.Fresh()
         AddCustomer("山田商店", 1, "03-1111-1111")
         AddCustomer("佐藤工業", 1, "03-2222-2222")
@@ -204,7 +204,7 @@ Public Class Issue7Tests
     End Sub
 
     <Fact>
-    Public Sub Issue7_TwoListedCustomersAreHandedToTheDmWizard()
+    Public Sub TwoListedCustomersAreHandedToTheDmWizard()
         TestDb.Fresh()
         AddKubun()
         AddCustomer("山田商店", 1, "03-1111-1111")

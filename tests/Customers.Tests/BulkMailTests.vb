@@ -1,4 +1,4 @@
-' Issue 8: bulk e-mail from the customer list (ForGetCustomersList → ForSendEmail) through the BASP21
+' Bulk e-mail from the customer list (ForGetCustomersList → ForSendEmail) through the BASP21
 ' stand-in, to an SMTP listener on 127.0.0.1.
 Imports System.Net
 Imports System.Net.Sockets
@@ -87,7 +87,7 @@ Friend Class LocalSmtp
     End Function
 End Class
 
-Public Class Issue8Tests
+Public Class BulkMailTests
 
     Private Shared Sub AddCustomer(ByVal name As String, ByVal email As String)
         Dim c As New CustmoerInfo
@@ -125,7 +125,7 @@ Public Class Issue8Tests
     End Function
 
     <Fact>
-    Public Sub Issue8_ListedCustomersEachGetTheirOwnMailAndAnActionRow()
+    Public Sub ListedCustomersEachGetTheirOwnMailAndAnActionRow()
         TestDb.Fresh()
         AddCustomer("山田商店", "yamada@example.com")
         AddCustomer("佐藤工業", "sato@example.com")
@@ -172,7 +172,7 @@ Public Class Issue8Tests
     End Sub
 
     <Fact>
-    Public Sub Issue8_RefusedAddressIsMarkedFailedAndNotLogged()
+    Public Sub RefusedAddressIsMarkedFailedAndNotLogged()
         TestDb.Fresh()
         AddCustomer("山田商店", "yamada@example.com")
         AddCustomer("佐藤工業", "nobody@example.com")
