@@ -72,7 +72,7 @@ Public Class SqlBusiness
 
         Finally
             '3. Close the DataReader object and return your object. 
-            If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+            If Not dr Is Nothing Then dr.Dispose()
         End Try
         GetItemByKey = businesslogitem
     End Function

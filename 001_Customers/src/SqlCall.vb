@@ -71,7 +71,7 @@ Public Class SqlCall
 
         Finally
             '3. Close the DataReader object and return your object. 
-            If Not dr Is Nothing Then CType(dr, IDisposable).Dispose()
+            If Not dr Is Nothing Then dr.Dispose()
         End Try
         GetItemByKey = callitem
     End Function

@@ -78,7 +78,7 @@ Public Class SqlEmployee
             End If
         Finally
             If (Not (reader) Is Nothing) Then
-                CType(reader, System.IDisposable).Dispose()
+                reader.Dispose()
             End If
         End Try
 
@@ -255,7 +255,7 @@ Public Class SqlEmployee
             returnValue = Nothing
         End If
         If (Not (reader) Is Nothing) Then
-            CType(reader, System.IDisposable).Dispose()
+            reader.Dispose()
         End If
         Return returnValue
     End Function

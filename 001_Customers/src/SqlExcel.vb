@@ -67,7 +67,7 @@ Public Class SqlExcel
 
         If (Not (reader) Is Nothing) Then
 
-            CType(reader, System.IDisposable).Dispose()
+            reader.Dispose()
 
         End If
         dataset.Dispose()

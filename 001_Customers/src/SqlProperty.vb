@@ -42,10 +42,10 @@ Public Class SqlProperty
                 With rslt
                     .ProCATEGORY_NO = CDec(drData.GetValue(0))
                     ' Leading and trailing blanks are removed from text columns.
-                    .ProCATEGORY = CType(drData.GetString(1).Trim, String)
+                    .ProCATEGORY = drData.GetString(1).Trim
                     .ProINNER_NO = CDec(drData.GetValue(2))
                     .ProSORT_NO = CDec(drData.GetValue(3))
-                    .ProP_VAL = CType(drData.GetString(4).Trim, String)
+                    .ProP_VAL = drData.GetString(4).Trim
                     .ProDISP_FLG = CType(drData.GetValue(5), Boolean)
                     .ProUPDATE = If(drData.IsDBNull(6) = False, drData.GetDateTime(6), CDate("1900-01-01"))
                 End With
