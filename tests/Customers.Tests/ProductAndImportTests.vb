@@ -37,6 +37,15 @@ Public Class ProductAndImportTests
         button.PerformClick()
     End Sub
 
+    ''' <summary>Answers the next save dialog with the file name and closes the message after it.</summary>
+    Private Shared Sub SaveAs(ByVal csv As String)
+        TestDb.OnNextDialog(Sub(save)
+                                save.Controls.OfType(Of ComboBox)().First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.Text = "").Text = csv
+                                TestDb.OnNextDialog(Sub(m) m.Close())
+                                ClickButton(save, "Save")
+                            End Sub)
+    End Sub
+
     Private Shared Function ProductName(ByVal no As String) As Object
         Return TestDb.Scalar("select ITEM_NAME from M_PRODUCT where ITEM_NO='" & no & "'")
     End Function
@@ -90,15 +99,19 @@ Public Class ProductAndImportTests
         f.Dispose()
     End Sub
 
-    ''' <summary>Reads a CSV on the product tab and maps its columns 商品No, 商品名 in the field window;
-    ''' when the window refuses the file, gives its message's caption and cancels the window.</summary>
-    Private Function ReadAndMapProducts(ByVal f As ForSet, ByVal csv As String, ByVal refusal As Boolean) As String
+    ''' <summary>Reads a CSV on the product tab and maps its columns 商品No, 商品名 and then the fields
+    ''' given in the field window; when the window refuses the file, gives its message's caption and
+    ''' cancels the window.</summary>
+    Private Function ReadAndMapProducts(ByVal f As ForSet, ByVal csv As String, ByVal refusal As Boolean, ByVal ParamArray more As String()) As String
         Dim caption As String = Nothing
         f.txt_product_path.Text = csv
         TestDb.Fire(f.btn_read_product, "Click")
         TestDb.OnNextDialog(Sub(d)
                                 Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
                                 MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
+                                For Each fild As String In more
+                                    MoveField(c.lb_filds_list, c.btn_move_one, fild)
+                                Next
                                 If refusal Then TestDb.OnNextDialog(Sub(box)
                                                                         caption = box.Text
                                                                         box.Close()
@@ -125,11 +138,7 @@ Public Class ProductAndImportTests
         TestDb.OnNextDialog(Sub(d)
                                 Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
                                 MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
-                                TestDb.OnNextDialog(Sub(save)
-                                                        save.Controls.OfType(Of ComboBox)().First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.Text = "").Text = csv
-                                                        TestDb.OnNextDialog(Sub(m) m.Close())
-                                                        ClickButton(save, "Save")
-                                                    End Sub)
+                                SaveAs(csv)
                                 c.btn_output.PerformClick()
                             End Sub)
         TestDb.Fire(f.btn_outproduct, "Click")
@@ -170,15 +179,7 @@ Public Class ProductAndImportTests
         Dim csv As String = Path.Combine(folder, "short.csv")
         File.WriteAllText(csv, "*,ペン,150" & vbCrLf & "*,定規" & vbCrLf & "1000,大学ノート" & vbCrLf, SJis)
         Dim f As ForSet = OpenSet()
-        f.txt_product_path.Text = csv
-        TestDb.Fire(f.btn_read_product, "Click")
-        TestDb.OnNextDialog(Sub(d)
-                                Dim c = DirectCast(d, ForSelect_C_CSV_Filds_product)
-                                MoveField(c.lb_filds_list, c.btn_move_one, "ITEM_NAME")
-                                MoveField(c.lb_filds_list, c.btn_move_one, "TEIKA")
-                                c.btn_output.PerformClick()
-                            End Sub)
-        TestDb.Fire(f.btn_fildset_product, "Click")
+        ReadAndMapProducts(f, csv, False, "TEIKA")
         Dim captions As New List(Of String)
         AnswerOK(captions)
         TestDb.Fire(f.btn_product_input, "Click")
@@ -205,11 +206,7 @@ Public Class ProductAndImportTests
                                 c.btn_asc.PerformClick()
                                 MoveField(c.lb_filds_list, c.btn_move_one, "TEIKA")
                                 c.cb_csv.Checked = True
-                                TestDb.OnNextDialog(Sub(save)
-                                                        save.Controls.OfType(Of ComboBox)().First(Function(x) x.GetType() Is GetType(ComboBox) AndAlso x.Text = "").Text = csv
-                                                        TestDb.OnNextDialog(Sub(m) m.Close())
-                                                        ClickButton(save, "Save")
-                                                    End Sub)
+                                SaveAs(csv)
                                 c.btn_output.PerformClick()
                             End Sub)
         TestDb.Fire(f.btn_outproduct, "Click")
