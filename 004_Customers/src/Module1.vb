@@ -616,7 +616,6 @@ Module Module1
 
             da_basic = New SqlBasic
             Dim str As String = da_basic.GetFirstColFirstRowValue("select SYSTEM_VALUE from M_SYSTEM where SYSTEM_NAME='端数処理' and SYSTE_ID='system_fraction'")
-            Dim int_getfraction1 As Int64
             Dim int_temp As Int64
             Dim int_getfraction2 As Int64
             Select Case str
@@ -625,7 +624,6 @@ Module Module1
                     db = Fix(db) / (poitleft)
                 Case "1"
                     '切り上げ
-                    int_getfraction1 = Fix(db * (10))
                     If CDec(db) = Fix(CDec(db)) Then
                         db = Fix(CDec(db)) / (poitleft)
                     Else
