@@ -340,15 +340,14 @@ Partial Public Class ForMain
                             MsgBox("顧客の各履歴情報登録可能数は最大" & CStr(5D) & "件までです。", MsgBoxStyle.Information, "試用制限")
                             Exit Sub
                         End If
-                        ' With ProB_COPY = 0 the file is copied into the shared FileFolder under
-                        ' its own name. This overwrites any file of the same name, whichever
-                        ' customer it belongs to. A missing source file is skipped without notice
-                        ' and the record is still inserted.
+                        ' With ProB_COPY = 0 the file is copied under its own name into the
+                        ' customer's folder in FileFolder (FileFolder\C_ID), so another customer's
+                        ' file of the same name is not overwritten. A missing source file is
+                        ' skipped without notice and the record is still inserted.
                         If .ProMFile.ProB_COPY = 0 Then
-                            ' If the FileFolder setting is absent the value is Nothing.
-                            ' Directory.Exists then returns False and CreateDirectory throws,
-                            ' which the Catch below reports.
-                            Dim C_Folder_Path As String = System.Configuration.ConfigurationSettings.AppSettings("FileFolder")
+                            ' If the FileFolder setting is absent the value is Nothing, and
+                            ' Path.Combine throws, which the Catch below reports.
+                            Dim C_Folder_Path As String = Path.Combine(System.Configuration.ConfigurationSettings.AppSettings("FileFolder"), CStr(.ProMFile.ProC_ID))
                             'C_Folder_Pathが存在しない場合、新しく作成する。
                             If Not Directory.Exists(C_Folder_Path) Then
                                 Directory.CreateDirectory(C_Folder_Path)
@@ -365,7 +364,7 @@ Partial Public Class ForMain
                         End If
                     Else
                         If .ProMFile.ProB_COPY = 0 Then
-                            Dim C_Folder_Path As String = System.Configuration.ConfigurationSettings.AppSettings("FileFolder")
+                            Dim C_Folder_Path As String = Path.Combine(System.Configuration.ConfigurationSettings.AppSettings("FileFolder"), CStr(.ProMFile.ProC_ID))
                             'C_Folder_Pathが存在しない場合、新しく作成する。
                             If Not Directory.Exists(C_Folder_Path) Then
                                 Directory.CreateDirectory(C_Folder_Path)
@@ -432,7 +431,7 @@ Partial Public Class ForMain
                     '資料ファイルのコピー先のファイルも削除する。
                     '削除したファイルはバックアップフォルダへ移動する。
                     If .FormState = ForEditFiles.EnumFormEnd.Delete Then
-                        Dim C_Folder_Path As String = System.Configuration.ConfigurationSettings.AppSettings("FileFolder")
+                        Dim C_Folder_Path As String = Path.Combine(System.Configuration.ConfigurationSettings.AppSettings("FileFolder"), CStr(.ProMFile.ProC_ID))
                         '元のコピー先ファイルの存在を確認
                         If File.Exists(C_Folder_Path & "\" & .ProMFile.ProFILE_NAME) Then
                             Dim delFolder As String = System.Configuration.ConfigurationSettings.AppSettings("BackupFolder")
